@@ -1,0 +1,67 @@
+Partial Class Form2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tab1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents listkaoshiname As System.Windows.Forms.ListBox
+    Friend WithEvents grpkaoshiname As System.Windows.Forms.GroupBox
+    Friend WithEvents grpdaoru As System.Windows.Forms.GroupBox
+    Friend WithEvents grpxinjian As System.Windows.Forms.GroupBox
+    Friend WithEvents txt1xinjian As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmd1xinjian As System.Windows.Forms.Button
+    Friend WithEvents cmd1daoru As System.Windows.Forms.Button
+    Friend WithEvents txt1daoru As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents grp1xiugai As System.Windows.Forms.GroupBox
+    Friend WithEvents list1banji As System.Windows.Forms.ListBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents list1xuesheng As System.Windows.Forms.ListBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt1fenshu As System.Windows.Forms.TextBox
+    Friend WithEvents txt1shou As System.Windows.Forms.TextBox
+    Friend WithEvents cmdqiehuan As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents com3yunsuan As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cmd2chaxun As System.Windows.Forms.Button
+    Friend WithEvents txt3taoshu As System.Windows.Forms.TextBox
+    Friend WithEvents com3shengjiang As System.Windows.Forms.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents chk3top As System.Windows.Forms.CheckBox
+    Friend WithEvents groupstring As System.Windows.Forms.GroupBox
+    Friend WithEvents chk3string As System.Windows.Forms.CheckBox
+    Friend WithEvents com3like As System.Windows.Forms.ComboBox
+    Friend WithEvents com3string As System.Windows.Forms.ComboBox
+    Friend WithEvents txt3string As System.Windows.Forms.TextBox
+    Friend WithEvents txt3saixuan As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmddange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdduoge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmd1delxuesheng As System.Windows.Forms.Button
+    Friend WithEvents cmd1rename As System.Windows.Forms.Button
+    Friend WithEvents chk2classes As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cmd1freshpaiming As System.Windows.Forms.Button
+    Friend WithEvents cmd2banpaiming As System.Windows.Forms.Button
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cmd2chapaiming As System.Windows.Forms.Button
+    Friend WithEvents cmd1bijiao As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents com1banji As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd1daochu As System.Windows.Forms.Button
+    Friend WithEvents cmdselectnone As System.Windows.Forms.Button
+    Friend WithEvents datagridjunfen As System.Windows.Forms.DataGridView
+    Friend WithEvents cmd2daochu As System.Windows.Forms.Button
+    Friend WithEvents grpzuoyebeizhu As System.Windows.Forms.GroupBox
+    Friend WithEvents cmd1clear As System.Windows.Forms.Button
+
+End Class

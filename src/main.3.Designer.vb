@@ -1,0 +1,56 @@
+Partial Class main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents 网络校时ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtnotes As System.Windows.Forms.TextBox
+    Friend WithEvents cmdnoteadd As System.Windows.Forms.Button
+    Friend WithEvents cmdnotedel As System.Windows.Forms.Button
+    Friend WithEvents cmdright As System.Windows.Forms.Button
+    Friend WithEvents cmdleft As System.Windows.Forms.Button
+    Friend WithEvents cmdset As System.Windows.Forms.Button
+    Friend WithEvents cmdclass As System.Windows.Forms.Button
+    Friend WithEvents lblpaixu As System.Windows.Forms.Label
+    Friend WithEvents lblzhuming As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 分组0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分组7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdlock As System.Windows.Forms.Button
+    Friend WithEvents ToolTip2 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdmute As System.Windows.Forms.Button
+    Friend WithEvents 帮助ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 帮助ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 查看更新ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 关于及注册ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 计算器ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl1 As System.Windows.Forms.Panel
+    Friend WithEvents cmdopen As System.Windows.Forms.Button
+    Friend WithEvents txtpwd As System.Windows.Forms.TextBox
+    Friend WithEvents comindex As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdoutput As System.Windows.Forms.Button
+    Friend WithEvents cmdonekey As System.Windows.Forms.Button
+    Friend WithEvents pnl2 As System.Windows.Forms.Panel
+    Friend WithEvents cmdcancel As System.Windows.Forms.Button
+    Friend WithEvents cmdonekeyopen As System.Windows.Forms.Button
+    Friend WithEvents txtonekeypwd As System.Windows.Forms.TextBox
+    Friend WithEvents ContextMenuStrip3 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmdtransact As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdadd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdamend As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmddel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents cmdinsertdate As System.Windows.Forms.Button
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents listhavedone As System.Windows.Forms.ListBox
+    Friend WithEvents listnodo As System.Windows.Forms.ListBox
+End Class
