@@ -3,7 +3,6 @@ Imports System.IO
 Partial Public Class main
     Inherits System.Windows.Forms.Form
 
-    Private Const APPCOMMAND_VOLUME_UP As Integer = 10
 #Region "任务列表"
     '选中任务变化时在下方文本框中显示详细信息
     Private Sub lsttask_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lsttask.SelectedIndexChanged
