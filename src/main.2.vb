@@ -295,6 +295,7 @@ Partial Public Class main
 
         ' End stops the process at once, so the last group, note and subject are written before
         ' it.
+        txtnotes_Leave(sender, e) '菜单不取走焦点，先存正在编辑的便签
         cmd.CommandText = "update shezhi set 值='" & zhumingindex.ToString & "' where 项目='最后组名'"
         cmd.ExecuteNonQuery()
         cmd.CommandText = "update shezhi set 值='" & biaoqianindex.ToString & "' where 项目='最后标签'"
@@ -374,6 +375,7 @@ Partial Public Class main
 
     Private Sub 退出ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem1.Click
         '****************按顺序排序便签********************
+        txtnotes_Leave(sender, e)
         cmd.CommandText = "update shezhi set 值='" & zhumingindex.ToString & "' where 项目='最后组名'"
         cmd.ExecuteNonQuery()
         cmd.CommandText = "update shezhi set 值='" & biaoqianindex.ToString & "' where 项目='最后标签'"

@@ -822,7 +822,7 @@ Partial Class main
         'txtonekeypwd
         '
         Me.txtonekeypwd.Location = New System.Drawing.Point(3, 3)
-        Me.txtonekeypwd.Multiline = True
+        Me.txtonekeypwd.Multiline = False
         Me.txtonekeypwd.Name = "txtonekeypwd"
         Me.txtonekeypwd.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtonekeypwd.Size = New System.Drawing.Size(132, 21)
@@ -851,7 +851,7 @@ Partial Class main
         'txtpwd
         '
         Me.txtpwd.Location = New System.Drawing.Point(3, 3)
-        Me.txtpwd.Multiline = True
+        Me.txtpwd.Multiline = False
         Me.txtpwd.Name = "txtpwd"
         Me.txtpwd.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtpwd.Size = New System.Drawing.Size(110, 21)

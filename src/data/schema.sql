@@ -36,12 +36,14 @@ CREATE TABLE zhuce (
 -- ============================== 便签 ==============================
 
 -- 便签分组，排序 0..7 各一行。main.8.vb:396-401 select * ... order by 排序 用 dr(0) 作组名；
--- 颜色为 "R,G,B"（main.2.vb:99-103，main.8.vb:408-411）；锁定 是/否（main.2.vb:118）。
+-- 颜色为 "R,G,B"（main.2.vb:99-103，main.8.vb:408-411）；锁定 是/否（main.2.vb:118）；
+-- 密码为锁定该组时设的密码（main.9.vb cmdlock/cmdopen）。
 CREATE TABLE bianqianzhuming (
     便签组名 TEXT,
     颜色 TEXT,
     锁定 TEXT,
-    排序 INT
+    排序 INT,
+    密码 TEXT
 );
 
 -- 便签。main.2.vb:108-109 视图按 分组 过滤、按 序号 排序；main.2.vb:132 读第 2 列为便签内容。
@@ -214,14 +216,14 @@ INSERT INTO userinfo VALUES ('admin', '123456');
 
 INSERT INTO zhuce VALUES ('');                        -- 未注册
 
-INSERT INTO bianqianzhuming VALUES ('分组1', '255,255,225', '否', 0);
-INSERT INTO bianqianzhuming VALUES ('分组2', '225,245,255', '否', 1);
-INSERT INTO bianqianzhuming VALUES ('分组3', '230,255,230', '否', 2);
-INSERT INTO bianqianzhuming VALUES ('分组4', '255,235,235', '否', 3);
-INSERT INTO bianqianzhuming VALUES ('分组5', '240,235,255', '否', 4);
-INSERT INTO bianqianzhuming VALUES ('分组6', '255,240,220', '否', 5);
-INSERT INTO bianqianzhuming VALUES ('分组7', '235,250,250', '否', 6);
-INSERT INTO bianqianzhuming VALUES ('分组8', '245,245,245', '否', 7);
+INSERT INTO bianqianzhuming VALUES ('分组1', '255,255,225', '否', 0, '');
+INSERT INTO bianqianzhuming VALUES ('分组2', '225,245,255', '否', 1, '');
+INSERT INTO bianqianzhuming VALUES ('分组3', '230,255,230', '否', 2, '');
+INSERT INTO bianqianzhuming VALUES ('分组4', '255,235,235', '否', 3, '');
+INSERT INTO bianqianzhuming VALUES ('分组5', '240,235,255', '否', 4, '');
+INSERT INTO bianqianzhuming VALUES ('分组6', '255,240,220', '否', 5, '');
+INSERT INTO bianqianzhuming VALUES ('分组7', '235,250,250', '否', 6, '');
+INSERT INTO bianqianzhuming VALUES ('分组8', '245,245,245', '否', 7, '');
 
 INSERT INTO bianqian VALUES (0, 0, '欢迎使用教师小助手！');
 
