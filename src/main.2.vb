@@ -409,13 +409,17 @@ Partial Public Class main
     End Sub
 
     Private Sub 网络校时ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 网络校时ToolStripMenuItem.Click
-        Dim wangluo As New Daytime
-        Dim newTime As DateTime = Daytime.GetTime()
-        If MsgBox("本机时间：" & Daytime.LastSysTime.ToLocalTime().ToLongTimeString() & vbCrLf & "网络时间：" & newTime.ToLocalTime().ToLongTimeString() & vbCrLf & "相差秒数：" & Daytime.SecondsDifference(newTime, Daytime.LastSysTime) & vbCrLf & vbCrLf & "校准吗？", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes Then
-            ' The system clock is changed only after the user confirms the difference shown.
-            Daytime.SetWindowsClock()
-            MsgBox("已校准。")
-        End If
+        Try
+            Dim wangluo As New Daytime
+            Dim newTime As DateTime = Daytime.GetTime()
+            If MsgBox("本机时间：" & Daytime.LastSysTime.ToLocalTime().ToLongTimeString() & vbCrLf & "网络时间：" & newTime.ToLocalTime().ToLongTimeString() & vbCrLf & "相差秒数：" & Daytime.SecondsDifference(newTime, Daytime.LastSysTime) & vbCrLf & vbCrLf & "校准吗？", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes Then
+                ' The system clock is changed only after the user confirms the difference shown.
+                Daytime.SetWindowsClock()
+                MsgBox("已校准。")
+            End If
+        Catch ex As Exception
+            MsgBox("网络校时失败：" & ex.Message)
+        End Try
     End Sub
 
     Private Sub 查看更新ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 查看更新ToolStripMenuItem1.Click
