@@ -320,7 +320,7 @@ Public Class wannianli
                     str_solarDays = switch_solarDays(CByte(Num_solarMonth), CByte(Num_solarDays))
                     If Num_solarMonth = Num_leapMonth And Not leapMonth_Bool Then
                         Num_solarMonth = Num_solarMonth
-                        str_solarMonth = "闰" + switch_solarDays(CByte(Num_solarMonth), CByte(Num_solarDays))
+                        str_solarMonth = "闰" + Trim(switch_solarDays(CByte(Num_solarMonth), CByte(Num_solarDays)))
                         leapMonth_Bool = True
                         pnl1.Controls("lbloldli" & ii.ToString()).Text = Trim(str_solarMonth)
                         pnl1.Controls("lbloldli" & ii.ToString()).ForeColor = Color.Black
@@ -950,7 +950,7 @@ Public Class wannianli
 
         Dim strPath As String
         '*** 全屏的话改变下面两行！
-        strPath = Application.ExecutablePath.ToLower.Replace(".exe",
+        strPath = IO.Path.ChangeExtension(Application.ExecutablePath,
                                                              ".bmp")
         Dim screenBitmap As New Bitmap(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width,
                                        Screen.PrimaryScreen.Bounds.Height, PixelFormat.Format24bppRgb)
@@ -959,9 +959,9 @@ Public Class wannianli
         Dim keyDesktopPath As RegistryKey = keyCurrentUser.OpenSubKey("Control Panel\Desktop")
         ' The wallpaper path is read from HKCU Control Panel\Desktop. If that file is missing,
         ' wallpaper.jpg in the startup folder is used instead.
-        Dim newStr As String = keyDesktopPath.GetValue("ConvertedWallpaper")
+        Dim newStr As String = keyDesktopPath?.GetValue("ConvertedWallpaper")
         If Not IO.File.Exists(newStr) Then
-            newStr = Application.StartupPath + "\wallpaper.jpg"
+            newStr = IO.Path.Combine(Application.StartupPath, "wallpaper.jpg")
         End If
         Dim i_newStr As Image = Image.FromFile(newStr)
         g.DrawImage(i_newStr, 0, 0, Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height)
@@ -990,28 +990,28 @@ Public Class wannianli
                     ' Single-digit days are shifted 8 px right so they line up with two-digit
                     ' days.
                     If Len(pnl1.Controls("lblnewli" & i.ToString()).Text) = 1 Then
-                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p2.Brush, a - 520 + 8 + i Mod 7 * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
+                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p2.Brush, a - 520 + 8 + (i Mod 7) * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
                     Else
-                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p2.Brush, a - 520 + i Mod 7 * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
+                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p2.Brush, a - 520 + (i Mod 7) * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
                     End If
                     If Len(pnl1.Controls("lbloldli" & i.ToString()).Text) = 2 Then
                         ' Lunar text is cut to at most 4 characters.
-                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 + i Mod 7 * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
+                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 + (i Mod 7) * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
                     Else
-                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 - 10 + i Mod 7 * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
+                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 - 10 + (i Mod 7) * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
                     End If
                 End If
             Else
                 If Not pnl1.Controls("lblnewli" & i.ToString()).Text = "" Then
                     If Len(pnl1.Controls("lblnewli" & i.ToString()).Text) = 1 Then
-                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p1.Brush, a - 520 + 8 + i Mod 7 * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
+                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p1.Brush, a - 520 + 8 + (i Mod 7) * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
                     Else
-                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p1.Brush, a - 520 + i Mod 7 * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
+                        g.DrawString(pnl1.Controls("lblnewli" & i.ToString()).Text, f2, p1.Brush, a - 520 + (i Mod 7) * 70, b - 700 + 50 + 50 * (i \ 7 + 1))
                     End If
                     If Len(pnl1.Controls("lbloldli" & i.ToString()).Text) = 2 Then
-                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 + i Mod 7 * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
+                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 + (i Mod 7) * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
                     Else
-                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 - 10 + i Mod 7 * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
+                        g.DrawString(Microsoft.VisualBasic.Left(pnl1.Controls("lbloldli" & i.ToString()).Text, 4), f3, p.Brush, a - 520 - 10 + (i Mod 7) * 70, b - 700 + 50 + 30 + 50 * (i \ 7 + 1))
                     End If
                 End If
             End If
