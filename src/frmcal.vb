@@ -17,7 +17,7 @@ Partial Public Class frmcal
     ''' AngMode: 0 is degrees, 1 is radians (no change), 2 is gradians (200 per half turn).
     ''' </summary>
     Public PrevEntry As String, AngMode As Integer = 0
-    Public Variables As Dictionary(Of String, Double), Functions As New Dictionary(Of String, String)
+    Public Variables As New Dictionary(Of String, Double), Functions As New Dictionary(Of String, String)
     Public Keywords As List(Of String)
 
     ''' <summary>
@@ -974,20 +974,20 @@ Partial Public Class frmcal
                 Case "mps" '速率单位
                     UnitType = 4 : iValue = Value
                 Case "mpmin"
-                    UnitType = 4 : iValue = Value * 60
+                    UnitType = 4 : iValue = Value / 60
                 Case "mph"
-                    UnitType = 4 : iValue = Value * 3600
+                    UnitType = 4 : iValue = Value / 3600
                 Case "kmps"
                     UnitType = 4 : iValue = Value * 1000
                 Case "kmpmin"
-                    UnitType = 4 : iValue = Value * 60 / 1000
+                    UnitType = 4 : iValue = Value * 1000 / 60
                 Case "kmph"
                     ' 36[kmph->mps] gives 36/3.6 = 10.
                     UnitType = 4 : iValue = Value / 3.6
                 Case "ftph"
-                    UnitType = 4 : iValue = Value * 0.3048 / 1000
+                    UnitType = 4 : iValue = Value * 0.3048 / 3600
                 Case "miph"
-                    UnitType = 4 : iValue = Value * 1.609344
+                    UnitType = 4 : iValue = Value * 1609.344 / 3600
 
                 Case "deg" '角度单位
                     UnitType = 5 : iValue = Value / 180 * PI
@@ -1157,25 +1157,25 @@ Partial Public Class frmcal
                     Value = iValue
                 Case "mpmin"
                     If Not UnitType = 4 Then Throw New InvalidCastException
-                    Value = iValue / 60
+                    Value = iValue * 60
                 Case "mph"
                     If Not UnitType = 4 Then Throw New InvalidCastException
-                    Value = iValue / 3600
+                    Value = iValue * 3600
                 Case "kmps"
                     If Not UnitType = 4 Then Throw New InvalidCastException
                     Value = iValue / 1000
                 Case "kmpmin"
                     If Not UnitType = 4 Then Throw New InvalidCastException
-                    Value = iValue * 1000 / 60
+                    Value = iValue * 60 / 1000
                 Case "kmph"
                     If Not UnitType = 4 Then Throw New InvalidCastException
                     Value = iValue * 3.6
                 Case "ftph"
                     If Not UnitType = 4 Then Throw New InvalidCastException
-                    Value = iValue * 1000 / 0.3048
+                    Value = iValue * 3600 / 0.3048
                 Case "miph"
                     If Not UnitType = 4 Then Throw New InvalidCastException
-                    Value = iValue / 1.609344
+                    Value = iValue * 3600 / 1609.344
 
                 Case "deg" '角度单位
                     If Not UnitType = 5 Then Throw New InvalidCastException
