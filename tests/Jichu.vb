@@ -61,7 +61,8 @@ Public Class Duihua
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             Dim buttons = f.Controls.OfType(Of Button)().ToList()
             If f.GetType.Name = "MessageBoxForm" Then
-                Xiaoxi.Add(f.Controls.Cast(Of Control).Select(Function(c) c.Text).Aggregate(Function(x, y) x & " " & y))
+                Dim wenzi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                Xiaoxi.Add(wenzi & " " & String.Join(" ", buttons.Select(Function(x) x.Text)))
                 Dim anniu As Button = buttons.First()
                 If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
                     Dim name = daan.Dequeue.Substring(1)
