@@ -62,21 +62,29 @@ Module Module2
         Return True
     End Function
 
+    '注册码的验证公钥：注册码是作者私钥对本机标识的签名（RSA，SHA256），这里只能验证，不能生成
+    Private Const gongyao As String = "<RSAKeyValue><Modulus>0BpJbbIE36yABTD28hIPXlRmGp7nwGijFExW4iSBUXM140VmozOkHFmR2K6KNuH86O69V4DfTTOZNpjvHNXisf7cUmA5CoPh96IgwIaifKO6CEFD8dr97cluOwI/ibLhR+SBAlSO53o3EXjosTmTa85T8DJ8pjyuacYCY6rsTD0D+SnuqJVxENox3S7x8zKcz/57c5Vst+A6Z0p3ErO/i7j1qE3d/VAn9pZwB+7Femy/+tFKXUSVsdvWqb08SOzxIeRPuwsXFC+hCckSrbxqtjXRIy82IrX9w3XtJGJdZOzEIc0kn4wJjWhe4taVUQasdFtZr1WnyRiDnEpz2ZtlKQ==</Modulus><Exponent>AQAB</Exponent></RSAKeyValue>"
+
     ''' <summary>
-    ''' 本机的注册码：由机器名和用户名算出，注册表 zhuce 中存的码与之相同才算注册。
+    ''' 本机标识：由机器名和用户名组成，用户把它发给作者换取注册码。
     ''' </summary>
-    Private Function jiqima() As String
-        Using sha As SHA256 = SHA256.Create()
-            Dim b = sha.ComputeHash(Encoding.UTF8.GetBytes("教师小助手|" & Environment.MachineName & "|" & Environment.UserName))
-            Return BitConverter.ToString(b, 0, 10).Replace("-", "")
-        End Using
+    Public Function jiqima() As String
+        Return "教师小助手|" & Environment.MachineName & "|" & Environment.UserName
     End Function
 
     ''' <summary>
-    ''' 注册检验：已注册返回1，未注册返回0。
+    ''' 注册检验：表 zhuce 中的注册码（Base64）是本机标识的有效签名返回1，否则返回0。
     ''' </summary>
     Public Function jy() As Integer
-        If bzzc <> "" AndAlso String.Equals(Trim(bzzc), jiqima(), StringComparison.OrdinalIgnoreCase) Then Return 1
+        '空码直接不通过（Mono 验证空签名时会抛出数组越界）
+        If Trim(bzzc) = "" Then Return 0
+        Try
+            Using rsa As New RSACryptoServiceProvider
+                rsa.FromXmlString(gongyao)
+                If rsa.VerifyData(Encoding.UTF8.GetBytes(jiqima()), Convert.FromBase64String(Trim(bzzc)), HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1) Then Return 1
+            End Using
+        Catch ex As FormatException     '不是 Base64 的码
+        End Try
         Return 0
     End Function
 
