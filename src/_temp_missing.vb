@@ -4,9 +4,6 @@ End Class
 Public Class Frmhomepage
     Inherits Form
 End Class
-Public Class frmkebiao
-    Inherits Form
-End Class
 Public Class Daytime
     Public Shared LastSysTime As DateTime
     Public Shared Function GetTime() As DateTime
