@@ -1,9 +1,6 @@
 Public Class frmtixing
     Inherits Form
 End Class
-Public Class Frmhomepage
-    Inherits Form
-End Class
 Public Class Daytime
     Public Shared LastSysTime As DateTime
     Public Shared Function GetTime() As DateTime
