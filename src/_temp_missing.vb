@@ -1,6 +1,3 @@
-Public Class frmtixing
-    Inherits Form
-End Class
 Public Class Frmhomepage
     Inherits Form
 End Class

@@ -308,6 +308,7 @@ Partial Public Class main
         UnRegisterHotKey(Me.Handle, 0)
         UnRegisterHotKey(Me.Handle, 1)
         UnRegisterHotKey(Me.Handle, 2)
+        UnRegisterHotKey(Me.Handle, 3)
         End
     End Sub
 
@@ -386,6 +387,7 @@ Partial Public Class main
         UnRegisterHotKey(Me.Handle, 0)
         UnRegisterHotKey(Me.Handle, 1)
         UnRegisterHotKey(Me.Handle, 2)
+        UnRegisterHotKey(Me.Handle, 3)
         End
     End Sub
 

@@ -110,6 +110,9 @@ Partial Public Class main
         yanshiflag = 1
         yanshicount = 0
     End Sub
+    Private Sub cmdmute_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdmute.Click
+        SendMessage(Me.Handle, WM_APPCOMMAND, Me.Handle.ToInt32, APPCOMMAND_VOLUME_MUTE << 16)
+    End Sub
     Private Sub cmdshutdown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdshutdown.Click
         PowerOff()
     End Sub
@@ -223,7 +226,13 @@ Partial Public Class main
             ' The selection is restored after the item text is replaced.
             lsttask.SelectedIndex = s1
         End If
+        timertask.Enabled = True
         showactstate()
+    End Sub
+
+    '右键菜单弹出时记下它属于哪个列表：1 未完成列表，2 已完成列表，0 任务列表
+    Private Sub ContextMenuStrip3_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip3.Opening
+        havedolistfathercontrol = IIf(ContextMenuStrip3.SourceControl Is listnodo, 1, IIf(ContextMenuStrip3.SourceControl Is listhavedone, 2, 0))
     End Sub
 
     Private Sub cmdamend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdamend.Click

@@ -109,6 +109,7 @@ Partial Public Class main
             If cmdtransact.Text = "执行" Then
                 ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(5) = 1
                 cmdtransact.Text = "停止"
+                timertask.Enabled = True
                 If ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(2) = "倒计时" Then
                     Dim daojishi() As String = Split(ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(3), ":")
                     ' Trigger time is now plus the "H:M:S" condition, time of day only: at
@@ -227,7 +228,7 @@ Partial Public Class main
                                 dv.Item(i).Item(5) = 0
                                 lsttask_SelectedIndexChanged(sender, e)
                                 showactstate()
-                                Exit For
+                                Exit Sub
                             End If
                         End If
                         ' Only the first listed day equal to today is checked, so a repeated day

@@ -152,6 +152,23 @@ Partial Public Class main
         InitializeComponent()
     End Sub
 
+    '接收 main_Load 注册的热键：0 音量加，1 音量减，2 静音，3 锁屏
+    Protected Overrides Sub WndProc(ByRef msg As Message)
+        If msg.Msg = WM_HOTKEY Then
+            Select Case msg.WParam.ToInt32
+                Case 0
+                    SendMessage(Me.Handle, WM_APPCOMMAND, Me.Handle.ToInt32, APPCOMMAND_VOLUME_UP << 16)
+                Case 1
+                    SendMessage(Me.Handle, WM_APPCOMMAND, Me.Handle.ToInt32, APPCOMMAND_VOLUME_DOWN << 16)
+                Case 2
+                    SendMessage(Me.Handle, WM_APPCOMMAND, Me.Handle.ToInt32, APPCOMMAND_VOLUME_MUTE << 16)
+                Case 3
+                    cmdlockscreen_Click(cmdlockscreen, EventArgs.Empty)
+            End Select
+        End If
+        MyBase.WndProc(msg)
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try

@@ -1,0 +1,109 @@
+' 定时任务（提醒页）和每日必做（右键菜单 ContextMenuStrip3），经主窗口自己的处理程序。
+Public Class TaskTests
+    Implements IDisposable
+
+    ''' <summary>像 timertask 一样每隔一会儿扫描任务，但只在它开着时；直到弹出第 n 个提醒窗口，最多 5 秒。</summary>
+    Private Shared Sub JishiqiZou(ByVal n As Integer)
+        Dim dao = Now.AddSeconds(5)
+        Do While TixingTests.Tixing().Count < n AndAlso Now < dao
+            If frmmain.timertask.Enabled Then TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+            Threading.Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>选中 list 中的 xiang（Nothing 不选），在 list 上弹出右键菜单（其 Opening 事件记下菜单属于哪个列表）。</summary>
+    Private Shared Sub Caidan(ByVal list As ListBox, ByVal xiang As String)
+        list.ClearSelected()
+        If xiang IsNot Nothing Then list.SelectedIndex = list.Items.IndexOf(xiang)
+        ' 像在列表上点右键一样：给列表发 WM_CONTEXTMENU，参数是屏幕坐标
+        Dim p = list.PointToScreen(New Drawing.Point(5, 5))
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(list, {Message.Create(list.Handle, &H7B, list.Handle, New IntPtr(p.X Or (p.Y << 16)))})
+    End Sub
+
+    ''' <summary>库中每日必做的各项（列表是排序的，顺序不比）。</summary>
+    Private Shared Sub Baocun(ParamArray xiang() As String)
+        Assert.Equivalent(xiang, CStr(Cha("select 值 from shezhi where 项目='每日必做'")).Split(","c), strict:=True)
+    End Sub
+
+    <Fact>
+    Public Sub 新库上添加或启动的倒计时任务会触发()
+        XinKu()
+        frmmain = New main
+        frmmain.Show()
+        ' 新库没有执行中的任务，timertask 扫描一次就自己停了
+        TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+        Assert.False(frmmain.timertask.Enabled)
+        ' frmtaskadd 添加一个立即执行的 2 秒倒计时
+        frmmain.listfresh("-1,下课,d,倒计时,00:00:02,文字提醒;该下课了,1,0,无")
+        frmmain.lsttask.SelectedIndex = 0
+        JishiqiZou(1)
+        Assert.Equal("该下课了", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
+        Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='下课'"))
+        ' 执行一次后停了；在列表上再点"执行"
+        TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+        Assert.False(frmmain.timertask.Enabled)
+        Assert.Equal("执行", frmmain.cmdtransact.Text)
+        frmmain.cmdtransact.PerformClick()
+        JishiqiZou(2)
+        Assert.Equal(2, TixingTests.Tixing().Count)
+    End Sub
+
+    <Fact>
+    Public Sub 一次性星期任务只触发一次且计时器继续()
+        XinKu()
+        Dim t = TixingTests.Zhengmiao(3)
+        Zhixing("insert into dingshi values('周会','a','定时（星期）','" & CInt(t.DayOfWeek) & ";" & Format(t, "HH:mm:ss") & "','文字提醒;开周会',1,0,'无')")
+        Zhixing("insert into dingshi values('午休','b','定时（时间）','" & Format(t.AddHours(1), "HH:mm:ss") & "','文字提醒;休息',1,1,'无')")
+        frmmain = New main
+        frmmain.Show()
+        TixingTests.DaoShiChufa(t, "timertask_Tick")
+        TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+        Assert.Equal("开周会", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
+        Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='周会'"))
+        Assert.True(frmmain.timertask.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub 每日必做经右键菜单添加修改删除并保存()
+        XinKu()
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 2
+        Caidan(frmmain.listnodo, Nothing)
+        Using d As New Duihua("开会")
+            frmmain.cmdadd.PerformClick()
+        End Using
+        Baocun("备课", "批改作业", "开会")
+        Caidan(frmmain.listnodo, "开会")
+        Using d As New Duihua("开班会")
+            frmmain.cmdamend.PerformClick()
+        End Using
+        Baocun("备课", "批改作业", "开班会")
+        ' 双击标为完成，完成列表上的项也能修改、删除
+        frmmain.listnodo.ClearSelected()
+        frmmain.listnodo.SelectedIndex = frmmain.listnodo.Items.IndexOf("备课")
+        TixingTests.Diaoyong("listnodo_DoubleClick", Nothing, EventArgs.Empty)
+        Caidan(frmmain.listhavedone, "备课")
+        Using d As New Duihua("备好课")
+            frmmain.cmdamend.PerformClick()
+        End Using
+        Baocun("批改作业", "开班会", "备好课")
+        Caidan(frmmain.listhavedone, "备好课")
+        frmmain.cmddel.PerformClick()
+        Baocun("批改作业", "开班会")
+        ' 重新启动后都回到未完成列表
+        frmmain.Dispose()
+        frmmain = New main
+        frmmain.Show()
+        Assert.Equivalent({"批改作业", "开班会"}, frmmain.listnodo.Items.Cast(Of String).ToArray(), strict:=True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In TixingTests.Tixing()
+            f.Dispose()
+        Next
+        frmmain?.Dispose()
+        frmmain = Nothing
+    End Sub
+End Class
