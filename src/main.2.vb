@@ -309,6 +309,7 @@ Partial Public Class main
         UnRegisterHotKey(Me.Handle, 0)
         UnRegisterHotKey(Me.Handle, 1)
         UnRegisterHotKey(Me.Handle, 2)
+        UnRegisterHotKey(Me.Handle, 3)
         End
     End Sub
 
@@ -388,6 +389,7 @@ Partial Public Class main
         UnRegisterHotKey(Me.Handle, 0)
         UnRegisterHotKey(Me.Handle, 1)
         UnRegisterHotKey(Me.Handle, 2)
+        UnRegisterHotKey(Me.Handle, 3)
         End
     End Sub
 

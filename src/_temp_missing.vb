@@ -1,3 +1,0 @@
-Public Class frmtixing
-    Inherits Form
-End Class
