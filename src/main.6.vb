@@ -58,6 +58,7 @@ Partial Public Class main
                     lblyouke1.Visible = False
                     '刷新课表
                     kebiaofresh(0)
+                    index = 0 '新的一天从第一节查起
 
                     ' These lines count the seconds until the first period starts and split them
                     ' into hours, minutes and seconds with integer division. Example: 3725 seconds
