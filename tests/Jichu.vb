@@ -70,7 +70,7 @@ Public Class Duihua
                 End If
                 anniu.PerformClick()
             ElseIf f.GetType.Name = "DialogForm" Then
-                Dim box = f.Controls.OfType(Of ComboBox)().First()
+                Dim box = f.Controls.OfType(Of ComboBox)().First(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown)
                 box.Text = daan.Dequeue()
                 buttons.First(Function(x) x.Text = "Save" OrElse x.Text = "Open" OrElse x.Text = "OK").PerformClick()
             ElseIf f.GetType.FullName = "System.Windows.Forms.Form" AndAlso f.Controls.OfType(Of TextBox).Count = 1 Then

@@ -161,7 +161,7 @@ Public Class MainTests
         frmmain.chktixing.Checked = False
         frmmain.chktishi.Checked = False
         frmmain.chkshengyin.Checked = False
-        Using d As New Wenjiankuang(shengyin, tishi)
+        Using d As New Duihua(shengyin, tishi)
             frmmain.cmdshengyin.PerformClick()
             frmmain.cmdtishi.PerformClick()
         End Using
@@ -277,36 +277,5 @@ Public Class MainTests
         Assert.Equal("无,无" & wus(20), Cha("select 错误率 from 高一（1）班"))
         Assert.True(frmmain.平时问题记录ToolStripMenuItem.Enabled)
         frmmain.Dispose()
-    End Sub
-End Class
-
-''' <summary>
-''' 应答 Mono 的打开文件对话框：依次把路径填进"文件名"框（可输入的那个组合框）再点 Open。
-''' Duihua 填的是第一个组合框，在 Mono 的对话框里那是"文件类型"。
-''' </summary>
-Public Class Wenjiankuang
-    Implements IDisposable
-    Private ReadOnly daan As New Queue(Of String)
-    Private WithEvents t As New Timer With {.Interval = 50}
-
-    Public Sub New(ParamArray lujing() As String)
-        For Each a In lujing
-            daan.Enqueue(a)
-        Next
-        t.Start()
-    End Sub
-
-    Private Sub t_Tick(sender As Object, e As EventArgs) Handles t.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType.Name = "DialogForm" AndAlso daan.Count > 0 Then
-                f.Controls.OfType(Of ComboBox)().First(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown).Text = daan.Dequeue()
-                f.Controls.OfType(Of Button)().First(Function(x) x.Text = "Open").PerformClick()
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        t.Stop()
-        t.Dispose()
     End Sub
 End Class
