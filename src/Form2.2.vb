@@ -98,7 +98,7 @@ Partial Public Class Form2
 
         Dim pm As Integer
         cmd.CommandText = "select max(排序) from kaoshiname"
-        pm = cmd.ExecuteScalar + 1
+        If IsDBNull(cmd.ExecuteScalar) Then pm = 1 Else pm = cmd.ExecuteScalar + 1
         Dim wz As Byte
         For k As Integer = 1 To pm + 1
             cmd.CommandText = "select count(*) from kaoshiname where 位置=" & k
@@ -266,6 +266,7 @@ Partial Public Class Form2
             '删除原有表
             cmd.CommandText = "drop table " & listkaoshiname.Text
             cmd.ExecuteNonQuery()
+            ds.Tables(listkaoshiname.Text).TableName = rename
             ds.Tables("kaoshiname").Rows(listkaoshiname.SelectedIndex).Item(0) = rename
             listkaoshiname.Items(listkaoshiname.SelectedIndex) = rename
         End If
@@ -335,6 +336,7 @@ Partial Public Class Form2
         cmd.Parameters.AddWithValue("@name", listkaoshiname.Text)
         cmd.ExecuteNonQuery()
         cmd.Parameters.Clear()
+        ds.Tables("kaoshiname").Rows.RemoveAt(listkaoshiname.SelectedIndex)
         listkaoshiname.Items.RemoveAt(listkaoshiname.SelectedIndex)
         MsgBox("成功删除该考试成绩表！", MsgBoxStyle.Information, "提醒")
         If wz <= listkaoshiname.Items.Count - 1 Then

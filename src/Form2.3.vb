@@ -304,6 +304,7 @@ Partial Public Class Form2
             For Each i As Object In listkaoshiname.SelectedIndices
                 paiming(listkaoshiname.Items(i).ToString)
             Next
+            listxueshengfresh()
             If listkaoshiname.SelectedIndices.Count <> 0 Then
                 MsgBox("成功刷新排名！", MsgBoxStyle.Information, "成功")
             End If

@@ -4,6 +4,93 @@ Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
 
+#Region "进步或退步比较"
+    '所选两次考试中该班学生的班级排名比较，分进步、退步、保持、未查到；选多于两次则列出每人各次的排名
+    Private Sub cmd1bijiao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1bijiao.Click
+        If listkaoshiname.SelectedIndices.Count < 2 Then
+            MsgBox("请至少选择两次考试进行比较！", MsgBoxStyle.Information, "提醒")
+            Exit Sub
+        End If
+        Dim i, j As Integer
+        Dim myrs As OleDbDataReader
+        Dim kaoshi(listkaoshiname.SelectedItems.Count - 1) As String
+        For i = 0 To kaoshi.Length - 1
+            kaoshi(i) = listkaoshiname.SelectedItems(i)
+        Next
+        '比较项目为所选考试，最后一项为标题
+        bijiaobanji = Join(kaoshi, ",") & "," & com1banji.Text & "名次比较"
+        jinname = New String() {} : jinmingci = New String() {} : tuiname = New String() {} : tuimingci = New String() {}
+        baochiname = New String() {} : weichadaoname = New String() {} : zongname = New String() {}
+        If kaoshi.Length = 2 Then
+            zongfenflag = 1
+            '两次都有的学生按名次变化由小到大排列，显示时倒过来
+            cmd.CommandText = "select a.姓名,a.班级排名,b.班级排名 from " & kaoshi(0) & " a," & kaoshi(1) & " b where a.班级=? and b.班级=? and a.姓名=b.姓名 order by abs(a.班级排名-b.班级排名)"
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@banji", com1banji.Text)
+            cmd.Parameters.AddWithValue("@banji", com1banji.Text)
+            myrs = cmd.ExecuteReader
+            Do While myrs.Read
+                If myrs(1) > myrs(2) Then
+                    ReDim Preserve jinname(jinname.Length), jinmingci(jinmingci.Length)
+                    jinname(jinname.Length - 1) = myrs(0)
+                    jinmingci(jinmingci.Length - 1) = myrs(1) - myrs(2)
+                ElseIf myrs(1) < myrs(2) Then
+                    ReDim Preserve tuiname(tuiname.Length), tuimingci(tuimingci.Length)
+                    tuiname(tuiname.Length - 1) = myrs(0)
+                    tuimingci(tuimingci.Length - 1) = myrs(2) - myrs(1)
+                Else
+                    ReDim Preserve baochiname(baochiname.Length)
+                    baochiname(baochiname.Length - 1) = myrs(0)
+                End If
+            Loop
+            myrs.Close()
+            '只在其中一次考试中有的学生
+            cmd.CommandText = "select 姓名 from " & kaoshi(0) & " where 班级=? and 姓名 not in(select 姓名 from " & kaoshi(1) & " where 班级=?) union select 姓名 from " & kaoshi(1) & " where 班级=? and 姓名 not in(select 姓名 from " & kaoshi(0) & " where 班级=?)"
+            cmd.Parameters.AddWithValue("@banji", com1banji.Text)
+            cmd.Parameters.AddWithValue("@banji", com1banji.Text)
+            myrs = cmd.ExecuteReader
+            Do While myrs.Read
+                ReDim Preserve weichadaoname(weichadaoname.Length)
+                weichadaoname(weichadaoname.Length - 1) = myrs(0)
+            Loop
+            myrs.Close()
+            cmd.Parameters.Clear()
+        Else
+            zongfenflag = 2
+            '总名单：每人一行，姓名后依次是各次考试的班级排名，没有的为"无"；按最后一次的排名排列
+            Dim xingming As New List(Of String)
+            Dim mingci As New Dictionary(Of String, String())
+            For i = kaoshi.Length - 1 To 0 Step -1
+                cmd.CommandText = "select 姓名,班级排名 from " & kaoshi(i) & " where 班级=? order by 班级排名"
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@banji", com1banji.Text)
+                myrs = cmd.ExecuteReader
+                Do While myrs.Read
+                    If Not mingci.ContainsKey(myrs(0)) Then
+                        xingming.Add(myrs(0))
+                        mingci.Add(myrs(0), Split(Mid(wus(kaoshi.Length), 2), ","))
+                    End If
+                    mingci(myrs(0))(i) = myrs(1).ToString
+                Loop
+                myrs.Close()
+            Next
+            cmd.Parameters.Clear()
+            ReDim zongname(xingming.Count - 1)
+            For i = 0 To xingming.Count - 1
+                Dim blen As Integer = 0
+                For j = 1 To Len(xingming(i))
+                    If Asc(Mid(xingming(i), j, 1)) >= 0 And Asc(Mid(xingming(i), j, 1)) <= 255 Then blen = blen + 1 Else blen = blen + 2
+                Next
+                zongname(i) = xingming(i) & Space(16 - blen)
+                For j = 0 To kaoshi.Length - 1
+                    zongname(i) = zongname(i) & mingci(xingming(i))(j) & Space(8 - Len(mingci(xingming(i))(j)))
+                Next
+            Next
+        End If
+        Dim frmbijiao As New frmduli
+        frmbijiao.Show()
+    End Sub
+#End Region
 #Region "导出名单及"
     Private Sub cmd1daochu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1daochu.Click
         ' k starts at 0 and counts rows under the rising list, then is reset for the falling list.

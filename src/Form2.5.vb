@@ -122,6 +122,11 @@ Partial Public Class Form2
     Private Sub paiming(ByVal kaoshiname As String)
         Dim i As Integer, j As Integer
         Dim lastpaiming As Integer = 1
+        '按本考试的成绩和班级排名
+        dv.Table = ds.Tables(kaoshiname)
+        ds.Tables("shejibanji").Clear()
+        cmd.CommandText = "select distinct 班级 as 表名 from " & kaoshiname
+        da.Fill(ds, "shejibanji")
         For i = 0 To ds.Tables("shejibanji").Rows.Count - 1
             dv.RowFilter = "班级='" & ds.Tables("shejibanji").Rows(i).Item(0) & "'"
             dv.Sort = "分数 desc"
@@ -182,8 +187,8 @@ Partial Public Class Form2
 
     Private Sub daochu(ByVal tbl As DataTable, ByVal savename As String)
         Dim i As Integer, j As Integer
-        ' This removes column 3 from the passed table itself. A second export of the same table
-        ' drops another column.
+        ' Column 3 (大写) is removed from a copy, so the table shown in the grid keeps it.
+        tbl = tbl.Copy()
         tbl.Columns.RemoveAt(3)
         Dim excelapp As New Excel.Application()
         excelapp.Visible = False
