@@ -391,6 +391,7 @@ Public Class frmmingdan
             cmddel.Text = "入校"
 
         End If
+        ds.Tables(list1banji.Text).Rows(listxuesheng.SelectedIndex).Item(12) = str
         txtshou.Text = ""
         txtshou.Focus()
 
