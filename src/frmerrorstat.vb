@@ -74,6 +74,7 @@ Public Class frmerrorstat
         txtfenshu.Text = ""
         txtexamone.Text = ""
         txtexambackup.Text = ds.Tables("kaoshiname").Rows(listexam.SelectedIndex)(5)
+        TreeView2.SelectedNode = Nothing
         TreeView1.Nodes.Clear()
         TreeView2.Nodes.Clear()
         TreeView3.Nodes.Clear()
@@ -134,6 +135,9 @@ Public Class frmerrorstat
             da.Fill(ds, "listexam")
         Next
 
+        ' Column 4 is the exam's 1-based position in each student's comma-separated 错误率 list; k is
+        ' that position counted from 0.
+        k = ds.Tables("kaoshiname").Rows(listexam.SelectedIndex)(4) - 1
         dv.Table = ds.Tables("listexam")
         listxuesheng.Items.Clear()
         If listbanji.SelectedIndex <> -1 Then
@@ -166,9 +170,6 @@ Public Class frmerrorstat
 
         End If
 
-        ' Column 4 is the exam's 1-based position in each student's comma-separated 错误率 list; k is
-        ' that position counted from 0.
-        k = ds.Tables("kaoshiname").Rows(listexam.SelectedIndex)(4) - 1
         listbanji2_SelectedIndexChanged(sender, e)
     End Sub
 
@@ -366,12 +367,12 @@ Public Class frmerrorstat
             ' the format cannot hold. Both go, and the big question keeps the first sub-question's
             ' points and note as its own.
             If i15 = 1 Then
-                TreeView1.Nodes.Remove(TreeView1.Nodes(i14).Nodes(i15))
-                TreeView1.Nodes.Remove(TreeView1.Nodes(i14).Nodes(i15 - 1))
-                TreeView2.Nodes.Remove(TreeView2.Nodes(i14).Nodes(i15))
-                TreeView2.Nodes.Remove(TreeView2.Nodes(i14).Nodes(i15 - 1))
-                TreeView3.Nodes.Remove(TreeView3.Nodes(i14).Nodes(i15))
-                TreeView3.Nodes.Remove(TreeView3.Nodes(i14).Nodes(i15 - 1))
+                TreeView1.Nodes(i14).Nodes.Remove(TreeView1.Nodes(i14).Nodes(i15))
+                TreeView1.Nodes(i14).Nodes.Remove(TreeView1.Nodes(i14).Nodes(i15 - 1))
+                TreeView2.Nodes(i14).Nodes.Remove(TreeView2.Nodes(i14).Nodes(i15))
+                TreeView2.Nodes(i14).Nodes.Remove(TreeView2.Nodes(i14).Nodes(i15 - 1))
+                TreeView3.Nodes(i14).Nodes.Remove(TreeView3.Nodes(i14).Nodes(i15))
+                TreeView3.Nodes(i14).Nodes.Remove(TreeView3.Nodes(i14).Nodes(i15 - 1))
 
                 point(i14) = Microsoft.VisualBasic.Left(point(i14), InStr(point(i14), ";") - 1)
 
@@ -382,9 +383,9 @@ Public Class frmerrorstat
             Else
                 ' Otherwise the last sub-question is removed, whichever one is selected, and the
                 ' total is recomputed.
-                TreeView1.Nodes.Remove(TreeView1.Nodes(i14).Nodes(i15))
-                TreeView2.Nodes.Remove(TreeView2.Nodes(i14).Nodes(i15))
-                TreeView3.Nodes.Remove(TreeView3.Nodes(i14).Nodes(i15))
+                TreeView1.Nodes(i14).Nodes.Remove(TreeView1.Nodes(i14).Nodes(i15))
+                TreeView2.Nodes(i14).Nodes.Remove(TreeView2.Nodes(i14).Nodes(i15))
+                TreeView3.Nodes(i14).Nodes.Remove(TreeView3.Nodes(i14).Nodes(i15))
                 point(i14) = Microsoft.VisualBasic.Left(point(i14), InStrRev(point(i14), ";") - 1)
                 examback(i14) = Microsoft.VisualBasic.Left(examback(i14), InStrRev(examback(i14), ";") - 1)
                 Dim arr() As String
@@ -700,6 +701,7 @@ Public Class frmerrorstat
                         For i4 = 0 To arr2.Length - 1
                             TreeView2.Nodes(i8).Nodes(i4).Text = i4 + 1 & Space(10 - Len(i4 + 1)) & "0"
                         Next i4
+                        TreeView2.Nodes(i8).Text = i8 + 1 & Space(10 - Len(i8 + 1)) & "0"
                     End If
                 End If
             Next
@@ -1146,7 +1148,7 @@ Public Class frmerrorstat
 
                         Next i7
 
-                        st1 = st1 & Format(i6 / Val(Mid(TreeView1.Nodes(i3).Text, InStrRev(TreeView1.Nodes(i3).Text, " ") + 1)) / dv.Count, "0.00") & ":"
+                        st1 = st1 & Format(i6 / Val(Mid(TreeView1.Nodes(i3).Nodes(i5).Text, InStrRev(TreeView1.Nodes(i3).Nodes(i5).Text, " ") + 1)) / dv.Count, "0.00") & ":"
                     Next i5
                     st1 = Microsoft.VisualBasic.Left(st1, Len(st1) - 1)
                     st1 = st1 & ";"

@@ -192,6 +192,7 @@ CREATE TABLE junfen (
 
 -- ============================== 初始数据 ==============================
 
+INSERT INTO fenke VALUES ('未分科', 0);            -- 删除分科时其班级归到这里（fenke.vb:56、63、94）
 INSERT INTO fenke VALUES ('语文', 1);
 
 INSERT INTO shezhi VALUES ('分科记忆', '语文');       -- 启动时选中的分科
