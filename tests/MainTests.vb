@@ -206,7 +206,7 @@ Public Class MainTests
         XinKu()
         Zhixing("insert into fenke values('数学',2)")
         Xinchuangkou()
-        frmmain.listfenke.SelectedIndex = 1
+        frmmain.listfenke.SelectedIndex = frmmain.listfenke.Items.IndexOf("数学")
         Assert.Equal("教师小助手——（数学）", frmmain.Text)
         Assert.Equal(2, CInt(bytefenke))
         Assert.Equal("数学", strfenke)
