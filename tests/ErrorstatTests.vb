@@ -40,7 +40,7 @@ Public Class ErrorstatTests
         f.TabControl1.SelectedIndex = 1
         f.TreeView2.SelectedNode = node
         f.txt2fenshu.Text = fen
-        Using d As New Yingda()
+        Using d As New Duihua()
             Jian(f, "txt2fenshu_KeyUp", f.txt2fenshu, Keys.Space)
             Return d.Xiaoxi
         End Using
@@ -59,12 +59,12 @@ Public Class ErrorstatTests
     Public Sub 题量设置_加大题小题删小题后保存分值()
         Dim f = Kai("无", "无")
         f.cmd1save1.PerformClick()
-        Using d As New Yingda("abc", "2")
+        Using d As New Duihua("abc", "2")
             f.cmdaddbig.PerformClick()
             Assert.Equal({"请输入数学！"}, d.Xiaoxi)
             f.cmdaddbig.PerformClick()
         End Using
-        Using d As New Yingda("1", "3")
+        Using d As New Duihua("1", "3")
             f.TreeView1.SelectedNode = f.TreeView1.Nodes(1)
             f.cmdaddsmall.PerformClick()
             Assert.Equal({"输入必须大于2！"}, d.Xiaoxi)
@@ -92,7 +92,7 @@ Public Class ErrorstatTests
     Public Sub 各题分值和备注_存库_不是数或为负时提示()
         Dim f = Kai("0,0;0", ",;")
         f.TreeView1.SelectedNode = f.TreeView1.Nodes(0)
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.txtfenshu.Text = "abc" : f.cmd1save2.PerformClick()
             f.txtfenshu.Text = "-1" : f.cmd1save2.PerformClick()
             Assert.Equal({"分数必须是数字！", "分数不能为负！"}, d.Xiaoxi)

@@ -31,7 +31,7 @@ Public Class FenkeTests
         Assert.Equal(2L, Cha("select 标志 from fenke where 分科='数学'"))
         Assert.Equal({"未分科", "语文", "数学"}, Liebiao(f.listfenke))
         Assert.Equal(Liebiao(f.listfenke), Liebiao(frmmain.listfenke))
-        Using d As New Yingda("语文")
+        Using d As New Duihua("语文")
             f.新增分科ToolStripMenuItem.PerformClick()
             Assert.Equal({"已存在该分科！"}, d.Xiaoxi)
         End Using
@@ -50,7 +50,7 @@ Public Class FenkeTests
         End Using
         Assert.Equal(2L, Cha("select 标志 from fenke where 分科='英语'"))
         Assert.Equal({"未分科", "语文", "英语"}, Liebiao(frmmain.listfenke))
-        Using d As New Yingda("语文")
+        Using d As New Duihua("语文")
             f.重命名ToolStripMenuItem.PerformClick()
             Assert.Equal({"已存在该分科！"}, d.Xiaoxi)
         End Using
@@ -105,7 +105,7 @@ Public Class FenkeTests
     <Fact>
     Public Sub 修改登录_旧的对了才改_新的能登录()
         Dim f = Kai(Of frmhelp)()
-        Using d As New Yingda("admin", "000000")
+        Using d As New Duihua("admin", "000000")
             f.Button1.PerformClick()
             Assert.Equal({"输入错误，请确认！"}, d.Xiaoxi)
         End Using

@@ -65,7 +65,7 @@ Public Class Form2Tests
         XinKuBanJi()
         Dakai()
         f.txt1xinjian.Text = "期中"
-        Using d As New Yingda()
+        Using d As New Duihua()
             Dian("cmd1xinjian_Click")
             Assert.Contains("成功新建考试名称", d.Xiaoxi.Single)
         End Using
@@ -74,12 +74,12 @@ Public Class Form2Tests
         Assert.Equal("期中", f.listkaoshiname.Text)
         Assert.Equal(2, f.list1banji.Items.Count)
         f.txt1xinjian.Text = " "
-        Using d As New Yingda()
+        Using d As New Duihua()
             Dian("cmd1xinjian_Click")
             Assert.Contains("考试名称不能为空", d.Xiaoxi.Single)
         End Using
         f.txt1xinjian.Text = "期中"
-        Using d As New Yingda()
+        Using d As New Duihua()
             Dian("cmd1xinjian_Click")
             Assert.Contains("该考试名称已经存在！存在于分科：语文", d.Xiaoxi.Single)
         End Using
@@ -95,7 +95,7 @@ Public Class Form2Tests
         Dim wenjian = Path.Combine(Path.GetTempPath, "期中成绩.xls")
         File.WriteAllText(wenjian, "高一（1）班" & vbTab & "张三" & vbTab & "80" & vbLf & "高一（1）班" & vbTab & "李四" & vbTab & "95" & vbLf & "高一（1）班" & vbTab & "王五" & vbTab & "80" & vbLf)
         f.txt1daoru.Text = "期中"
-        Using d As New Yingda(wenjian)
+        Using d As New Duihua(wenjian)
             Dian("cmd1daoru_Click")
             Assert.Equal("考试成绩成功导入！", d.Xiaoxi.Last)
         End Using
@@ -117,7 +117,7 @@ Public Class Form2Tests
         f.txtbeizhu.Text = "第一次月考"
         Dian("cmdzuoyebeizhusave_Click")
         Assert.Equal("第一次月考", Cha("select 备注 from kaoshiname where 考试名称='月考'"))
-        Using d As New Yingda("十月月考")
+        Using d As New Duihua("十月月考")
             Dian("cmdrename_Click")
         End Using
         Assert.Equal("十月月考", Cha("select 考试名称 from kaoshiname where 排序=1"))
@@ -127,7 +127,7 @@ Public Class Form2Tests
         Xuan(0)
         f.list1banji.SelectedIndex = 0
         Assert.Equal("共1人", f.Label5.Text)
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             Dian("cmd1del_Click")
             Assert.Equal("成功删除该考试成绩表！", d.Xiaoxi.Last)
         End Using
@@ -162,18 +162,18 @@ Public Class Form2Tests
         Assert.Equal(92.0, Cha("select 分数 from 期中 where 姓名='张三'"))
         Assert.Matches("^张三 +92$", f.list1xuesheng.Text)
         Assert.Equal(30.67, CType(f.datagridjunfen.DataSource, DataTable).Rows(0)(1))
-        Using d As New Yingda("张小三")
+        Using d As New Duihua("张小三")
             Dian("cmd1rename_Click")
         End Using
         Assert.Equal("ZXS", Cha("select 大写 from 期中 where 姓名='张小三'"))
         Assert.Matches("^张小三 +92$", f.list1xuesheng.Text)
         f.list1xuesheng.SelectedIndex = 0
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             Dian("cmd1delxuesheng_Click")
         End Using
         Assert.Equal(0L, Cha("select count(*) from 期中 where 姓名='李四'"))
         Assert.Equal(2, f.list1xuesheng.Items.Count)
-        Using d As New Yingda()
+        Using d As New Duihua()
             Dian("cmd1freshpaiming_Click")
             Assert.Equal("成功刷新排名！", d.Xiaoxi.Single)
         End Using
@@ -206,7 +206,7 @@ Public Class Form2Tests
         Assert.Equal({"张三:1", "李四:2"}, gaixie.Rows.Cast(Of DataRow).Select(Function(r) r("姓名") & ":" & r("查询排名")))
         Dim wenjian = Path.Combine(Path.GetTempPath, "查询结果.xls")
         File.Delete(wenjian)
-        Using d As New Yingda(wenjian)
+        Using d As New Duihua(wenjian)
             Dian("cmd2daochu_Click")
             Assert.Equal("成功导出！", d.Xiaoxi.Single)
         End Using
@@ -225,7 +225,7 @@ Public Class Form2Tests
         Dakai()
         Assert.Equal("高一（1）班", f.com1banji.Text)
         Xuan(1)
-        Using d As New Yingda()
+        Using d As New Duihua()
             Dian("cmd1bijiao_Click")
             Assert.Equal("请至少选择两次考试进行比较！", d.Xiaoxi.Single)
         End Using
@@ -248,48 +248,4 @@ Public Class Form2Tests
         Assert.Equal(2, zongfenflag)
         Assert.Equal({"周八 5 2 1", "李四 2 1 2", "王五 3 3 3", "张三 1 4 无", "孙七 4 无 无"}, hang(jieguo.list1zongbiao))
     End Sub
-
-    ''' <summary>
-    ''' 同 Jichu 的 Duihua，只是 Xiaoxi 记消息框的正文（Mono 的消息框自己画正文，不在控件里），
-    ''' 文件对话框的路径填进"文件名"框（Mono 文件对话框的第一个 ComboBox 是"文件类型"）。
-    ''' </summary>
-    Private Class Yingda
-        Implements IDisposable
-        Public ReadOnly Xiaoxi As New List(Of String)
-        Private ReadOnly daan As New Queue(Of String)
-        Private WithEvents t As New Timer With {.Interval = 50}
-
-        Public Sub New(ByVal ParamArray answers() As String)
-            For Each a In answers
-                daan.Enqueue(a)
-            Next
-            t.Start()
-        End Sub
-
-        Private Sub t_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles t.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                Dim buttons = f.Controls.OfType(Of Button)().ToList()
-                If f.GetType.Name = "MessageBoxForm" Then
-                    Xiaoxi.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                    Dim anniu As Button = buttons.First()
-                    If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
-                        Dim name = daan.Dequeue.Substring(1)
-                        anniu = buttons.First(Function(x) x.Text = name)
-                    End If
-                    anniu.PerformClick()
-                ElseIf f.GetType.Name = "DialogForm" Then
-                    f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = daan.Dequeue()
-                    buttons.First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick()
-                ElseIf f.GetType.FullName = "System.Windows.Forms.Form" AndAlso f.Controls.OfType(Of TextBox).Count = 1 Then
-                    f.Controls.OfType(Of TextBox).First.Text = daan.Dequeue()
-                    buttons.First(Function(x) x.Text = "OK").PerformClick()
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            t.Stop()
-            t.Dispose()
-        End Sub
-    End Class
 End Class

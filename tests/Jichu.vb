@@ -42,7 +42,7 @@ End Module
 
 ''' <summary>
 ''' 应答对话框：消息框点默认按钮（队首是 "!按钮名" 时点那个按钮），输入框和文件对话框依次取队中的文字。
-''' 所有消息框的文字记在 Xiaoxi 里。
+''' 所有消息框的正文记在 Xiaoxi 里。
 ''' </summary>
 Public Class Duihua
     Implements IDisposable
@@ -61,8 +61,7 @@ Public Class Duihua
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             Dim buttons = f.Controls.OfType(Of Button)().ToList()
             If f.GetType.Name = "MessageBoxForm" Then
-                Dim wenzi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-                Xiaoxi.Add(wenzi & " " & String.Join(" ", buttons.Select(Function(x) x.Text)))
+                Xiaoxi.Add(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                 Dim anniu As Button = buttons.First()
                 If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
                     Dim name = daan.Dequeue.Substring(1)

@@ -31,7 +31,7 @@ Public Class MingdanTests
     Private Sub Daoru(ByVal f As frmmingdan, ByVal ban As String, ByVal ParamArray names() As String)
         f.combnianji.SelectedIndex = 4
         f.txtbanji.Text = ban
-        Using d As New Yingda(Mingdan(names))
+        Using d As New Duihua(Mingdan(names))
             f.cmddaoru.PerformClick()
             Assert.Contains(d.Xiaoxi, Function(x) x.Contains("成功导入"))
         End Using
@@ -59,7 +59,7 @@ Public Class MingdanTests
         Daoru(f, "2", "张三")
         f.combnianji.SelectedIndex = 4
         f.txtbanji.Text = "2"
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmddaoru.PerformClick()
             Assert.Equal({"该班级已经存在！存在于分科：语文"}, d.Xiaoxi)
         End Using
@@ -71,12 +71,12 @@ Public Class MingdanTests
     <Fact>
     Public Sub 删除班级_删表和清单行_未选班级时提示()
         Dim f = Kai()
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.delbanji.PerformClick()
             Assert.Equal({"请选择要删除的班级！"}, d.Xiaoxi)
         End Using
         Daoru(f, "2", "张三")
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.delbanji.PerformClick()
         End Using
         Assert.Equal(0L, Cha("select count(*) from list"))
@@ -90,14 +90,14 @@ Public Class MingdanTests
         Dim f = Kai()
         Daoru(f, "2", "张三", "李四")
         f.txtshou.Text = "赵六"
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmdadd.PerformClick()
         End Using
         Assert.Equal("ZL", Cha("select 大写 from [初三（2）班] where 姓名='赵六'"))
         Assert.EndsWith("入校。", CStr(Cha("select 备注 from [初三（2）班] where 姓名='赵六'")))
         Assert.Equal("共3人", f.Label2.Text)
         f.txtshou.Text = "张三"
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmdadd.PerformClick()
             Assert.Equal("已存在同名学生，为了防止出错，请改名！", d.Xiaoxi.Last)
         End Using
@@ -153,7 +153,7 @@ Public Class MingdanTests
         Daoru(f, "2", "张三")
         Zhixing("insert into kaoshilist values('测一',0,'无',1,'');insert into kaoshilist values('测二',0,'无',2,'')")
         Zhixing("insert into zuoyelist values('作一',0,'',1);update [初三（2）班] set 作业历史未完成='否是',作业历史未完成次数=3,备注='迟到'")
-        Using d As New Yingda("!Yes", "!No")
+        Using d As New Duihua("!Yes", "!No")
             f.cmd1qingkong.PerformClick()
             Assert.Equal("操作成功！", d.Xiaoxi.Last)
         End Using
@@ -162,7 +162,7 @@ Public Class MingdanTests
         Assert.Equal(shis(50), Cha("select 作业历史未完成 from [初三（2）班]"))
         Assert.Equal(0L, Cha("select 作业历史未完成次数 from [初三（2）班]"))
         Assert.Equal("迟到", Cha("select 备注 from [初三（2）班]"))
-        Using d As New Yingda("!Yes", "!Yes")
+        Using d As New Duihua("!Yes", "!Yes")
             f.cmd1qingkong.PerformClick()
         End Using
         Assert.Equal("", Cha("select 备注 from [初三（2）班]"))
@@ -174,7 +174,7 @@ Public Class MingdanTests
         Dim f = Kai()
         Daoru(f, "2", "张三")
         Dim p = Path.Combine(Path.GetTempPath, "beifen_" & Guid.NewGuid.ToString("N") & ".mdb")
-        Using d As New Yingda(p)
+        Using d As New Duihua(p)
             f.cmd4beifen.PerformClick()
             Assert.Equal("备份成功！", d.Xiaoxi.Last)
         End Using
@@ -188,14 +188,14 @@ Public Class MingdanTests
         Dim f = Kai()
         Assert.False(f.cmd4yasuo.Enabled)
         Daoru(f, "2", "张三")
-        Using d As New Yingda()
+        Using d As New Duihua()
             Dian(f, "cmd4yasuo_Click")
             Assert.Equal({"数据库压缩成功，数据库体积已经优化！"}, d.Xiaoxi)
         End Using
         Assert.False(File.Exists(Path.Combine(Application.StartupPath, "ss.mdb")))
         Assert.Equal("张三", Cha("select 姓名 from [初三（2）班]"))
         f.txtshou.Text = "李四"
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmdadd.PerformClick()
         End Using
         Assert.Equal(2L, Cha("select count(*) from [初三（2）班]"))
@@ -212,63 +212,18 @@ Public Class MingdanTests
         banjidaochu = f.list1banji.Text
         Dim p = Path.Combine(Path.GetTempPath, "daochu_" & Guid.NewGuid.ToString("N") & ".xls")
         Dim o As New frmdaochuoption : o.Show()
-        Using d As New Yingda(p)
+        Using d As New Duihua(p)
             o.cmddaochu.PerformClick()
             Assert.Equal({"成功导出！"}, d.Xiaoxi)
         End Using
         Assert.True(o.IsDisposed)
         f.combnianji.SelectedIndex = 4
         f.txtbanji.Text = "3"
-        Using d As New Yingda(p)
+        Using d As New Duihua(p)
             f.cmddaoru.PerformClick()
         End Using
         ' 导出的第一行是列名，导入从第一行读起，所以列名也成了一个"学生"。
         Assert.Equal({"王五", "姓名", "张三"}, Banji(f))
         Guan(f)
-    End Sub
-End Class
-
-''' <summary>
-''' 同 Jichu 的 Duihua（消息框点第一个或 "!按钮名" 的按钮，输入框取下一个答案），只是 Xiaoxi 记的是消息
-''' 框的正文，文件对话框的路径填进"文件名"框：Mono 的文件对话框里第一个 ComboBox 是"文件类型"，
-''' Duihua 填在那里，对话框不会关。
-''' </summary>
-Friend Class Yingda
-    Implements IDisposable
-    Public ReadOnly Xiaoxi As New List(Of String)
-    Private ReadOnly daan As New Queue(Of String)
-    Private WithEvents t As New Timer With {.Interval = 50}
-
-    Public Sub New(ByVal ParamArray answers() As String)
-        For Each a In answers
-            daan.Enqueue(a)
-        Next
-        t.Start()
-    End Sub
-
-    Private Sub t_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles t.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            Dim buttons = f.Controls.OfType(Of Button)().ToList()
-            If f.GetType.Name = "MessageBoxForm" Then
-                Xiaoxi.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                Dim anniu As Button = buttons.First()
-                If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
-                    Dim name = daan.Dequeue.Substring(1)
-                    anniu = buttons.First(Function(x) x.Text = name)
-                End If
-                anniu.PerformClick()
-            ElseIf f.GetType.Name = "DialogForm" Then
-                f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = daan.Dequeue()
-                buttons.First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick()
-            ElseIf f.GetType.FullName = "System.Windows.Forms.Form" AndAlso f.Controls.OfType(Of TextBox).Count = 1 Then
-                f.Controls.OfType(Of TextBox).First.Text = daan.Dequeue()
-                buttons.First(Function(x) x.Text = "OK").PerformClick()
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        t.Stop()
-        t.Dispose()
     End Sub
 End Class
