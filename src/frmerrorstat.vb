@@ -21,6 +21,24 @@ Public Class frmerrorstat
         Me.Close()
     End Sub
 
+    '保存本成绩表的备注
+    Private Sub cmdzuoyebeizhusave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdzuoyebeizhusave.Click
+        If listexam.SelectedIndex = -1 Then
+            Exit Sub
+        End If
+        ds.Tables("kaoshiname").Rows(listexam.SelectedIndex)(5) = txtexambackup.Text
+        cmd.CommandText = "update kaoshiname set 得分备注=? where 考试名称=?"
+        cmd.Parameters.AddWithValue("?", txtexambackup.Text)
+        cmd.Parameters.AddWithValue("?", listexam.Text)
+        cmd.ExecuteNonQuery()
+        cmd.Parameters.Clear()
+    End Sub
+
+    Private Sub cmd1clear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1clear.Click
+        txtexambackup.Text = ""
+        txtexambackup.Focus()
+    End Sub
+
     Private Sub frmerrorstat_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         frmmain.错误率统计ToolStripMenuItem.Enabled = True
     End Sub

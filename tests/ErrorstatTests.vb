@@ -154,4 +154,19 @@ Public Class ErrorstatTests
         Assert.Equal("75.00%", Fen(f.TreeView3.Nodes(0)))
         Guan(f)
     End Sub
+    <Fact>
+    Public Sub 成绩表备注_保存后换考试再回来仍在_清空()
+        Dim f = Kai("无", "无")
+        f.listexam.SelectedIndex = 1
+        f.txtexambackup.Text = "期末统考"
+        f.cmdzuoyebeizhusave.PerformClick()
+        Assert.Equal("期末统考", Cha("select 得分备注 from kaoshiname where 考试名称='期末'"))
+        f.listexam.SelectedIndex = 0
+        Assert.Equal("", f.txtexambackup.Text)
+        f.listexam.SelectedIndex = 1
+        Assert.Equal("期末统考", f.txtexambackup.Text)
+        f.cmd1clear.PerformClick()
+        Assert.Equal("", f.txtexambackup.Text)
+        Guan(f)
+    End Sub
 End Class
