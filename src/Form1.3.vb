@@ -135,6 +135,9 @@ Partial Public Class Form1
     End Sub
     '添加
     Private Sub cmd1add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1add.Click
+        ' Line breaks are removed first so the stored name stays on one line and the checks below
+        ' see that name. Enter in the box adds one: vbCrLf on Windows, vbLf under Mono.
+        txt1list.Text = Replace(Replace(txt1list.Text, vbCrLf, ""), vbLf, "")
         If txt1list.Text <> "" Then
             For i = 0 To list1list.Items.Count - 1
                 ' Names are compared after trimming. A match rejects the input and clears the box.
@@ -145,8 +148,6 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             Next
-            ' Line breaks are removed so the stored name stays on one line.
-            txt1list.Text = Replace(txt1list.Text, vbCrLf, "")
             Select Case com1addlist.SelectedIndex
                 Case 0 '作业列表
                     ' The new 排序 is the item count before the list grows. For example, with 3
@@ -222,6 +223,7 @@ Partial Public Class Form1
 
     '修改
     Private Sub cmd1alter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1alter.Click
+        txt1list.Text = Replace(Replace(txt1list.Text, vbCrLf, ""), vbLf, "")
         If list1list.SelectedIndex <> -1 And txt1list.Text <> "" Then
             For i = 0 To list1list.Items.Count - 1
                 If Trim(txt1list.Text) = list1list.Items(i) Then
@@ -231,7 +233,6 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             Next
-            txt1list.Text = Replace(txt1list.Text, vbCrLf, "")
             Select Case com1addlist.SelectedIndex
                 Case 0 '作业列表
                     oldzuoyeindex = list1list.SelectedIndex

@@ -1,0 +1,342 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' 日常问题（Form1）：名称列表、测试的知识点入档、学生的谈话/作业/试卷记录、查找、报表。
+''' 每个测试在新库上导入初一（1）班（张三、李四、王五；按大写排序后为 李四、王五、张三），再像菜单那样打开 Form1。
+''' </summary>
+Public Class Form1Tests
+    ''' <summary>
+    ''' 应答对话框。和 Duihua 一样点消息框（"!按钮名" 点指定按钮），但在 Mono 下：消息框的文字是画出来的，
+    ''' 要从 msgbox_text 读；文件对话框的文件名要填进可编辑的组合框（第一个组合框是“文件类型”下拉框）。
+    ''' </summary>
+    Private Class Yingda
+        Implements IDisposable
+        Public ReadOnly Xiaoxi As New List(Of String)
+        Private ReadOnly daan As New Queue(Of String)
+        Private WithEvents t As New Timer With {.Interval = 50}
+
+        Public Sub New(ParamArray answers() As String)
+            For Each a In answers
+                daan.Enqueue(a)
+            Next
+            t.Start()
+        End Sub
+
+        Private Sub t_Tick(sender As Object, e As EventArgs) Handles t.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                Dim anniu = f.Controls.OfType(Of Button)()
+                If f.GetType.Name = "MessageBoxForm" Then
+                    Xiaoxi.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                    If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
+                        Dim ming = daan.Dequeue.Substring(1)
+                        anniu.First(Function(x) x.Text = ming).PerformClick()
+                    Else
+                        anniu.First.PerformClick()
+                    End If
+                ElseIf f.GetType.Name = "DialogForm" Then
+                    f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = daan.Dequeue()
+                    anniu.First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            t.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>用“数据管理”窗体导入一个班：名单是 Excel 代替品读的文本文件，每行一个姓名。</summary>
+    Private Sub Daoru(ByVal banhao As String, ParamArray xingming() As String)
+        Dim wenjian = Path.Combine(Path.GetTempPath, "mingdan" & banhao & ".xls")
+        File.WriteAllLines(wenjian, xingming)
+        Dim f As New frmmingdan
+        f.Show()
+        f.combnianji.SelectedIndex = 2
+        f.txtbanji.Text = banhao
+        Using d As New Yingda(wenjian)
+            f.cmddaoru.PerformClick()
+        End Using
+        f.Close()
+    End Sub
+
+    ''' <summary>新库、主窗口（main_Load 运行 jianyansub），导入初一（1）班，打开 Form1。</summary>
+    Private Function Dakai(Optional ByVal erban As Boolean = False) As Form1
+        XinKu()
+        frmmain = New main
+        frmmain.Show()
+        Daoru("1", "张三", "李四", "王五")
+        If erban Then Daoru("2", "赵一", "钱二", "孙三", "周四")
+        Dim f As New Form1
+        f.Show()
+        Return f
+    End Function
+
+    Private Sub Guan(ByVal f As Form1)
+        f.Close()
+        frmmain.Dispose()
+    End Sub
+
+    ''' <summary>在“准备工作”页的某个列表里逐个添加名称（0 作业，1 测试，2 知识点）。</summary>
+    Private Sub Tianjia(ByVal f As Form1, ByVal liebiao As Integer, ParamArray mingcheng() As String)
+        f.TabControl1.SelectedIndex = 0
+        f.com1addlist.SelectedIndex = liebiao
+        For Each m In mingcheng
+            f.txt1list.Text = m
+            f.cmd1add.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>像用户单击那样只选中 list1list 的一项（它可多选，设 SelectedIndex 会保留原来的选中项）。</summary>
+    Private Sub Xuan(ByVal f As Form1, ByVal k As Integer)
+        f.list1list.ClearSelected()
+        f.list1list.SelectedIndex = k
+    End Sub
+
+    ''' <summary>知识点 修辞(0)、标点(1)，测试 测试一、测试二 都关联这两个知识点。</summary>
+    Private Sub Ceshi(ByVal f As Form1)
+        Tianjia(f, 2, "修辞", "标点")
+        Tianjia(f, 1, "测试一", "测试二")
+        For k = 0 To 1
+            Xuan(f, k)
+            f.opt1yes.Checked = True
+            f.chk1zhishilist.SetItemChecked(0, True)
+            f.chk1zhishilist.SetItemChecked(1, True)
+            Using d As New Yingda()
+                f.cmd1rudang.PerformClick()
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>试卷错误方式下给一个学生记某次测试的问题，并勾上错的知识点（按 chk2listdangqian 的序号）。</summary>
+    Private Sub Jicuo(ByVal f As Form1, ByVal ceshi As Integer, ByVal banji As Integer, ByVal xuesheng As Integer, ParamArray dian() As Integer)
+        f.TabControl1.SelectedIndex = 1
+        f.comgongneng.SelectedIndex = 2
+        f.listbanji.SelectedIndex = banji
+        Xuan(f, ceshi)
+        f.listxuesheng.SelectedIndex = xuesheng
+        f.cmdjia.PerformClick()
+        For Each k In dian
+            f.chk2listdangqian.SelectedIndex = k
+            f.chk2listdangqian.SetItemChecked(k, True)
+        Next
+        f.cmd2alterzhishi.PerformClick()
+    End Sub
+
+    ''' <summary>班级表里每个学生的一列，按导入顺序：张三、李四、王五。</summary>
+    Private Function Ban(ByVal lie As String, Optional ByVal biao As String = "初一（1）班") As String
+        Return CStr(Cha("select group_concat(姓名 || ':' || " & lie & ", ' ') from [" & biao & "]"))
+    End Function
+
+    Private Function Xiang(ByVal l As ListBox) As String
+        Return String.Join(",", l.Items.Cast(Of Object))
+    End Function
+
+    <Fact>
+    Public Sub 名称列表_添加改名和备注()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一", "作业二")
+        Xuan(f, 0)
+        f.txt1list.Text = "作业甲"
+        f.cmd1alter.PerformClick()
+        f.txtzuoyebeizhu.Text = "第12页"
+        f.cmdzuoyebeizhusave.PerformClick()
+        Tianjia(f, 1, "测试一")
+        Tianjia(f, 2, "修辞")
+        Assert.Equal("作业甲,作业二", Cha("select group_concat(名称) from zuoyelist"))
+        Assert.Equal("第12页", Cha("select 备注 from zuoyelist where 排序=0"))
+        Assert.Equal("测试一|0|无", Cha("select 名称 || '|' || 排序 || '|' || 知识点 from kaoshilist"))
+        Assert.Equal("修辞|XC|0", Cha("select 知识点 || '|' || 大写 || '|' || 错误次数 from zhishilist"))
+        Assert.Equal("修辞", Xiang(f.list1list))
+        Assert.Equal("修辞", f.chk1zhishilist.Items(0))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 名称列表_查询后导出txt和xls()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一", "默写", "作业二")
+        f.txtquery.Text = "作业"
+        f.cmdquery.PerformClick()
+        Assert.Equal("查询结果：2条记录", f.lblquery.Text)
+        Dim txt = Path.Combine(Path.GetTempPath, "作业名称列表.txt")
+        Dim xls = Path.Combine(Path.GetTempPath, "作业名称列表.xls")
+        File.Delete(txt)
+        File.Delete(xls)
+        f.rdb1txtfile.Checked = True
+        Using d As New Yingda(txt)
+            f.cmd1export1.PerformClick()
+            Assert.Equal({"成功导出！"}, d.Xiaoxi)
+        End Using
+        f.rdb1Excelfile.Checked = True
+        Using d As New Yingda(xls)
+            f.cmd1export1.PerformClick()
+        End Using
+        Assert.Equal("作业一" & vbCrLf & "作业二" & vbCrLf & Environment.NewLine, File.ReadAllText(txt))
+        Assert.Equal("作业一" & vbLf & "作业二" & vbLf, File.ReadAllText(xls))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 名称列表_空名和重名不添加()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一")
+        Using d As New Yingda()
+            Tianjia(f, 0, "", "作业一")
+            Assert.Equal({"请输入你要添加的内容！", "该名称已经存在，请重新输入！"}, d.Xiaoxi)
+        End Using
+        ' 在输入框里按回车也是添加；回车留下的换行（Mono 下只有 vbLf）不进名称，重名照样查出。
+        Dim huiche = GetType(Form1).GetMethod("txt1list_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each m In {"作业二", "作业一"}
+            f.txt1list.Text = m & vbLf
+            Using d As New Yingda()
+                huiche.Invoke(f, {f.txt1list, New KeyEventArgs(Keys.Enter)})
+            End Using
+        Next
+        Assert.Equal("作业一,作业二", Cha("select group_concat(名称) from zuoyelist"))
+        Assert.Equal("作业一,作业二", Xiang(f.list1list))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 测试关联知识点后入档_不入档要确认()
+        Dim f = Dakai()
+        Ceshi(f)
+        Assert.Equal("测试一:0,1 测试二:0,1", Cha("select group_concat(名称 || ':' || 知识点, ' ') from kaoshilist"))
+        Xuan(f, 0)
+        f.optno.Checked = True
+        Using d As New Yingda("!No")
+            f.cmd1rudang.PerformClick()
+            Assert.Equal({"选择不记入档案，将会清空★所有班级★关于该次考试的所有记录，请谨慎操作！"}, d.Xiaoxi)
+        End Using
+        Assert.Equal("0,1", Cha("select 知识点 from kaoshilist where 名称='测试一'"))
+        Using d As New Yingda("!Yes")
+            f.cmd1rudang.PerformClick()
+            Assert.Equal("成绩记入档案！", d.Xiaoxi.Last)
+        End Using
+        Assert.Equal("无", Cha("select 知识点 from kaoshilist where 名称='测试一'"))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 日常谈话_加日期后保存()
+        Dim f = Dakai()
+        f.comgongneng.SelectedIndex = 0
+        f.listxuesheng.SelectedIndex = 1
+        f.cmdjia.PerformClick()
+        Dim riqi = "●" & FormatDateTime(Now, DateFormat.ShortDate) & "  "
+        Assert.Equal(riqi, f.RichTextBox2.Text)
+        f.RichTextBox2.Text &= "上课说话"
+        Using d As New Yingda()
+            f.cmdsuijialter.PerformClick()
+            Assert.Equal({"修改成功！"}, d.Xiaoxi)
+        End Using
+        Assert.Equal(riqi & "上课说话|1|1", Cha("select 随机备注 || '|' || 随机抽查 || '|' || 随机抽查未完成 from [初一（1）班] where 姓名='王五'"))
+        Assert.Equal("共1条记录", f.Label18.Text)
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 作业交送_收齐已交再记未交()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一")
+        f.TabControl1.SelectedIndex = 1
+        f.listxuesheng.SelectedIndex = 0
+        f.cmdjia.PerformClick()
+        f.listxuesheng.SelectedIndex = 1
+        f.cmdjia.PerformClick()
+        Assert.Equal("李四,王五", Xiang(f.listjiaozuoye))
+        f.cmdjiaozuoye.PerformClick()
+        Assert.Equal("张三", Xiang(f.listjiaozuoye))
+        Assert.Equal("未交作业学生人数为：1人", f.Label11.Text)
+        f.optweijiao.Checked = True
+        f.listxuesheng.SelectedIndex = 0
+        f.cmdjia.PerformClick()
+        Assert.Equal("张三:否1否1 李四:否1否1 王五:是0是0", Ban("substr(作业历史未完成,1,1) || 作业历史未完成次数 || substr(作业至今未完成,1,1) || 作业至今未完成次数"))
+        Assert.Equal("李四,张三", Xiang(f.listdancino))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 试卷错误_记问题和错的知识点()
+        Dim f = Dakai()
+        Ceshi(f)
+        Jicuo(f, 1, 0, 0, 1)
+        Assert.Equal("张三:是0是0|无,无 李四:否1否1|无,1 王五:是0是0|无,无", Ban("substr(试卷历史有问题,2,1) || 试卷历史有问题次数 || substr(试卷至今未处理,2,1) || 试卷至今未处理次数 || '|' || substr(知识点,1,3)"))
+        Assert.Equal("修辞:0 标点:1", Cha("select group_concat(知识点 || ':' || 错误次数, ' ') from zhishilist"))
+        Assert.Equal("标点", Xiang(f.list2zhishiname))
+        Assert.Equal("测试二", Xiang(f.listweichuli))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 未处理问题_逐个解决和全部完成()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一", "作业二")
+        f.TabControl1.SelectedIndex = 1
+        f.optweijiao.Checked = True
+        For Each k In {0, 1}
+            Xuan(f, k)
+            f.listxuesheng.SelectedIndex = 0
+            f.cmdjia.PerformClick()
+            f.listxuesheng.SelectedIndex = 1
+            f.cmdjia.PerformClick()
+        Next
+        f.listxuesheng.SelectedIndex = 0
+        Assert.Equal("作业一,作业二", Xiang(f.listweichuli))
+        f.listweichuli.SelectedIndex = 0
+        f.cmdjian2.PerformClick()
+        Assert.Equal("作业二", Xiang(f.listweichuli))
+        Using d As New Yingda("!Yes")
+            f.cmd2allwancheng.PerformClick()
+        End Using
+        ' 李四的作业一逐个解决，作业二全部完成；只清“至今未完成”，“历史未完成”保留。
+        Assert.Equal("张三:是是0是是0 李四:否否2是是0 王五:否否2否是1", Ban("substr(作业历史未完成,1,2) || 作业历史未完成次数 || substr(作业至今未完成,1,2) || 作业至今未完成次数"))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 重新记录_清掉本次测试的记录()
+        Dim f = Dakai()
+        Ceshi(f)
+        Jicuo(f, 0, 0, 0, 0, 1)
+        Using d As New Yingda("!Yes")
+            f.cmd2redo.PerformClick()
+        End Using
+        Assert.Equal("李四:是0是0|无", Cha("select 姓名 || ':' || substr(试卷历史有问题,1,1) || 试卷历史有问题次数 || substr(试卷至今未处理,1,1) || 试卷至今未处理次数 || '|' || substr(知识点,1,1) from [初一（1）班] where 姓名='李四'"))
+        Assert.Equal("修辞:0 标点:0", Cha("select group_concat(知识点 || ':' || 错误次数, ' ') from zhishilist"))
+        Assert.Equal("无", Cha("select 知识点 from kaoshilist where 名称='测试一'"))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 查找_备注和谈话记录并跳到学生()
+        Dim f = Dakai()
+        f.listxuesheng.SelectedIndex = 2
+        f.RichTextBox1.Text = "家长电话123"
+        Using d As New Yingda()
+            f.cmdbeizhu.PerformClick()
+        End Using
+        Assert.Equal("家长电话123", Cha("select 备注 from [初一（1）班] where 姓名='张三'"))
+        f.txt2beizhu.Text = "电话"
+        f.cmd2beizhuchaxun.PerformClick()
+        Assert.Equal("张三", Xiang(f.list2beizhu))
+        Assert.Equal("记录共有1人", f.Label8.Text)
+        f.listxuesheng.SelectedIndex = 0
+        f.list2beizhu.SelectedIndex = 0
+        Assert.Equal("张三", f.listxuesheng.Text)
+        f.comgongneng.SelectedIndex = 0
+        f.listxuesheng.SelectedIndex = 1
+        f.RichTextBox2.Text = "●抽查背诵"
+        Using d As New Yingda()
+            f.cmdsuijialter.PerformClick()
+        End Using
+        f.txt2suijichaxun.Text = "背诵"
+        f.cmdsuijichaxun.PerformClick()
+        Assert.Equal("王五", Xiang(f.lstsuijichaxun))
+        f.listxuesheng.SelectedIndex = 0
+        f.lstsuijichaxun.SelectedIndex = 0
+        Assert.Equal("王五", f.listxuesheng.Text)
+        Guan(f)
+    End Sub
+End Class
