@@ -53,10 +53,7 @@ Partial Public Class Form1
                                 cmd.CommandText = "update " & listbanji.Items(i) & " set 试卷历史有问题=?,试卷历史有问题次数=" & ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(10) - 1 & " where 姓名=?"
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("试卷历史有问题", b)
-                                ' The row is matched by the name at the same position in
-                                ' listxuesheng, so that list's order is taken to match the table's
-                                ' row order.
-                                cmd.Parameters.AddWithValue("姓名", listxuesheng.Items(xuesheng))
+                                cmd.Parameters.AddWithValue("姓名", ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(0))
                                 cmd.ExecuteNonQuery()
                                 cmd.Parameters.Clear()
                                 ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(5) = b
@@ -68,7 +65,7 @@ Partial Public Class Form1
                                 cmd.CommandText = "update " & listbanji.Items(i) & " set 试卷至今未处理=?,试卷至今未处理次数=" & ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(11) - 1 & " where 姓名=?"
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("试卷至今未处理", b)
-                                cmd.Parameters.AddWithValue("姓名", listxuesheng.Items(xuesheng))
+                                cmd.Parameters.AddWithValue("姓名", ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(0))
                                 cmd.ExecuteNonQuery()
                                 cmd.Parameters.Clear()
                                 ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(6) = b
@@ -96,7 +93,7 @@ Partial Public Class Form1
                                     cmd.Parameters.Clear()
                                     dv1(Val(zj(J))).Item(1) = dv1(Val(zj(J))).Item(1) - 1
                                 Next
-                                st = Strings.Left(st, Fs) & Replace(st, xj(Fs), "无", Fs + 1, 1)
+                                xj(Fs) = "无" : st = Join(xj, ",")
                                 cmd.CommandText = "update " & listbanji.Items(i) & " set 知识点=? where 姓名=?"
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("知识点", st)
@@ -207,7 +204,7 @@ Partial Public Class Form1
                                                 ' with their counts decremented, the same as
                                                 ' clearing.
                                                 If gg = "" Then
-                                                    st = Strings.Left(st, Fs) & Replace(st, xj(Fs), "无", Fs + 1, 1)
+                                                    xj(Fs) = "无" : st = Join(xj, ",")
                                                     cmd.CommandText = "update " & listbanji.Items(Z) & " set 知识点=? where 姓名=?"
                                                     cmd.Parameters.Clear()
                                                     cmd.Parameters.AddWithValue("知识点", st)
@@ -221,7 +218,7 @@ Partial Public Class Form1
                                                         cmd.CommandText = "update " & listbanji.Items(Z) & " set 试卷历史有问题=?,试卷历史有问题次数=" & ds.Tables.Item(listbanji.Items(Z)).Rows.Item(xuesheng).Item(10) - 1 & " where 姓名=?"
                                                         cmd.Parameters.Clear()
                                                         cmd.Parameters.AddWithValue("试卷历史有问题", b)
-                                                        cmd.Parameters.AddWithValue("姓名", listxuesheng.Items(xuesheng))
+                                                        cmd.Parameters.AddWithValue("姓名", ds.Tables.Item(listbanji.Items(Z)).Rows.Item(xuesheng).Item(0))
                                                         cmd.ExecuteNonQuery()
                                                         cmd.Parameters.Clear()
                                                         ds.Tables.Item(listbanji.Items(Z)).Rows.Item(xuesheng).Item(5) = b
@@ -233,7 +230,7 @@ Partial Public Class Form1
                                                         cmd.CommandText = "update " & listbanji.Items(Z) & " set 试卷至今未处理=?,试卷至今未处理次数=" & ds.Tables.Item(listbanji.Items(Z)).Rows.Item(xuesheng).Item(11) - 1 & " where 姓名=?"
                                                         cmd.Parameters.Clear()
                                                         cmd.Parameters.AddWithValue("试卷至今未处理", b)
-                                                        cmd.Parameters.AddWithValue("姓名", listxuesheng.Items(xuesheng))
+                                                        cmd.Parameters.AddWithValue("姓名", ds.Tables.Item(listbanji.Items(Z)).Rows.Item(xuesheng).Item(0))
                                                         cmd.ExecuteNonQuery()
                                                         cmd.Parameters.Clear()
                                                         ds.Tables.Item(listbanji.Items(Z)).Rows.Item(xuesheng).Item(6) = b
@@ -242,7 +239,7 @@ Partial Public Class Form1
                                                 Else
                                                     ' Points remain, so only the shortened id list is
                                                     ' written back and the flags are unchanged.
-                                                    st = Strings.Left(st, Fs) & Replace(st, xj(Fs), gg, Fs + 1, 1)
+                                                    xj(Fs) = gg : st = Join(xj, ",")
                                                     cmd.CommandText = "update " & listbanji.Items(Z) & " set 知识点=? where 姓名=?"
                                                     cmd.Parameters.Clear()
                                                     cmd.Parameters.AddWithValue("知识点", st)
@@ -283,7 +280,7 @@ Partial Public Class Form1
                                 cmd.CommandText = "update " & listbanji.Items(i) & " set 试卷历史有问题=?,试卷历史有问题次数=" & ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(10) - 1 & " where 姓名=?"
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("试卷历史有问题", b)
-                                cmd.Parameters.AddWithValue("姓名", listxuesheng.Items(xuesheng))
+                                cmd.Parameters.AddWithValue("姓名", ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(0))
                                 cmd.ExecuteNonQuery()
                                 cmd.Parameters.Clear()
                                 ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(5) = b
@@ -295,7 +292,7 @@ Partial Public Class Form1
                                 cmd.CommandText = "update " & listbanji.Items(i) & " set 试卷至今未处理=?,试卷至今未处理次数=" & ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(11) - 1 & " where 姓名=?"
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("试卷至今未处理", b)
-                                cmd.Parameters.AddWithValue("姓名", listxuesheng.Items(xuesheng))
+                                cmd.Parameters.AddWithValue("姓名", ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(0))
                                 cmd.ExecuteNonQuery()
                                 cmd.Parameters.Clear()
                                 ds.Tables.Item(listbanji.Items(i)).Rows.Item(xuesheng).Item(6) = b
@@ -315,7 +312,7 @@ Partial Public Class Form1
                                     cmd.Parameters.Clear()
                                     dv1(Val(zj(J))).Item(1) = dv1(Val(zj(J))).Item(1) - 1
                                 Next
-                                st = Strings.Left(st, Fs) & Replace(st, xj(Fs), "无", Fs + 1, 1)
+                                xj(Fs) = "无" : st = Join(xj, ",")
                                 cmd.CommandText = "update " & listbanji.Items(i) & " set 知识点=? where 姓名=?"
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("知识点", st)

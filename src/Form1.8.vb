@@ -154,7 +154,7 @@ Partial Public Class Form1
                                 End With
                             Next
 
-                            A2 = Microsoft.VisualBasic.Left(A2, A4) + Replace(A2, A3(A4), "无", A4 + 1, 1)
+                            A3(A4) = "无" : A2 = Join(A3, ",")
                             cmd.CommandText = "update " & listbanji.Text & " set 知识点=? where 姓名=?"
                             shezhicanshu(A2, ds.Tables(listbanji.Text).Rows(A5)(0))
                             cmd.ExecuteNonQuery()

@@ -559,6 +559,9 @@ Public Class Form1_2
                 Next
             End If
         End If
+        ' Binding again makes the grid show columns added or removed above, as Mono's DataGridView
+        ' does not follow column changes of a bound table.
+        Me.DataGridView1.DataSource = Nothing : Me.DataGridView1.DataSource = Me.tabelnew
         Dim mystr() As String
         Dim mystr1 As String
         Dim mystr2() As String

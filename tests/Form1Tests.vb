@@ -339,4 +339,122 @@ Public Class Form1Tests
         Assert.Equal("王五", f.listxuesheng.Text)
         Guan(f)
     End Sub
+
+    Private Function Biao(ByVal g As DataGridView) As String
+        Return String.Join(" / ", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))))
+    End Function
+
+    <Fact>
+    Public Sub 报表_作业批改记录和学生交送统计()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一", "作业二")
+        f.TabControl1.SelectedIndex = 1
+        f.optweijiao.Checked = True
+        Xuan(f, 0)
+        f.listxuesheng.SelectedIndex = 2
+        f.cmdjia.PerformClick()
+        f.TabControl1.SelectedIndex = 0
+        f.list1list.SetSelected(1, True)
+        f.cmd1zuoyedaochu.PerformClick()
+        Dim r = Application.OpenForms.OfType(Of Form1_2).Last
+        Assert.Equal("0,1;0", strexamname)
+        Assert.Equal("作业一||1|张三|1|张三 / 作业二||0||0|", Biao(r.DataGridView1))
+        Assert.False(r.cmdexport.Enabled)
+        r.Close()
+        f.rdb1schoolworkrecord.Checked = False
+        f.cmd1zuoyedaochu.PerformClick()
+        r = Application.OpenForms.OfType(Of Form1_2).Last
+        Assert.Equal("李四|0||0| / 王五|0||0| / 张三|1|作业一|1|作业一", Biao(r.DataGridView1))
+        r.Close()
+        f.list1list.ClearSelected()
+        Using d As New Yingda()
+            f.cmd1zuoyedaochu.PerformClick()
+            Assert.Equal({"请先选中需要参加统计的作业名称！"}, d.Xiaoxi)
+        End Using
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 报表_知识点错误统计和错误总计()
+        Dim f = Dakai()
+        Ceshi(f)
+        Tianjia(f, 1, "测试三")
+        Jicuo(f, 0, 0, 0, 0, 1)
+        Jicuo(f, 0, 0, 2, 1)
+        f.TabControl1.SelectedIndex = 0
+        Xuan(f, 0)
+        f.rdb1instudent.Checked = True
+        f.cmd1query1.PerformClick()
+        Dim r = Application.OpenForms.OfType(Of Form1_2).Last
+        Assert.Equal("学生姓名|错误个数|修辞|标点", String.Join("|", r.DataGridView1.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name)))
+        Assert.Equal("李四|2|×|× / 张三|1||×", Biao(r.DataGridView1))
+        Assert.False(r.cmdexport.Enabled)
+        r.Close()
+        f.rdb1inzhishidian.Checked = True
+        f.cmd1query1.PerformClick()
+        r = Application.OpenForms.OfType(Of Form1_2).Last
+        Assert.Equal("修辞|1|李四 / 标点|2|李四、张三", Biao(r.DataGridView1))
+        r.Close()
+        Using d As New Yingda()
+            f.list1list.ClearSelected()
+            f.cmd1query1.PerformClick()
+            f.list1list.SetSelected(2, True)
+            f.cmd1query1.PerformClick()
+            Assert.Equal({"请至少选择一个测试名称！", "《测试三》没有相关知识点记录，请确认选择！"}, d.Xiaoxi)
+        End Using
+        Assert.Empty(Application.OpenForms.OfType(Of Form1_2))
+        f.com1addlist.SelectedIndex = 2
+        f.cmd1zhishitotall.PerformClick()
+        Dim z = Application.OpenForms.OfType(Of Form1_1).Last
+        Assert.Equal("标点|2|BD|1|1 / 修辞|1|XC|0|1", Biao(z.datagridview1))
+        Assert.False(z.cmdexport.Enabled)
+        z.Close()
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 改测试知识点_第二个班的学生按本班姓名改()
+        Dim f = Dakai(erban:=True)
+        Ceshi(f)
+        Jicuo(f, 0, 1, 3, 1)
+        Assert.Equal("赵一", f.listxuesheng.Text)
+        f.listbanji.SelectedIndex = 0
+        f.TabControl1.SelectedIndex = 0
+        Xuan(f, 0)
+        f.chk1zhishilist.SetItemChecked(1, False)
+        Using d As New Yingda()
+            f.cmd1rudang.PerformClick()
+        End Using
+        Assert.Equal("0", Cha("select 知识点 from kaoshilist where 名称='测试一'"))
+        Assert.Equal("是0是0|无", Cha("select substr(试卷历史有问题,1,1) || 试卷历史有问题次数 || substr(试卷至今未处理,1,1) || 试卷至今未处理次数 || '|' || substr(知识点,1,1) from [初一（2）班] where 姓名='赵一'"))
+        Assert.Equal(0, CInt(Cha("select 错误次数 from zhishilist where 知识点='标点'")))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 清空或重记一次测试_只改这次测试的知识点记录()
+        Dim f = Dakai()
+        Ceshi(f)
+        Jicuo(f, 0, 0, 0, 0, 1)
+        Jicuo(f, 1, 0, 0, 1)
+        Assert.Equal("0;1,1,无", Cha("select substr(知识点,1,7) from [初一（1）班] where 姓名='李四'"))
+        f.TabControl1.SelectedIndex = 0
+        Xuan(f, 1)
+        f.optno.Checked = True
+        Using d As New Yingda("!Yes")
+            f.cmd1rudang.PerformClick()
+        End Using
+        Assert.Equal("0;1,无,无", Cha("select substr(知识点,1,7) from [初一（1）班] where 姓名='李四'"))
+        f.opt1yes.Checked = True
+        f.chk1zhishilist.SetItemChecked(1, True)
+        Using d As New Yingda()
+            f.cmd1rudang.PerformClick()
+        End Using
+        Jicuo(f, 1, 0, 0, 0)
+        Using d As New Yingda("!Yes")
+            f.cmd2redo.PerformClick()
+        End Using
+        Assert.Equal("0;1,无,无", Cha("select substr(知识点,1,7) from [初一（1）班] where 姓名='李四'"))
+        Guan(f)
+    End Sub
 End Class
