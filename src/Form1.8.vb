@@ -285,7 +285,7 @@ Partial Public Class Form1
             While dr.Read
                 lstsuijichaxun.Items.Add(dr(0))
             End While
-            Label6.Text = "记录共有" & lstsuijichaxun.Items.Count & "人"
+            Label16.Text = "记录共有" & lstsuijichaxun.Items.Count & "人"
             dr.Close()
             cmd.Parameters.Clear()
         End If

@@ -245,6 +245,11 @@ Public Class Form1Tests
         f.cmdjia.PerformClick()
         f.listxuesheng.SelectedIndex = 1
         f.cmdjia.PerformClick()
+        f.listxuesheng.SelectedIndex = 0
+        Using d As New Yingda()
+            f.cmdjia.PerformClick()
+            Assert.Equal({"该学生已经添加，请确认！"}, d.Xiaoxi)
+        End Using
         Assert.Equal("李四,王五", Xiang(f.listjiaozuoye))
         f.cmdjiaozuoye.PerformClick()
         Assert.Equal("张三", Xiang(f.listjiaozuoye))
@@ -334,6 +339,7 @@ Public Class Form1Tests
         f.txt2suijichaxun.Text = "背诵"
         f.cmdsuijichaxun.PerformClick()
         Assert.Equal("王五", Xiang(f.lstsuijichaxun))
+        Assert.Equal("记录共有1人", f.Label16.Text)
         f.listxuesheng.SelectedIndex = 0
         f.lstsuijichaxun.SelectedIndex = 0
         Assert.Equal("王五", f.listxuesheng.Text)
