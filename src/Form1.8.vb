@@ -154,7 +154,7 @@ Partial Public Class Form1
                                 End With
                             Next
 
-                            A2 = Microsoft.VisualBasic.Left(A2, A4) + Replace(A2, A3(A4), "无", A4 + 1, 1)
+                            A3(A4) = "无" : A2 = Join(A3, ",")
                             cmd.CommandText = "update " & listbanji.Text & " set 知识点=? where 姓名=?"
                             shezhicanshu(A2, ds.Tables(listbanji.Text).Rows(A5)(0))
                             cmd.ExecuteNonQuery()
@@ -285,7 +285,7 @@ Partial Public Class Form1
             While dr.Read
                 lstsuijichaxun.Items.Add(dr(0))
             End While
-            Label6.Text = "记录共有" & lstsuijichaxun.Items.Count & "人"
+            Label16.Text = "记录共有" & lstsuijichaxun.Items.Count & "人"
             dr.Close()
             cmd.Parameters.Clear()
         End If
