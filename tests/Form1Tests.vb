@@ -6,46 +6,6 @@ Imports System.Reflection
 ''' 每个测试在新库上导入初一（1）班（张三、李四、王五；按大写排序后为 李四、王五、张三），再像菜单那样打开 Form1。
 ''' </summary>
 Public Class Form1Tests
-    ''' <summary>
-    ''' 应答对话框。和 Duihua 一样点消息框（"!按钮名" 点指定按钮），但在 Mono 下：消息框的文字是画出来的，
-    ''' 要从 msgbox_text 读；文件对话框的文件名要填进可编辑的组合框（第一个组合框是“文件类型”下拉框）。
-    ''' </summary>
-    Private Class Yingda
-        Implements IDisposable
-        Public ReadOnly Xiaoxi As New List(Of String)
-        Private ReadOnly daan As New Queue(Of String)
-        Private WithEvents t As New Timer With {.Interval = 50}
-
-        Public Sub New(ParamArray answers() As String)
-            For Each a In answers
-                daan.Enqueue(a)
-            Next
-            t.Start()
-        End Sub
-
-        Private Sub t_Tick(sender As Object, e As EventArgs) Handles t.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                Dim anniu = f.Controls.OfType(Of Button)()
-                If f.GetType.Name = "MessageBoxForm" Then
-                    Xiaoxi.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                    If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
-                        Dim ming = daan.Dequeue.Substring(1)
-                        anniu.First(Function(x) x.Text = ming).PerformClick()
-                    Else
-                        anniu.First.PerformClick()
-                    End If
-                ElseIf f.GetType.Name = "DialogForm" Then
-                    f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = daan.Dequeue()
-                    anniu.First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick()
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            t.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>用“数据管理”窗体导入一个班：名单是 Excel 代替品读的文本文件，每行一个姓名。</summary>
     Private Sub Daoru(ByVal banhao As String, ParamArray xingming() As String)
         Dim wenjian = Path.Combine(Path.GetTempPath, "mingdan" & banhao & ".xls")
@@ -54,7 +14,7 @@ Public Class Form1Tests
         f.Show()
         f.combnianji.SelectedIndex = 2
         f.txtbanji.Text = banhao
-        Using d As New Yingda(wenjian)
+        Using d As New Duihua(wenjian)
             f.cmddaoru.PerformClick()
         End Using
         f.Close()
@@ -102,7 +62,7 @@ Public Class Form1Tests
             f.opt1yes.Checked = True
             f.chk1zhishilist.SetItemChecked(0, True)
             f.chk1zhishilist.SetItemChecked(1, True)
-            Using d As New Yingda()
+            Using d As New Duihua()
                 f.cmd1rudang.PerformClick()
             End Using
         Next
@@ -164,12 +124,12 @@ Public Class Form1Tests
         File.Delete(txt)
         File.Delete(xls)
         f.rdb1txtfile.Checked = True
-        Using d As New Yingda(txt)
+        Using d As New Duihua(txt)
             f.cmd1export1.PerformClick()
             Assert.Equal({"成功导出！"}, d.Xiaoxi)
         End Using
         f.rdb1Excelfile.Checked = True
-        Using d As New Yingda(xls)
+        Using d As New Duihua(xls)
             f.cmd1export1.PerformClick()
         End Using
         Assert.Equal("作业一" & vbCrLf & "作业二" & vbCrLf & Environment.NewLine, File.ReadAllText(txt))
@@ -181,7 +141,7 @@ Public Class Form1Tests
     Public Sub 名称列表_空名和重名不添加()
         Dim f = Dakai()
         Tianjia(f, 0, "作业一")
-        Using d As New Yingda()
+        Using d As New Duihua()
             Tianjia(f, 0, "", "作业一")
             Assert.Equal({"请输入你要添加的内容！", "该名称已经存在，请重新输入！"}, d.Xiaoxi)
         End Using
@@ -189,7 +149,7 @@ Public Class Form1Tests
         Dim huiche = GetType(Form1).GetMethod("txt1list_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each m In {"作业二", "作业一"}
             f.txt1list.Text = m & vbLf
-            Using d As New Yingda()
+            Using d As New Duihua()
                 huiche.Invoke(f, {f.txt1list, New KeyEventArgs(Keys.Enter)})
             End Using
         Next
@@ -205,12 +165,12 @@ Public Class Form1Tests
         Assert.Equal("测试一:0,1 测试二:0,1", Cha("select group_concat(名称 || ':' || 知识点, ' ') from kaoshilist"))
         Xuan(f, 0)
         f.optno.Checked = True
-        Using d As New Yingda("!No")
+        Using d As New Duihua("!No")
             f.cmd1rudang.PerformClick()
             Assert.Equal({"选择不记入档案，将会清空★所有班级★关于该次考试的所有记录，请谨慎操作！"}, d.Xiaoxi)
         End Using
         Assert.Equal("0,1", Cha("select 知识点 from kaoshilist where 名称='测试一'"))
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmd1rudang.PerformClick()
             Assert.Equal("成绩记入档案！", d.Xiaoxi.Last)
         End Using
@@ -227,7 +187,7 @@ Public Class Form1Tests
         Dim riqi = "●" & FormatDateTime(Now, DateFormat.ShortDate) & "  "
         Assert.Equal(riqi, f.RichTextBox2.Text)
         f.RichTextBox2.Text &= "上课说话"
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmdsuijialter.PerformClick()
             Assert.Equal({"修改成功！"}, d.Xiaoxi)
         End Using
@@ -246,7 +206,7 @@ Public Class Form1Tests
         f.listxuesheng.SelectedIndex = 1
         f.cmdjia.PerformClick()
         f.listxuesheng.SelectedIndex = 0
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmdjia.PerformClick()
             Assert.Equal({"该学生已经添加，请确认！"}, d.Xiaoxi)
         End Using
@@ -292,7 +252,7 @@ Public Class Form1Tests
         f.listweichuli.SelectedIndex = 0
         f.cmdjian2.PerformClick()
         Assert.Equal("作业二", Xiang(f.listweichuli))
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmd2allwancheng.PerformClick()
         End Using
         ' 李四的作业一逐个解决，作业二全部完成；只清“至今未完成”，“历史未完成”保留。
@@ -305,7 +265,7 @@ Public Class Form1Tests
         Dim f = Dakai()
         Ceshi(f)
         Jicuo(f, 0, 0, 0, 0, 1)
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmd2redo.PerformClick()
         End Using
         Assert.Equal("李四:是0是0|无", Cha("select 姓名 || ':' || substr(试卷历史有问题,1,1) || 试卷历史有问题次数 || substr(试卷至今未处理,1,1) || 试卷至今未处理次数 || '|' || substr(知识点,1,1) from [初一（1）班] where 姓名='李四'"))
@@ -319,7 +279,7 @@ Public Class Form1Tests
         Dim f = Dakai()
         f.listxuesheng.SelectedIndex = 2
         f.RichTextBox1.Text = "家长电话123"
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmdbeizhu.PerformClick()
         End Using
         Assert.Equal("家长电话123", Cha("select 备注 from [初一（1）班] where 姓名='张三'"))
@@ -333,7 +293,7 @@ Public Class Form1Tests
         f.comgongneng.SelectedIndex = 0
         f.listxuesheng.SelectedIndex = 1
         f.RichTextBox2.Text = "●抽查背诵"
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmdsuijialter.PerformClick()
         End Using
         f.txt2suijichaxun.Text = "背诵"
@@ -373,7 +333,7 @@ Public Class Form1Tests
         Assert.Equal("李四|0||0| / 王五|0||0| / 张三|1|作业一|1|作业一", Biao(r.DataGridView1))
         r.Close()
         f.list1list.ClearSelected()
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmd1zuoyedaochu.PerformClick()
             Assert.Equal({"请先选中需要参加统计的作业名称！"}, d.Xiaoxi)
         End Using
@@ -401,7 +361,7 @@ Public Class Form1Tests
         r = Application.OpenForms.OfType(Of Form1_2).Last
         Assert.Equal("修辞|1|李四 / 标点|2|李四、张三", Biao(r.DataGridView1))
         r.Close()
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.list1list.ClearSelected()
             f.cmd1query1.PerformClick()
             f.list1list.SetSelected(2, True)
@@ -428,7 +388,7 @@ Public Class Form1Tests
         f.TabControl1.SelectedIndex = 0
         Xuan(f, 0)
         f.chk1zhishilist.SetItemChecked(1, False)
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmd1rudang.PerformClick()
         End Using
         Assert.Equal("0", Cha("select 知识点 from kaoshilist where 名称='测试一'"))
@@ -447,17 +407,17 @@ Public Class Form1Tests
         f.TabControl1.SelectedIndex = 0
         Xuan(f, 1)
         f.optno.Checked = True
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmd1rudang.PerformClick()
         End Using
         Assert.Equal("0;1,无,无", Cha("select substr(知识点,1,7) from [初一（1）班] where 姓名='李四'"))
         f.opt1yes.Checked = True
         f.chk1zhishilist.SetItemChecked(1, True)
-        Using d As New Yingda()
+        Using d As New Duihua()
             f.cmd1rudang.PerformClick()
         End Using
         Jicuo(f, 1, 0, 0, 0)
-        Using d As New Yingda("!Yes")
+        Using d As New Duihua("!Yes")
             f.cmd2redo.PerformClick()
         End Using
         Assert.Equal("0;1,无,无", Cha("select substr(知识点,1,7) from [初一（1）班] where 姓名='李四'"))
