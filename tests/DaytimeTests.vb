@@ -1,7 +1,6 @@
 Imports System.Configuration
 Imports System.Diagnostics
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>网络校时（main 的菜单 实用工具 > 网络校时），对 stubs/daytime 的代替服务器。</summary>
 Public Class DaytimeTests
@@ -23,7 +22,7 @@ Public Class DaytimeTests
     ''' <summary>点 网络校时，答 是，返回出现过的消息框。</summary>
     Private Function Xiaoshi() As List(Of String)
         Using d As New Duihua()
-            frmmain.GetType.GetMethod("网络校时ToolStripMenuItem_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmmain, {Nothing, EventArgs.Empty})
+            Diaoyong(frmmain, "网络校时ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
             Return d.Xiaoxi
         End Using
     End Function

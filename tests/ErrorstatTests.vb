@@ -1,5 +1,4 @@
 ' 得分统计（frmerrorstat）：在新库上建两个班、两次考试，开窗体，跑它自己的事件处理，再读库和树。
-Imports System.Reflection
 
 Public Class ErrorstatTests
     ''' <summary>
@@ -32,7 +31,7 @@ Public Class ErrorstatTests
     End Sub
 
     Private Sub Jian(ByVal f As Form, ByVal name As String, ByVal box As Control, ByVal key As Keys)
-        f.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {box, New KeyEventArgs(key)})
+        Diaoyong(f, name, box, New KeyEventArgs(key))
     End Sub
 
     ''' <summary>在"具体操作"页选一题，输入分数，按空格保存；返回弹出的提示。</summary>

@@ -78,7 +78,7 @@ Public Class FenkeTests
     End Sub
 
     Private Sub Yidong(ByVal f As fenke, ByVal dao As String)
-        f.GetType.GetMethod("ContextMenuStrip2_Opening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.ContextMenuStrip2, New CancelEventArgs})
+        Diaoyong(f, "ContextMenuStrip2_Opening", f.ContextMenuStrip2, New CancelEventArgs)
         f.移动到ToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).First(Function(x) x.Text = dao).PerformClick()
     End Sub
 

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' 日常问题（Form1）：名称列表、测试的知识点入档、学生的谈话/作业/试卷记录、查找、报表。
@@ -146,11 +145,10 @@ Public Class Form1Tests
             Assert.Equal({"请输入你要添加的内容！", "该名称已经存在，请重新输入！"}, d.Xiaoxi)
         End Using
         ' 在输入框里按回车也是添加；回车留下的换行（Mono 下只有 vbLf）不进名称，重名照样查出。
-        Dim huiche = GetType(Form1).GetMethod("txt1list_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each m In {"作业二", "作业一"}
             f.txt1list.Text = m & vbLf
             Using d As New Duihua()
-                huiche.Invoke(f, {f.txt1list, New KeyEventArgs(Keys.Enter)})
+                Diaoyong(f, "txt1list_KeyUp", f.txt1list, New KeyEventArgs(Keys.Enter))
             End Using
         Next
         Assert.Equal("作业一,作业二", Cha("select group_concat(名称) from zuoyelist"))

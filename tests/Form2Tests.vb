@@ -1,7 +1,6 @@
 ' 成绩处理（Form2）：考试的新建、导入、改名、备注、删除、导出，键盘录分、改名删人、排名，
 ' 平均分、查询及导出，进步或退步比较（frmduli）。
 Imports System.IO
-Imports System.Reflection
 
 Public Class Form2Tests
     Implements IDisposable
@@ -42,7 +41,7 @@ Public Class Form2Tests
     End Sub
 
     Private Sub Dian(ByVal name As String, Optional ByVal e As EventArgs = Nothing)
-        GetType(Form2).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, If(e, EventArgs.Empty)})
+        Diaoyong(f, name, f, If(e, EventArgs.Empty))
     End Sub
 
     ''' <summary>像鼠标单击那样只选中考试列表的这几项。</summary>

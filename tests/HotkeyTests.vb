@@ -50,7 +50,7 @@ Public Class HotkeyTests
     Implements IDisposable
 
     Private Shared Sub Rejian(ByVal id As Integer)
-        TixingTests.Diaoyong("WndProc", Message.Create(frmmain.Handle, &H312, New IntPtr(id), IntPtr.Zero))
+        Diaoyong(frmmain, "WndProc", Message.Create(frmmain.Handle, &H312, New IntPtr(id), IntPtr.Zero))
     End Sub
 
     <Fact>
@@ -80,8 +80,7 @@ Public Class HotkeyTests
             Rejian(3)
             Assert.Contains("rundll32.exe user32.dll,LockWorkStation", e.Neirong("LockWorkStation"))
         End Using
-        Dim yanshiflag = GetType(main).GetField("yanshiflag", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Assert.Equal(1, CInt(yanshiflag.GetValue(frmmain)))
+        Assert.Equal(1, CInt(Ziduan(frmmain, "yanshiflag")))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

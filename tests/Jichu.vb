@@ -30,6 +30,20 @@ Public Module Jichu
         End Using
     End Function
 
+    ''' <summary>调用窗体的私有方法（事件处理等）；它抛出的异常原样抛出。</summary>
+    Public Function Diaoyong(ByVal f As Object, ByVal name As String, ByVal ParamArray canshu() As Object) As Object
+        Try
+            Return f.GetType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, canshu)
+        Catch ex As Reflection.TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>读窗体的私有字段。</summary>
+    Public Function Ziduan(ByVal f As Object, ByVal name As String) As Object
+        Return f.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
     Public Sub Zhixing(ByVal sql As String)
         Using c As New SqliteConnection("Data Source=" & Path.Combine(Application.StartupPath, "students.mdb") & ";Version=3")
             c.Open()
@@ -61,7 +75,7 @@ Public Class Duihua
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             Dim buttons = f.Controls.OfType(Of Button)().ToList()
             If f.GetType.Name = "MessageBoxForm" Then
-                Xiaoxi.Add(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                Xiaoxi.Add(Ziduan(f, "msgbox_text"))
                 Dim anniu As Button = buttons.First()
                 If daan.Count > 0 AndAlso daan.Peek.StartsWith("!") Then
                     Dim name = daan.Dequeue.Substring(1)

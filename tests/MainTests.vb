@@ -1,6 +1,5 @@
 ' 主窗口：日期和周次、今日课表和倒计时、提醒设置、分科切换、锁屏关机、托盘、帮助，以及启动时加宽班级表的记录位数。
 Imports System.IO
-Imports System.Reflection
 
 Public Class MainTests
     ''' <summary>kebiao 第 r 行第 c 列的课名，第 c 列是星期几（3-9 单周或不分，10-16 双周）。</summary>
@@ -35,12 +34,8 @@ Public Class MainTests
     End Sub
 
     Private Shared Sub Tick()
-        GetType(main).GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmmain, {Nothing, EventArgs.Empty})
+        Diaoyong(frmmain, "Timer1_Tick", Nothing, EventArgs.Empty)
     End Sub
-
-    Private Shared Function Ziduan(ByVal name As String) As Object
-        Return GetType(main).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmmain)
-    End Function
 
     Private Shared Sub Xinchuangkou()
         frmmain = New main
@@ -192,9 +187,9 @@ Public Class MainTests
         Assert.Equal("系统默认", frmmain.txtdizhi.Text)
         Assert.Equal("系统默认", frmmain.txttishi.Text)
         Assert.True(File.Exists(shengyindizhi))
-        Assert.Equal(5, CInt(Ziduan("tixingtiqian")))
+        Assert.Equal(5, CInt(Ziduan(frmmain, "tixingtiqian")))
         frmmain.comtixingtiqian.SelectedIndex = 4
-        Assert.Equal(30, CInt(Ziduan("tixingtiqian")))
+        Assert.Equal(30, CInt(Ziduan(frmmain, "tixingtiqian")))
         frmmain.chktixing.Checked = False
         frmmain.comtixingtiqian.SelectedIndex = 1
         Assert.Equal("4", Cha("select 值 from shezhi where 项目='提前时间'"))
@@ -224,11 +219,11 @@ Public Class MainTests
         XinKu()
         Xinchuangkou()
         frmmain.cmdlockscreen.PerformClick()
-        Assert.Equal(1, CInt(Ziduan("yanshiflag")))
+        Assert.Equal(1, CInt(Ziduan(frmmain, "yanshiflag")))
         Tick()
-        Assert.Equal(1, CInt(Ziduan("yanshiflag")))
+        Assert.Equal(1, CInt(Ziduan(frmmain, "yanshiflag")))
         Tick()
-        Assert.Equal(0, CInt(Ziduan("yanshiflag")))
+        Assert.Equal(0, CInt(Ziduan(frmmain, "yanshiflag")))
         frmmain.cmdshutdown.PerformClick()
         frmmain.Dispose()
     End Sub
@@ -237,11 +232,10 @@ Public Class MainTests
     Public Sub M10_点托盘或显示恢复窗口_关窗不退出()
         XinKu()
         Xinchuangkou()
-        Dim tuopan = GetType(main).GetMethod("NotifyIcon1_MouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
         frmmain.Hide()
-        tuopan.Invoke(frmmain, {Nothing, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        Diaoyong(frmmain, "NotifyIcon1_MouseClick", Nothing, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
         Assert.False(frmmain.Visible)
-        tuopan.Invoke(frmmain, {Nothing, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Diaoyong(frmmain, "NotifyIcon1_MouseClick", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Assert.True(frmmain.Visible)
         Assert.Equal(FormWindowState.Normal, frmmain.WindowState)
         frmmain.Hide()

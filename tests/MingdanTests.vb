@@ -1,6 +1,5 @@
 ' 班级信息（frmmingdan）和名单导出（frmdaochuoption）：在新库上开窗体，跑它们自己的事件处理，再读库和列表。
 Imports System.IO
-Imports System.Reflection
 
 Public Class MingdanTests
     ''' <summary>像程序一样先开主窗口，再从菜单开班级信息。</summary>
@@ -17,7 +16,7 @@ Public Class MingdanTests
 
     ''' <summary>调窗体的私有事件处理（按钮禁用时 PerformClick 不起作用）。</summary>
     Friend Shared Sub Dian(ByVal f As Form, ByVal name As String)
-        f.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+        Diaoyong(f, name, f, EventArgs.Empty)
     End Sub
 
     ''' <summary>用户做的名单文件：A 列一行一个姓名（Excel 代替品读的制表符文本）。</summary>

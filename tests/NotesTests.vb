@@ -1,5 +1,4 @@
 ' 便签页：新建、编辑、浏览、删除，换组，锁定和一键解密，退出后再启动回到同一组同一条。
-Imports System.Reflection
 
 Public Class NotesTests
     Implements IDisposable
@@ -14,19 +13,10 @@ Public Class NotesTests
         frmmain.Dispose()
     End Sub
 
-    '调用主窗口的私有事件处理（离开便签框、序号框按键）
-    Private Sub Diao(ByVal name As String, ByVal e As EventArgs)
-        GetType(main).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmmain, {frmmain, e})
-    End Sub
-
-    Private Function Ziduan(ByVal name As String) As Object
-        Return GetType(main).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmmain)
-    End Function
-
     '在便签框里写字再离开
     Private Sub Xie(ByVal text As String)
         frmmain.txtnotes.Text = text
-        Diao("txtnotes_Leave", EventArgs.Empty)
+        Diaoyong(frmmain, "txtnotes_Leave", frmmain, EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -49,10 +39,10 @@ Public Class NotesTests
         frmmain.cmdright.PerformClick()
         Assert.Equal("乙", frmmain.txtnotes.Text)
         frmmain.comindex.Text = "1"
-        Diao("comindex_KeyDown", New KeyEventArgs(Keys.Enter))
+        Diaoyong(frmmain, "comindex_KeyDown", frmmain, New KeyEventArgs(Keys.Enter))
         Assert.Equal("欢迎使用教师小助手！", frmmain.txtnotes.Text)
         frmmain.comindex.Text = "9"
-        Diao("comindex_KeyDown", New KeyEventArgs(Keys.Enter))
+        Diaoyong(frmmain, "comindex_KeyDown", frmmain, New KeyEventArgs(Keys.Enter))
         Assert.Equal("1", frmmain.comindex.Text)
 
         frmmain.cmdright.PerformClick()
@@ -87,8 +77,8 @@ Public Class NotesTests
         frmmain.cmdright.PerformClick()
 
         '退出时按 main.2.vb 的写法把这两个字段存入 shezhi
-        Zhixing("update shezhi set 值='" & Ziduan("zhumingindex").ToString & "' where 项目='最后组名'")
-        Zhixing("update shezhi set 值='" & Ziduan("biaoqianindex").ToString & "' where 项目='最后标签'")
+        Zhixing("update shezhi set 值='" & Ziduan(frmmain, "zhumingindex").ToString & "' where 项目='最后组名'")
+        Zhixing("update shezhi set 值='" & Ziduan(frmmain, "biaoqianindex").ToString & "' where 项目='最后标签'")
         frmmain.Dispose()
         frmmain = New main
         frmmain.Show()

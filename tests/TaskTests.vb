@@ -6,7 +6,7 @@ Public Class TaskTests
     Private Shared Sub JishiqiZou(ByVal n As Integer)
         Dim dao = Now.AddSeconds(5)
         Do While TixingTests.Tixing().Count < n AndAlso Now < dao
-            If frmmain.timertask.Enabled Then TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+            If frmmain.timertask.Enabled Then Diaoyong(frmmain, "timertask_Tick", Nothing, EventArgs.Empty)
             Threading.Thread.Sleep(100)
         Loop
     End Sub
@@ -32,7 +32,7 @@ Public Class TaskTests
         frmmain = New main
         frmmain.Show()
         ' 新库没有执行中的任务，timertask 扫描一次就自己停了
-        TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+        Diaoyong(frmmain, "timertask_Tick", Nothing, EventArgs.Empty)
         Assert.False(frmmain.timertask.Enabled)
         ' frmtaskadd 添加一个立即执行的 2 秒倒计时
         frmmain.listfresh("-1,下课,d,倒计时,00:00:02,文字提醒;该下课了,1,0,无")
@@ -41,7 +41,7 @@ Public Class TaskTests
         Assert.Equal("该下课了", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
         Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='下课'"))
         ' 执行一次后停了；在列表上再点"执行"
-        TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+        Diaoyong(frmmain, "timertask_Tick", Nothing, EventArgs.Empty)
         Assert.False(frmmain.timertask.Enabled)
         Assert.Equal("执行", frmmain.cmdtransact.Text)
         frmmain.cmdtransact.PerformClick()
@@ -58,7 +58,7 @@ Public Class TaskTests
         frmmain = New main
         frmmain.Show()
         TixingTests.DaoShiChufa(t, "timertask_Tick")
-        TixingTests.Diaoyong("timertask_Tick", Nothing, EventArgs.Empty)
+        Diaoyong(frmmain, "timertask_Tick", Nothing, EventArgs.Empty)
         Assert.Equal("开周会", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
         Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='周会'"))
         Assert.True(frmmain.timertask.Enabled)
@@ -83,7 +83,7 @@ Public Class TaskTests
         ' 双击标为完成，完成列表上的项也能修改、删除
         frmmain.listnodo.ClearSelected()
         frmmain.listnodo.SelectedIndex = frmmain.listnodo.Items.IndexOf("备课")
-        TixingTests.Diaoyong("listnodo_DoubleClick", Nothing, EventArgs.Empty)
+        Diaoyong(frmmain, "listnodo_DoubleClick", Nothing, EventArgs.Empty)
         Caidan(frmmain.listhavedone, "备课")
         Using d As New Duihua("备好课")
             frmmain.cmdamend.PerformClick()

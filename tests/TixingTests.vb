@@ -1,5 +1,4 @@
 ' 提醒窗口 frmtixing：上课提醒（tixingflag=1）和定时任务的动作（tixingflag=2），经主窗口自己的计时器触发。
-Imports System.Reflection
 
 Public Class TixingTests
     Implements IDisposable
@@ -9,16 +8,7 @@ Public Class TixingTests
         Do While Now < t
             Threading.Thread.Sleep(20)
         Loop
-        Diaoyong(chuli, Nothing, EventArgs.Empty)
-    End Sub
-
-    ''' <summary>调用主窗口的私有处理程序。</summary>
-    Friend Shared Sub Diaoyong(ByVal chuli As String, ParamArray canshu() As Object)
-        Try
-            GetType(main).GetMethod(chuli, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmmain, canshu)
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
+        Diaoyong(frmmain, chuli, Nothing, EventArgs.Empty)
     End Sub
 
     Friend Shared Function Tixing() As List(Of frmtixing)

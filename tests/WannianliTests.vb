@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>万年历：农历月日、闰月、节日（src/data 的 lunarInfo_txt.txt、solarFestival_txt.txt）和设为桌面。</summary>
 Public Class WannianliTests
@@ -19,7 +18,7 @@ Public Class WannianliTests
 
     ''' <summary>翻到的月里 d 日的说明（鼠标移到日期上时显示的那段）。</summary>
     Private Function Shuoming(ByVal d As Integer) As String
-        Return CType(GetType(wannianli).GetField("everydaydata", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), String())(d)
+        Return CType(Ziduan(f, "everydaydata"), String())(d)
     End Function
 
     <Fact>
@@ -33,7 +32,7 @@ Public Class WannianliTests
 
     <Fact>
     Public Sub 二零二三年闰二月()
-        Assert.Equal(2, CInt(GetType(wannianli).GetMethod("leapMonth", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {2023})))
+        Assert.Equal(2, CInt(Diaoyong(f, "leapMonth", 2023)))
         Assert.Equal("闰二月", Nongli(2023, 3, 22))
         Assert.Contains("农历2023年闰2月1日", Shuoming(22))
         Nongli(2023, 4, 20)
