@@ -127,8 +127,7 @@ Namespace Global.System.Data.OleDb
 
         Public Function ExecuteScalar() As Object
             Using c = Build(CommandText)
-                Dim v = c.ExecuteScalar()
-                Return v
+                Return c.ExecuteScalar()
             End Using
         End Function
 
