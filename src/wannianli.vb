@@ -549,7 +549,7 @@ Public Class wannianli
             Case 11 To 19
                 str_solarDays = "十" & switch_ChineseNum(d - 10)
             Case 20
-                str_solarDays = "廿十"
+                str_solarDays = "二十"
             Case 21 To 29
                 str_solarDays = "廿" & switch_ChineseNum(d - 20)
             Case 30
@@ -897,9 +897,8 @@ Public Class wannianli
     Private Sub cmdmonthup_Click(sender As Object, e As System.EventArgs) Handles cmdmonthup.Click
         If commonth.SelectedIndex <> 0 Then
             commonth.SelectedIndex = commonth.SelectedIndex - 1
-        Else
-            ' Wraps from January to December within the same year. The year combo is left
-            ' unchanged.
+        ElseIf comyear.SelectedIndex <> 0 Then
+            comyear.SelectedIndex = comyear.SelectedIndex - 1
             commonth.SelectedIndex = 11
         End If
     End Sub
@@ -907,7 +906,8 @@ Public Class wannianli
     Private Sub cmdmonthdown_Click(sender As Object, e As System.EventArgs) Handles cmdmonthdown.Click
         If commonth.SelectedIndex <> 11 Then
             commonth.SelectedIndex = commonth.SelectedIndex + 1
-        Else
+        ElseIf comyear.SelectedIndex <> comyear.Items.Count - 1 Then
+            comyear.SelectedIndex = comyear.SelectedIndex + 1
             commonth.SelectedIndex = 0
         End If
     End Sub

@@ -28,6 +28,7 @@ Public Class WannianliTests
         Assert.Equal("初二", Nongli(2024, 2, 11))
         Assert.Contains("农历2024年1月1日", Shuoming(10))
         Assert.Equal("十五", Nongli(2024, 9, 17))   '中秋
+        Assert.Equal("二十", Nongli(2024, 2, 29))
     End Sub
 
     <Fact>
@@ -44,6 +45,23 @@ Public Class WannianliTests
         Assert.Equal("元旦", Nongli(2024, 1, 1))
         Assert.Equal("国庆节", Nongli(2024, 10, 1))
         Assert.Equal("初二", Nongli(2024, 1, 12))
+    End Sub
+
+    <Fact>
+    Public Sub 上一月下一月跨年_到年份两头不动()
+        Nongli(2026, 1, 1)
+        f.cmdmonthup.PerformClick()
+        Assert.Equal("2025年12月", f.comyear.Text & "年" & f.commonth.Text & "月")
+        f.cmdmonthdown.PerformClick()
+        Assert.Equal("2026年1月", f.comyear.Text & "年" & f.commonth.Text & "月")
+        Nongli(1900, 1, 1)
+        f.cmdmonthup.PerformClick()
+        Assert.Equal("1900年1月", f.comyear.Text & "年" & f.commonth.Text & "月")
+        f.comyear.SelectedIndex = f.comyear.Items.Count - 1
+        f.commonth.SelectedIndex = 11
+        f.cmdmonthdown.PerformClick()
+        Assert.Equal(f.comyear.Items.Count - 1, f.comyear.SelectedIndex)
+        Assert.Equal(11, f.commonth.SelectedIndex)
     End Sub
 
     <Fact>
