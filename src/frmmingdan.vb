@@ -50,6 +50,7 @@ Public Class frmmingdan
 
     Private Sub frmmingdan_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         frmmain.reloadlist()
+        frmmain.jianyansub()
         frmmain.数据管理ToolStripMenuItem.Enabled = True
     End Sub
 

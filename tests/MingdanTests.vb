@@ -85,6 +85,23 @@ Public Class MingdanTests
     End Sub
 
     <Fact>
+    Public Sub 关窗时平时问题记录随班级启用和禁用()
+        Dim f = Kai()
+        Assert.False(frmmain.平时问题记录ToolStripMenuItem.Enabled)
+        Daoru(f, "2", "张三")
+        f.Close()
+        Assert.True(frmmain.平时问题记录ToolStripMenuItem.Enabled)
+        f = New frmmingdan : f.Show()
+        f.list1banji.SelectedIndex = 0
+        Using d As New Duihua("!Yes")
+            f.delbanji.PerformClick()
+        End Using
+        f.Close()
+        Assert.False(frmmain.平时问题记录ToolStripMenuItem.Enabled)
+        Guan(f)
+    End Sub
+
+    <Fact>
     Public Sub 添加和改名学生_同名时提示()
         Dim f = Kai()
         Daoru(f, "2", "张三", "李四")
