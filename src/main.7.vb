@@ -230,9 +230,10 @@ Partial Public Class main
         showactstate()
     End Sub
 
-    '右键菜单弹出时记下它属于哪个列表：1 未完成列表，2 已完成列表，0 任务列表
+    '右键菜单弹出时记下它属于哪个列表：1 未完成列表，2 已完成列表，0 任务列表；“执行”只给任务列表
     Private Sub ContextMenuStrip3_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip3.Opening
         havedolistfathercontrol = IIf(ContextMenuStrip3.SourceControl Is listnodo, 1, IIf(ContextMenuStrip3.SourceControl Is listhavedone, 2, 0))
+        cmdtransact.Available = (havedolistfathercontrol = 0) : ToolStripSeparator7.Available = cmdtransact.Available
     End Sub
 
     Private Sub cmdamend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdamend.Click

@@ -69,8 +69,13 @@ Public Class TaskTests
         XinKu()
         frmmain = New main
         frmmain.Show()
+        ' 菜单在任务列表上才有“执行”
+        frmmain.TabControl1.SelectedIndex = 1
+        Caidan(frmmain.lsttask, Nothing)
+        Assert.True(frmmain.cmdtransact.Available AndAlso frmmain.ToolStripSeparator7.Available)
         frmmain.TabControl1.SelectedIndex = 2
         Caidan(frmmain.listnodo, Nothing)
+        Assert.False(frmmain.cmdtransact.Available OrElse frmmain.ToolStripSeparator7.Available)
         Using d As New Duihua("开会")
             frmmain.cmdadd.PerformClick()
         End Using
@@ -85,6 +90,7 @@ Public Class TaskTests
         frmmain.listnodo.SelectedIndex = frmmain.listnodo.Items.IndexOf("备课")
         Diaoyong(frmmain, "listnodo_DoubleClick", Nothing, EventArgs.Empty)
         Caidan(frmmain.listhavedone, "备课")
+        Assert.False(frmmain.cmdtransact.Available)
         Using d As New Duihua("备好课")
             frmmain.cmdamend.PerformClick()
         End Using
