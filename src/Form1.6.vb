@@ -68,6 +68,7 @@ Partial Public Class Form1
                         End If
 
                         listfresh()
+                        dancilishifresh()
                         lishisum()
 
                         '添加字符到本地已处理试卷列表

@@ -233,6 +233,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub 试卷错误_记下即刷新当前任务记录()
+        Dim f = Dakai()
+        Ceshi(f)
+        Jicuo(f, 1, 0, 0, 1)
+        Jicuo(f, 1, 0, 1, 1)
+        Assert.Equal("历史总计2人", f.Label6.Text)
+        Assert.Equal("李四,王五", Xiang(f.list2danci))
+        Guan(f)
+    End Sub
+
+    <Fact>
     Public Sub 未处理问题_逐个解决和全部完成()
         Dim f = Dakai()
         Tianjia(f, 0, "作业一", "作业二")
