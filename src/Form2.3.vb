@@ -304,6 +304,13 @@ Partial Public Class Form2
             For Each i As Object In listkaoshiname.SelectedIndices
                 paiming(listkaoshiname.Items(i).ToString)
             Next
+            '排名后数据视图和班级表回到所选的考试（分数录入写的那一个）
+            If listkaoshiname.SelectedIndex <> -1 Then
+                dv.Table = ds.Tables(listkaoshiname.Text)
+                ds.Tables("shejibanji").Clear()
+                cmd.CommandText = "select distinct 班级 as 表名 from " & listkaoshiname.Text
+                da.Fill(ds, "shejibanji")
+            End If
             listxueshengfresh()
             If listkaoshiname.SelectedIndices.Count <> 0 Then
                 MsgBox("成功刷新排名！", MsgBoxStyle.Information, "成功")

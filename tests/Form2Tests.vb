@@ -52,6 +52,14 @@ Public Class Form2Tests
         Next
     End Sub
 
+    ''' <summary>在录分框输入拼音首字母，按空格选中学生，再输入分数按空格保存。</summary>
+    Private Sub Lufen(ByVal shou As String, ByVal fen As String)
+        f.txt1shou.Text = shou
+        Dian("txt1shou_KeyUp", New KeyEventArgs(Keys.Space))
+        f.txt1fenshu.Text = fen
+        Dian("txt1fenshu_KeyDown", New KeyEventArgs(Keys.Space))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each x In Application.OpenForms.Cast(Of Form).ToList
             x.Dispose()
@@ -154,10 +162,7 @@ Public Class Form2Tests
         Assert.Equal("共3人", f.Label5.Text)
         Dian("txt1shou_DoubleClick")
         Assert.True(f.txt1fenshu.Enabled)
-        f.txt1shou.Text = "zs"
-        Dian("txt1shou_KeyUp", New KeyEventArgs(Keys.Space))
-        f.txt1fenshu.Text = "92"
-        Dian("txt1fenshu_KeyDown", New KeyEventArgs(Keys.Space))
+        Lufen("zs", "92")
         Assert.Equal(92.0, Cha("select 分数 from 期中 where 姓名='张三'"))
         Assert.Matches("^张三 +92$", f.list1xuesheng.Text)
         Assert.Equal(30.67, CType(f.datagridjunfen.DataSource, DataTable).Rows(0)(1))
@@ -178,12 +183,27 @@ Public Class Form2Tests
         End Using
         Assert.Equal(2L, Cha("select 班级排名 from 期中 where 姓名='王五'"))
         Assert.Equal(1L, Cha("select 班级排名 from 期中 where 姓名='赵六'"))
-        f.txt1shou.Text = "ww"
-        Dian("txt1shou_KeyUp", New KeyEventArgs(Keys.Space))
-        f.txt1fenshu.Text = "85"
-        Dian("txt1fenshu_KeyDown", New KeyEventArgs(Keys.Space))
+        Lufen("ww", "85")
         Assert.Equal(85.0, Cha("select 分数 from 期中 where 姓名='王五'"))
         Assert.Equal(92.0, Cha("select 分数 from 期中 where 姓名='张小三'"))
+    End Sub
+
+    <Fact>
+    Public Sub 几次考试一起排名后_录分写入列表所示的考试()
+        XinKuBanJi()
+        KaoShi("月考", 1, "高一（1）班,张三,60,0", "高一（1）班,李四,50,0")
+        KaoShi("期中", 2, "高一（1）班,张三,70,0", "高一（1）班,李四,80,0")
+        Dakai()
+        Xuan(0, 1)
+        f.list1banji.SelectedIndex = 0
+        Using d As New Duihua()
+            Dian("cmd1freshpaiming_Click")
+        End Using
+        Assert.Equal("月考", f.listkaoshiname.Text)
+        Assert.Matches("^张三 +60$", f.list1xuesheng.Items(1))
+        Lufen("zs", "92")
+        Assert.Equal(92.0, Cha("select 分数 from 月考 where 姓名='张三'"))
+        Assert.Equal(70.0, Cha("select 分数 from 期中 where 姓名='张三'"))
     End Sub
 
     <Fact>
