@@ -105,12 +105,12 @@ Public Class MingdanTests
     Public Sub 添加和改名学生_同名时提示()
         Dim f = Kai()
         Daoru(f, "2", "张三", "李四")
-        f.txtshou.Text = "赵六"
+        f.txtshou.Text = "王琪"
         Using d As New Duihua("!Yes")
             f.cmdadd.PerformClick()
         End Using
-        Assert.Equal("ZL", Cha("select 大写 from [初三（2）班] where 姓名='赵六'"))
-        Assert.EndsWith("入校。", CStr(Cha("select 备注 from [初三（2）班] where 姓名='赵六'")))
+        Assert.Equal("WQ", Cha("select 大写 from [初三（2）班] where 姓名='王琪'"))
+        Assert.EndsWith("入校。", CStr(Cha("select 备注 from [初三（2）班] where 姓名='王琪'")))
         Assert.Equal("共3人", f.Label2.Text)
         f.txtshou.Text = "张三"
         Using d As New Duihua("!Yes")
@@ -118,12 +118,12 @@ Public Class MingdanTests
             Assert.Equal("已存在同名学生，为了防止出错，请改名！", d.Xiaoxi.Last)
         End Using
         Assert.Equal(1L, Cha("select count(*) from [初三（2）班] where 姓名='张三'"))
-        f.listxuesheng.SelectedItem = "赵六"
-        f.txtshou.Text = "孙七"
+        f.listxuesheng.SelectedItem = "王琪"
+        f.txtshou.Text = "朱镕基"
         f.cmdalter.PerformClick()
-        Assert.Equal("SQ", Cha("select 大写 from [初三（2）班] where 姓名='孙七'"))
-        Assert.Equal(0L, Cha("select count(*) from [初三（2）班] where 姓名='赵六'"))
-        Assert.Equal("孙七", f.listxuesheng.Text)
+        Assert.Equal("ZJ", Cha("select 大写 from [初三（2）班] where 姓名='朱镕基'"))
+        Assert.Equal(0L, Cha("select count(*) from [初三（2）班] where 姓名='王琪'"))
+        Assert.Equal("朱镕基", f.listxuesheng.Text)
         Guan(f)
     End Sub
 
