@@ -106,10 +106,6 @@ Public Class TaskTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In TixingTests.Tixing()
-            f.Dispose()
-        Next
-        frmmain?.Dispose()
-        frmmain = Nothing
+        TixingTests.Guanbi()
     End Sub
 End Class

@@ -21,19 +21,24 @@ Public Class TixingTests
         Return t.AddMilliseconds(-t.Millisecond)
     End Function
 
-    <Fact>
-    Public Sub 上课前弹出节次和班级并播放提醒声音()
-        XinKu()
-        ' 提前时间默认 5 分钟：这一节在 5 分 3 秒后开始，3 秒后该提醒
-        Dim t = Zhengmiao(3)
-        Dim kaishi = Format(t.AddMinutes(5), "HH:mm:ss"), jieshu = Format(t.AddMinutes(50), "HH:mm:ss")
-        Zhixing("insert into kebiao values('" & kaishi & "','" & jieshu & "','第一节'," &
+    ''' <summary>第一节课（单周七天都是高一（1）班）在 t 的 5 分钟后开始；开主窗口，到 t 时走一次 Timer1，返回唯一弹出的提醒窗口。</summary>
+    Private Shared Function Shangke(ByVal t As Date) As frmtixing
+        Zhixing("insert into kebiao values('" & Format(t.AddMinutes(5), "HH:mm:ss") & "','" & Format(t.AddMinutes(50), "HH:mm:ss") & "','第一节'," &
                 "'高一（1）班','高一（1）班','高一（1）班','高一（1）班','高一（1）班','高一（1）班','高一（1）班'," &
                 "'――――','――――','――――','――――','――――','――――','――――',0)")
         frmmain = New main
         frmmain.Show()
         DaoShiChufa(t, "Timer1_Tick")
-        Dim f = Assert.Single(Tixing())
+        Return Assert.Single(Tixing())
+    End Function
+
+    <Fact>
+    Public Sub 上课前弹出节次和班级并播放提醒声音()
+        XinKu()
+        ' 提前时间默认 5 分钟：这一节在 5 分 3 秒后开始，3 秒后该提醒
+        Dim t = Zhengmiao(3)
+        Dim f = Shangke(t)
+        Dim kaishi = Format(t.AddMinutes(5), "HH:mm:ss"), jieshu = Format(t.AddMinutes(50), "HH:mm:ss")
         Assert.Equal(kaishi & "―" & jieshu & vbNewLine & "第一节" & vbNewLine & "高一（1）班", f.lbltixing.Text)
         Assert.Equal(shengyindizhi, f.wmp1.URL)
         Assert.EndsWith("tixing.mp3", f.wmp1.URL)
@@ -44,14 +49,7 @@ Public Class TixingTests
     Public Sub 不播放声音时上课提醒不出声()
         XinKu()
         Zhixing("update shezhi set 值='否' where 项目='播放声音'")
-        Dim t = Zhengmiao(3)
-        Zhixing("insert into kebiao values('" & Format(t.AddMinutes(5), "HH:mm:ss") & "','" & Format(t.AddMinutes(50), "HH:mm:ss") & "','第一节'," &
-                "'高一（1）班','高一（1）班','高一（1）班','高一（1）班','高一（1）班','高一（1）班','高一（1）班'," &
-                "'――――','――――','――――','――――','――――','――――','――――',0)")
-        frmmain = New main
-        frmmain.Show()
-        DaoShiChufa(t, "Timer1_Tick")
-        Dim f = Assert.Single(Tixing())
+        Dim f = Shangke(Zhengmiao(3))
         Assert.Null(f.wmp1.URL)
     End Sub
 
@@ -94,11 +92,16 @@ Public Class TixingTests
         Assert.Equal({"关    机", "重新启动", "注    销"}, Tixing().Select(Function(f) f.lbltixing.Text).ToArray())
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    ''' <summary>关掉提醒窗口和主窗口（定时任务的测试也用）。</summary>
+    Friend Shared Sub Guanbi()
         For Each f In Tixing()
             f.Dispose()
         Next
         frmmain?.Dispose()
         frmmain = Nothing
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Guanbi()
     End Sub
 End Class
