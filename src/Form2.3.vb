@@ -301,16 +301,10 @@ Partial Public Class Form2
         If listkaoshiname.Items.Count <> 0 Then
             ' Rankings are refreshed for every selected exam, and the success message appears only
             ' if at least one is selected.
-            For Each i As Object In listkaoshiname.SelectedIndices
-                paiming(listkaoshiname.Items(i).ToString)
+            '倒着排，最后排的是所选的第一个考试（分数录入写的那一个），数据视图和班级表停在它上面
+            For i As Integer = listkaoshiname.SelectedIndices.Count - 1 To 0 Step -1
+                paiming(listkaoshiname.Items(listkaoshiname.SelectedIndices(i)).ToString)
             Next
-            '排名后数据视图和班级表回到所选的考试（分数录入写的那一个）
-            If listkaoshiname.SelectedIndex <> -1 Then
-                dv.Table = ds.Tables(listkaoshiname.Text)
-                ds.Tables("shejibanji").Clear()
-                cmd.CommandText = "select distinct 班级 as 表名 from " & listkaoshiname.Text
-                da.Fill(ds, "shejibanji")
-            End If
             listxueshengfresh()
             If listkaoshiname.SelectedIndices.Count <> 0 Then
                 MsgBox("成功刷新排名！", MsgBoxStyle.Information, "成功")
