@@ -161,7 +161,7 @@ Partial Public Class main
                 Case 1
                     SendMessage(Me.Handle, WM_APPCOMMAND, Me.Handle.ToInt32, APPCOMMAND_VOLUME_DOWN << 16)
                 Case 2
-                    SendMessage(Me.Handle, WM_APPCOMMAND, Me.Handle.ToInt32, APPCOMMAND_VOLUME_MUTE << 16)
+                    cmdmute_Click(cmdmute, EventArgs.Empty)
                 Case 3
                     cmdlockscreen_Click(cmdlockscreen, EventArgs.Empty)
             End Select
