@@ -318,6 +318,7 @@ Partial Public Class Form2
                         sss = sss & str(n) & ","
                     Next
                     sss = Microsoft.VisualBasic.Left(sss, Len(sss) - 1)
+                    ds.Tables(student).Rows(m).Item(2) = sss
                     cmd.CommandText = "update " & student & " set 错误率=? where 姓名=?"
                     cmd.Parameters.AddWithValue("@cuowulv", sss)
                     cmd.Parameters.AddWithValue("@xingming", ds.Tables(student).Rows(m).Item(0))
@@ -337,6 +338,7 @@ Partial Public Class Form2
         cmd.ExecuteNonQuery()
         cmd.Parameters.Clear()
         ds.Tables("kaoshiname").Rows.RemoveAt(listkaoshiname.SelectedIndex)
+        ds.Tables.Remove(listkaoshiname.Text)
         listkaoshiname.Items.RemoveAt(listkaoshiname.SelectedIndex)
         MsgBox("成功删除该考试成绩表！", MsgBoxStyle.Information, "提醒")
         If wz <= listkaoshiname.Items.Count - 1 Then

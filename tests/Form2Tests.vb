@@ -118,7 +118,7 @@ Public Class Form2Tests
         XinKuBanJi()
         KaoShi("月考", 1, "高一（1）班,张三,70,1")
         KaoShi("期中", 2, "高一（1）班,张三,80,1")
-        Zhixing("update 高一（1）班 set 错误率='3;5,无,无' where 姓名='张三'")
+        Zhixing("update 高一（1）班 set 错误率='3;5,4,无' where 姓名='张三'")
         Dakai()
         Xuan(0)
         f.txtbeizhu.Text = "第一次月考"
@@ -140,9 +140,21 @@ Public Class Form2Tests
         End Using
         Assert.Equal(0L, Cha("select count(*) from sqlite_master where name='十月月考'"))
         Assert.Equal({"期中"}, f.listkaoshiname.Items.Cast(Of String))
-        Assert.Equal("无,无,无", Cha("select substr(错误率,1,5) from 高一（1）班 where 姓名='张三'"))
+        Assert.Equal("无,4,无", Cha("select substr(错误率,1,5) from 高一（1）班 where 姓名='张三'"))
         Assert.Equal("期中", f.listkaoshiname.Text)
         Assert.Equal("", f.txtbeizhu.Text)
+        ' 同名再建：只有新表的学生；再删另一次考试，已清掉的位置不回来
+        f.txt1xinjian.Text = "十月月考"
+        Using d As New Duihua()
+            Dian("cmd1xinjian_Click")
+        End Using
+        f.list1banji.SelectedIndex = 0
+        Assert.Equal("共3人", f.Label5.Text)
+        Xuan(0)
+        Using d As New Duihua("!Yes")
+            Dian("cmd1del_Click")
+        End Using
+        Assert.Equal("无,无,无", Cha("select substr(错误率,1,5) from 高一（1）班 where 姓名='张三'"))
     End Sub
 
     <Fact>
