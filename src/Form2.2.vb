@@ -75,6 +75,13 @@ Partial Public Class Form2
         frmmain.考试成绩处理ToolStripMenuItem.Enabled = True
     End Sub
 
+    '考试名称要作表名：只收文字、数字、下划线和全角括号，不以数字开头
+    Private Function kaoshimingcheck(ByVal name As String) As Boolean
+        If System.Text.RegularExpressions.Regex.IsMatch(name, "^(?![0-9])[\p{L}\p{N}_（）]+$") Then Return True
+        MsgBox("考试名称只能含文字、数字、下划线和全角括号，且不能以数字开头！", MsgBoxStyle.Exclamation, "警告")
+        Return False
+    End Function
+
     '新建考试 
     Private Sub cmd1xinjian_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1xinjian.Click
         If Trim(txt1xinjian.Text) = "" Then
@@ -82,6 +89,7 @@ Partial Public Class Form2
             txt1xinjian.Focus()
             Exit Sub
         End If
+        If Not kaoshimingcheck(Trim(txt1xinjian.Text)) Then Exit Sub
         Dim reader As OleDbDataReader
         cmd.CommandText = "select fenke.分科 from kaoshiname,fenke where kaoshiname.分科标志=fenke.标志 and kaoshiname.考试名称=?"
         cmd.Parameters.AddWithValue("@name", Trim(txt1xinjian.Text))
@@ -107,6 +115,9 @@ Partial Public Class Form2
                 Exit For
             End If
         Next
+        '在学生成绩表中创建表       
+        cmd.CommandText = "select * into " & Trim(txt1xinjian.Text) & " from chengjimodel"
+        cmd.ExecuteNonQuery()
         cmd.CommandText = "insert into kaoshiname values(?," & pm & "," & bytefenke & ",?," & wz & ",'','无','无','无')"
         cmd.Parameters.AddWithValue("@name", Trim(txt1xinjian.Text))
         cmd.Parameters.AddWithValue("@beizhu", txtbeizhu.Text)
@@ -123,9 +134,6 @@ Partial Public Class Form2
         dr_kao(7) = "无"
         dr_kao(8) = "无"
         ds.Tables("kaoshiname").Rows.Add(dr_kao)
-        '在学生成绩表中创建表       
-        cmd.CommandText = "select * into " & Trim(txt1xinjian.Text) & " from chengjimodel"
-        cmd.ExecuteNonQuery()
         '将该表中插入所有学生的名单，成绩字段为0
         Dim stt As String
         For i As Integer = 0 To ds.Tables("list").Rows.Count - 1
@@ -157,6 +165,7 @@ Partial Public Class Form2
             txt1daoru.Focus()
             Exit Sub
         End If
+        If Not kaoshimingcheck(Trim(txt1daoru.Text)) Then Exit Sub
         Dim reader As OleDbDataReader
         cmd.CommandText = "select fenke.分科 from kaoshiname,fenke where kaoshiname.分科标志=fenke.标志 and kaoshiname.考试名称=?"
         cmd.Parameters.AddWithValue("@name", Trim(txt1daoru.Text))
@@ -192,6 +201,9 @@ Partial Public Class Form2
                         Exit For
                     End If
                 Next
+                '在学生成绩表中创建表       
+                cmd.CommandText = "select * into " & Trim(txt1daoru.Text) & " from chengjimodel"
+                cmd.ExecuteNonQuery()
                 Dim dr_kao As DataRow = ds.Tables("kaoshiname").NewRow
                 dr_kao(0) = Trim(txt1daoru.Text)
                 dr_kao(1) = pm
@@ -208,9 +220,6 @@ Partial Public Class Form2
                 cmd.Parameters.AddWithValue("@beizhu", txtbeizhu.Text)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
-                '在学生成绩表中创建表       
-                cmd.CommandText = "select * into " & Trim(txt1daoru.Text) & " from chengjimodel"
-                cmd.ExecuteNonQuery()
                 '将导入数据中的学生信息及成绩导入到表中
                 Dim myexcel As New Excel.Application()
                 myexcel.Visible = False
@@ -254,15 +263,15 @@ Partial Public Class Form2
         End If
         Dim rename As String
         rename = InputBox("请输入新的名称！", "重命名", listkaoshiname.Text)
-        If Trim(rename) <> "" Then
+        If Trim(rename) <> "" AndAlso kaoshimingcheck(Trim(rename)) Then
+            '在学生成绩表中创建表
+            cmd.CommandText = "select * into " & rename & " from " & listkaoshiname.Text
+            cmd.ExecuteNonQuery()
             cmd.CommandText = "update kaoshiname set 考试名称=? where 考试名称=?"
             cmd.Parameters.AddWithValue("@newname", rename)
             cmd.Parameters.AddWithValue("@oldname", listkaoshiname.Text)
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            '在学生成绩表中创建表
-            cmd.CommandText = "select * into " & rename & " from " & listkaoshiname.Text
-            cmd.ExecuteNonQuery()
             '删除原有表
             cmd.CommandText = "drop table " & listkaoshiname.Text
             cmd.ExecuteNonQuery()

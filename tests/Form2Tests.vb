@@ -68,7 +68,7 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
-    Public Sub 新建考试每个学生零分_空名和重名被拒()
+    Public Sub 新建考试每个学生零分_空名重名和带空格的名被拒()
         XinKuBanJi()
         Dakai()
         f.txt1xinjian.Text = "期中"
@@ -85,6 +85,11 @@ Public Class Form2Tests
             Dian("cmd1xinjian_Click")
             Assert.Contains("考试名称不能为空", d.Xiaoxi.Single)
         End Using
+        f.txt1xinjian.Text = "期中 考试"
+        Using d As New Duihua()
+            Dian("cmd1xinjian_Click")
+            Assert.Contains("考试名称只能含文字、数字、下划线和全角括号", d.Xiaoxi.Single)
+        End Using
         f.txt1xinjian.Text = "期中"
         Using d As New Duihua()
             Dian("cmd1xinjian_Click")
@@ -94,7 +99,7 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
-    Public Sub 导入考试读表格文件并排名()
+    Public Sub 导入考试读表格文件并排名_数字开头的名被拒()
         XinKuBanJi()
         BanJi("高二（1）班", "钱七")
         Zhixing("update list set 分科标志=2 where 表名='高二（1）班'")
@@ -111,6 +116,12 @@ Public Class Form2Tests
         Assert.Equal("1,2,2", String.Join(",", {"李四", "张三", "王五"}.Select(Function(x) Cha("select 班级排名 from 期中 where 姓名='" & x & "'"))))
         Assert.Equal("期中", f.listkaoshiname.Text)
         Assert.Equal({"高一（1）班"}, f.list1banji.Items.Cast(Of String))
+        f.txt1daoru.Text = "2024期末"
+        Using d As New Duihua(wenjian)
+            Dian("cmd1daoru_Click")
+            Assert.Contains("不能以数字开头", d.Xiaoxi.Single)
+        End Using
+        Assert.Equal(1L, Cha("select count(*) from kaoshiname"))
     End Sub
 
     <Fact>
@@ -124,6 +135,15 @@ Public Class Form2Tests
         f.txtbeizhu.Text = "第一次月考"
         Dian("cmdzuoyebeizhusave_Click")
         Assert.Equal("第一次月考", Cha("select 备注 from kaoshiname where 考试名称='月考'"))
+        Using d As New Duihua("十月 月考")
+            Dian("cmdrename_Click")
+            Assert.Contains("考试名称只能含文字、数字、下划线和全角括号", d.Xiaoxi.Single)
+        End Using
+        ' 改成已有的考试名：复制成绩表失败，考试名称表不变
+        Using d As New Duihua("期中")
+            Assert.ThrowsAny(Of Exception)(Sub() Dian("cmdrename_Click"))
+        End Using
+        Assert.Equal(1L, Cha("select count(*) from kaoshiname where 考试名称='月考'"))
         Using d As New Duihua("十月月考")
             Dian("cmdrename_Click")
         End Using
