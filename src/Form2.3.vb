@@ -40,16 +40,19 @@ Partial Public Class Form2
                 exlSheet1.Cells(i, 3).value = a(2)
                 i = i + 1
             Loop
-            exlbook1.SaveAs(Filename:=mysaveFileDialog.FileName)
-            ' Quitting Excel and dropping every reference before GC.Collect lets the hidden Excel
-            ' process exit instead of staying in memory.
-            exlapp1.Application.Quit()
-            exlapp1 = Nothing
-            exlbook1 = Nothing
-            exlSheet1 = Nothing
-            ' The reader has to be closed before the shared command runs another query.
-            a.Close()
-            GC.Collect()
+            Try
+                exlbook1.SaveAs(Filename:=mysaveFileDialog.FileName)
+            Finally
+                ' Quitting Excel and dropping every reference before GC.Collect lets the hidden Excel
+                ' process exit instead of staying in memory, also when saving fails.
+                exlapp1.Application.Quit()
+                exlapp1 = Nothing
+                exlbook1 = Nothing
+                exlSheet1 = Nothing
+                ' The reader has to be closed before the shared command runs another query.
+                a.Close()
+                GC.Collect()
+            End Try
             MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
         Else
             Exit Sub

@@ -154,13 +154,16 @@ Partial Public Class Form2
                     Next
                 End With
                 ' Quitting Excel, dropping every reference and forcing a collection lets the
-                ' hidden Excel process end once the file is saved.
-                wb.SaveAs(saveexcel.FileName)
-                apl.Application.Quit()
-                apl = Nothing
-                wb = Nothing
-                ws = Nothing
-                GC.Collect()
+                ' hidden Excel process end once the file is saved, or when saving fails.
+                Try
+                    wb.SaveAs(saveexcel.FileName)
+                Finally
+                    apl.Application.Quit()
+                    apl = Nothing
+                    wb = Nothing
+                    ws = Nothing
+                    GC.Collect()
+                End Try
                 MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
             End If
         ElseIf zongfenflag = 2 Then

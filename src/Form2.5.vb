@@ -206,14 +206,17 @@ Partial Public Class Form2
             Next j
         Next i
 
-        excelbook.SaveAs(savename)
         ' Quitting, dropping the references and collecting lets the COM objects be released so the
-        ' Excel process can end.
-        excelapp.Application.Quit()
-        excelapp = Nothing
-        excelbook = Nothing
-        worksheet1 = Nothing
-        GC.Collect()
+        ' Excel process can end, also when saving fails.
+        Try
+            excelbook.SaveAs(savename)
+        Finally
+            excelapp.Application.Quit()
+            excelapp = Nothing
+            excelbook = Nothing
+            worksheet1 = Nothing
+            GC.Collect()
+        End Try
         MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
 
     End Sub
