@@ -177,7 +177,7 @@ Partial Public Class Form2
             ' gives 1 + 2×2 = 5, so Space(5) pads it to 10.
             Dim i As Integer = Len(dv(list1xuesheng.SelectedIndex)(1)) - Len(Replace(dv(list1xuesheng.SelectedIndex)(1), " ", ""))
             i = i + Len(Replace(dv(list1xuesheng.SelectedIndex)(1), " ", "")) * 2
-            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(10 - i) & dv(list1xuesheng.SelectedIndex)(2)
+            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(Math.Max(10 - i, 0)) & dv(list1xuesheng.SelectedIndex)(2)
             Dim a As Object
             cmd.CommandText = "select avg(分数) from " & listkaoshiname.Text & " where 班级=?"
             cmd.Parameters.AddWithValue("@banji", list1banji.Text)
@@ -221,7 +221,7 @@ Partial Public Class Form2
                     leng = leng + 2
                 End If
             Next
-            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(10 - leng) & dv(list1xuesheng.SelectedIndex)(2)
+            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(Math.Max(10 - leng, 0)) & dv(list1xuesheng.SelectedIndex)(2)
             list1xuesheng.SelectedIndex = oldindex
         End If
     End Sub

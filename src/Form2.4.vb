@@ -81,7 +81,7 @@ Partial Public Class Form2
                 For j = 1 To Len(xingming(i))
                     If Asc(Mid(xingming(i), j, 1)) >= 0 And Asc(Mid(xingming(i), j, 1)) <= 255 Then blen = blen + 1 Else blen = blen + 2
                 Next
-                zongname(i) = xingming(i) & Space(16 - blen)
+                zongname(i) = xingming(i) & Space(Math.Max(16 - blen, 0))
                 For j = 0 To kaoshi.Length - 1
                     zongname(i) = zongname(i) & mingci(xingming(i))(j) & Space(8 - Len(mingci(xingming(i))(j)))
                 Next

@@ -40,9 +40,9 @@ Partial Public Class Form2
                         chushuliang = chushuliang + 2
                     End If
                 Next k
-                ' Names must fit within 10 display columns, because Space raises an error on a
-                ' negative count.
-                list1xuesheng.Items.Add(dv(i).Item(1) & Space(10 - chushuliang) & dv(i).Item(2))
+                ' A name wider than 10 display columns gets no padding, because Space raises an
+                ' error on a negative count.
+                list1xuesheng.Items.Add(dv(i).Item(1) & Space(Math.Max(10 - chushuliang, 0)) & dv(i).Item(2))
                 ' Reset here so each pupil's width is counted from zero.
                 chushuliang = 0
             Next i

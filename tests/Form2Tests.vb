@@ -189,6 +189,23 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
+    Public Sub 宽过十列的姓名_列出_录分_改名()
+        XinKuBanJi()
+        KaoShi("期中", 1, "高一（1）班,阿依古丽·买买提艾力江,0,0", "高一（1）班,张三,0,0")
+        Dakai()
+        f.list1banji.SelectedIndex = 0
+        Assert.Equal("共2人", f.Label5.Text)
+        Dian("txt1shou_DoubleClick")
+        Lufen("ayg", "88")
+        Assert.Equal("阿依古丽·买买提艾力江88", f.list1xuesheng.Text)
+        Assert.Equal(44.0, CType(f.datagridjunfen.DataSource, DataTable).Rows(0)(1))
+        Using d As New Duihua("阿依古丽·买买提·艾力江")
+            Dian("cmd1rename_Click")
+        End Using
+        Assert.Equal("阿依古丽·买买提·艾力江88", f.list1xuesheng.Text)
+    End Sub
+
+    <Fact>
     Public Sub 几次考试一起排名后_录分写入列表所示的考试()
         XinKuBanJi()
         KaoShi("月考", 1, "高一（1）班,张三,60,0", "高一（1）班,李四,50,0")
