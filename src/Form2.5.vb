@@ -93,6 +93,8 @@ Partial Public Class Form2
             i = i + 1
         Loop
         myrs.Close()
+        ' An exam with no rows yet leaves bianliang Nothing and the class lists empty.
+        If bianliang Is Nothing Then Exit Sub
         'bianliang 按班级数字大小排序
         For j = 1 To bianliang.Length - 1
             For k = 0 To bianliang.Length - 1 - j

@@ -206,6 +206,18 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
+    Public Sub 还没有成绩的考试_选中后班级列表为空()
+        XinKuBanJi()
+        KaoShi("期中", 1)
+        KaoShi("期末", 2, "高一（1）班,张三,80,1")
+        Dakai()
+        Xuan(0)
+        Assert.Empty(f.list1banji.Items)
+        Xuan(1)
+        Assert.Equal({"高一（1）班"}, f.list1banji.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub 几次考试一起排名后_录分写入列表所示的考试()
         XinKuBanJi()
         KaoShi("月考", 1, "高一（1）班,张三,60,0", "高一（1）班,李四,50,0")
