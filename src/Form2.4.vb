@@ -382,6 +382,11 @@ Partial Public Class Form2
                 ' Between expects two numbers separated by one space, such as "60 90". Val turns a
                 ' non-numeric part into 0.
                 Dim serv As String() = Split(Trim(txt3saixuan.Text), " ")
+                If UBound(serv) < 1 Then
+                    MsgBox("请输入两个分数，中间用空格隔开！", MsgBoxStyle.Information, "提示")
+                    txt3saixuan.Focus()
+                    Exit Sub
+                End If
                 cmd.Parameters.AddWithValue("@fenshu1", Val(serv(0)))
                 cmd.Parameters.AddWithValue("@fenshu2", Val(serv(1)))
             Else

@@ -262,6 +262,15 @@ Public Class Form2Tests
         Dian("cmd2chaxun_Click")
         Assert.Equal({"张三:1", "李四:2"}, gaixie.Rows.Cast(Of DataRow).Select(Function(r) r("姓名") & ":" & r("查询排名")))
         Assert.Equal("ZS", gaixie.Rows(0)("大写"))
+        f.com3yunsuan.SelectedItem = "Between"
+        f.txt3saixuan.Text = "60"
+        Using d As New Duihua()
+            Dian("cmd2chaxun_Click")
+            Assert.Equal("请输入两个分数，中间用空格隔开！", d.Xiaoxi.Single)
+        End Using
+        f.txt3saixuan.Text = "60 80"
+        Dian("cmd2chaxun_Click")
+        Assert.Equal({"李四"}, gaixie.Rows.Cast(Of DataRow).Select(Function(r) r("姓名")))
     End Sub
 
     <Fact>
