@@ -94,8 +94,7 @@ Partial Public Class Form2
 #Region "导出名单及"
     Private Sub cmd1daochu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1daochu.Click
         ' k starts at 0 and counts rows under the rising list, then is reset for the falling list.
-        ' As a Byte, it overflows if either list has more than 256 names.
-        Dim k As Byte
+        Dim k As Integer
         Dim saveexcel As New SaveFileDialog()                   '记住还要引入System.IO命名空间
         Dim bijiaobanji() As String
         ' The setting is a comma list. Every element but the last is a compared item, and the last
@@ -172,8 +171,7 @@ Partial Public Class Form2
             saveexcel.FileName = bijiaobanji(bijiaobanji.Length - 1)
             If saveexcel.ShowDialog = DialogResult.OK Then
                 Dim mysw As System.IO.StreamWriter
-                ' i is a Byte, so more than 256 lines in zongname overflow this loop.
-                Dim i As Byte
+                Dim i As Integer
                 mysw = System.IO.File.CreateText(saveexcel.FileName)
                 mysw.WriteLine("比较项目")
                 For i = 0 To bijiaobanji.Length - 2

@@ -274,6 +274,33 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
+    Public Sub 比较结果导出_三百人的名单和长姓名()
+        XinKuBanJi()
+        Dim ren = Enumerable.Range(1, 300)
+        KaoShi("月考", 1, ren.Select(Function(i) "高一（1）班,学生" & i & ",0," & (i + 1)).ToArray)
+        KaoShi("期中", 2, ren.Select(Function(i) "高一（1）班,学生" & i & ",0," & i).ToArray)
+        KaoShi("期末", 3, ren.Select(Function(i) "高一（1）班,学生" & i & ",0," & i).Append("高一（1）班,Muhammad Abdurahman,0,301").ToArray)
+        Dakai()
+        Dim wenjian = Path.Combine(Path.GetTempPath, "名次比较")
+        File.Delete(wenjian & ".xls")
+        File.Delete(wenjian & ".txt")
+        Xuan(0, 1)
+        Dian("cmd1bijiao_Click")
+        Using d As New Duihua(wenjian & ".xls")
+            Dian("cmd1daochu_Click")
+            Assert.Equal("成功导出！", d.Xiaoxi.Single)
+        End Using
+        Assert.Equal(306, File.ReadAllLines(wenjian & ".xls").Length)
+        Xuan(0, 1, 2)
+        Dian("cmd1bijiao_Click")
+        Using d As New Duihua(wenjian & ".txt")
+            Dian("cmd1daochu_Click")
+            Assert.Equal("导出成功！", d.Xiaoxi.Single)
+        End Using
+        Assert.Equal(307, File.ReadAllLines(wenjian & ".txt").Length)
+    End Sub
+
+    <Fact>
     Public Sub 两次考试比较本班名次_多次列总名单_少于两次被拒()
         XinKuBanJi()
         KaoShi("月考", 1, "高一（1）班,张三,0,1", "高一（1）班,李四,0,2", "高一（1）班,王五,0,3", "高一（1）班,孙七,0,4", "高一（1）班,周八,0,5", "高一（2）班,赵六,0,1")
