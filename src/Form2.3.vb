@@ -40,16 +40,19 @@ Partial Public Class Form2
                 exlSheet1.Cells(i, 3).value = a(2)
                 i = i + 1
             Loop
-            exlbook1.SaveAs(Filename:=mysaveFileDialog.FileName)
-            ' Quitting Excel and dropping every reference before GC.Collect lets the hidden Excel
-            ' process exit instead of staying in memory.
-            exlapp1.Application.Quit()
-            exlapp1 = Nothing
-            exlbook1 = Nothing
-            exlSheet1 = Nothing
-            ' The reader has to be closed before the shared command runs another query.
-            a.Close()
-            GC.Collect()
+            Try
+                exlbook1.SaveAs(Filename:=mysaveFileDialog.FileName)
+            Finally
+                ' Quitting Excel and dropping every reference before GC.Collect lets the hidden Excel
+                ' process exit instead of staying in memory, also when saving fails.
+                exlapp1.Application.Quit()
+                exlapp1 = Nothing
+                exlbook1 = Nothing
+                exlSheet1 = Nothing
+                ' The reader has to be closed before the shared command runs another query.
+                a.Close()
+                GC.Collect()
+            End Try
             MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
         Else
             Exit Sub
@@ -174,7 +177,7 @@ Partial Public Class Form2
             ' gives 1 + 2×2 = 5, so Space(5) pads it to 10.
             Dim i As Integer = Len(dv(list1xuesheng.SelectedIndex)(1)) - Len(Replace(dv(list1xuesheng.SelectedIndex)(1), " ", ""))
             i = i + Len(Replace(dv(list1xuesheng.SelectedIndex)(1), " ", "")) * 2
-            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(10 - i) & dv(list1xuesheng.SelectedIndex)(2)
+            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(Math.Max(10 - i, 0)) & dv(list1xuesheng.SelectedIndex)(2)
             Dim a As Object
             cmd.CommandText = "select avg(分数) from " & listkaoshiname.Text & " where 班级=?"
             cmd.Parameters.AddWithValue("@banji", list1banji.Text)
@@ -218,7 +221,7 @@ Partial Public Class Form2
                     leng = leng + 2
                 End If
             Next
-            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(10 - leng) & dv(list1xuesheng.SelectedIndex)(2)
+            list1xuesheng.Items(list1xuesheng.SelectedIndex) = dv(list1xuesheng.SelectedIndex)(1) & Space(Math.Max(10 - leng, 0)) & dv(list1xuesheng.SelectedIndex)(2)
             list1xuesheng.SelectedIndex = oldindex
         End If
     End Sub

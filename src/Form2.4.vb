@@ -81,7 +81,7 @@ Partial Public Class Form2
                 For j = 1 To Len(xingming(i))
                     If Asc(Mid(xingming(i), j, 1)) >= 0 And Asc(Mid(xingming(i), j, 1)) <= 255 Then blen = blen + 1 Else blen = blen + 2
                 Next
-                zongname(i) = xingming(i) & Space(16 - blen)
+                zongname(i) = xingming(i) & Space(Math.Max(16 - blen, 0))
                 For j = 0 To kaoshi.Length - 1
                     zongname(i) = zongname(i) & mingci(xingming(i))(j) & Space(8 - Len(mingci(xingming(i))(j)))
                 Next
@@ -94,8 +94,7 @@ Partial Public Class Form2
 #Region "导出名单及"
     Private Sub cmd1daochu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd1daochu.Click
         ' k starts at 0 and counts rows under the rising list, then is reset for the falling list.
-        ' As a Byte, it overflows if either list has more than 256 names.
-        Dim k As Byte
+        Dim k As Integer
         Dim saveexcel As New SaveFileDialog()                   '记住还要引入System.IO命名空间
         Dim bijiaobanji() As String
         ' The setting is a comma list. Every element but the last is a compared item, and the last
@@ -154,13 +153,16 @@ Partial Public Class Form2
                     Next
                 End With
                 ' Quitting Excel, dropping every reference and forcing a collection lets the
-                ' hidden Excel process end once the file is saved.
-                wb.SaveAs(saveexcel.FileName)
-                apl.Application.Quit()
-                apl = Nothing
-                wb = Nothing
-                ws = Nothing
-                GC.Collect()
+                ' hidden Excel process end once the file is saved, or when saving fails.
+                Try
+                    wb.SaveAs(saveexcel.FileName)
+                Finally
+                    apl.Application.Quit()
+                    apl = Nothing
+                    wb = Nothing
+                    ws = Nothing
+                    GC.Collect()
+                End Try
                 MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
             End If
         ElseIf zongfenflag = 2 Then
@@ -169,8 +171,7 @@ Partial Public Class Form2
             saveexcel.FileName = bijiaobanji(bijiaobanji.Length - 1)
             If saveexcel.ShowDialog = DialogResult.OK Then
                 Dim mysw As System.IO.StreamWriter
-                ' i is a Byte, so more than 256 lines in zongname overflow this loop.
-                Dim i As Byte
+                Dim i As Integer
                 mysw = System.IO.File.CreateText(saveexcel.FileName)
                 mysw.WriteLine("比较项目")
                 For i = 0 To bijiaobanji.Length - 2
@@ -379,6 +380,11 @@ Partial Public Class Form2
                 ' Between expects two numbers separated by one space, such as "60 90". Val turns a
                 ' non-numeric part into 0.
                 Dim serv As String() = Split(Trim(txt3saixuan.Text), " ")
+                If UBound(serv) < 1 Then
+                    MsgBox("请输入两个分数，中间用空格隔开！", MsgBoxStyle.Information, "提示")
+                    txt3saixuan.Focus()
+                    Exit Sub
+                End If
                 cmd.Parameters.AddWithValue("@fenshu1", Val(serv(0)))
                 cmd.Parameters.AddWithValue("@fenshu2", Val(serv(1)))
             Else

@@ -40,9 +40,9 @@ Partial Public Class Form2
                         chushuliang = chushuliang + 2
                     End If
                 Next k
-                ' Names must fit within 10 display columns, because Space raises an error on a
-                ' negative count.
-                list1xuesheng.Items.Add(dv(i).Item(1) & Space(10 - chushuliang) & dv(i).Item(2))
+                ' A name wider than 10 display columns gets no padding, because Space raises an
+                ' error on a negative count.
+                list1xuesheng.Items.Add(dv(i).Item(1) & Space(Math.Max(10 - chushuliang, 0)) & dv(i).Item(2))
                 ' Reset here so each pupil's width is counted from zero.
                 chushuliang = 0
             Next i
@@ -93,6 +93,8 @@ Partial Public Class Form2
             i = i + 1
         Loop
         myrs.Close()
+        ' An exam with no rows yet leaves bianliang Nothing and the class lists empty.
+        If bianliang Is Nothing Then Exit Sub
         'bianliang 按班级数字大小排序
         For j = 1 To bianliang.Length - 1
             For k = 0 To bianliang.Length - 1 - j
@@ -206,14 +208,17 @@ Partial Public Class Form2
             Next j
         Next i
 
-        excelbook.SaveAs(savename)
         ' Quitting, dropping the references and collecting lets the COM objects be released so the
-        ' Excel process can end.
-        excelapp.Application.Quit()
-        excelapp = Nothing
-        excelbook = Nothing
-        worksheet1 = Nothing
-        GC.Collect()
+        ' Excel process can end, also when saving fails.
+        Try
+            excelbook.SaveAs(savename)
+        Finally
+            excelapp.Application.Quit()
+            excelapp = Nothing
+            excelbook = Nothing
+            worksheet1 = Nothing
+            GC.Collect()
+        End Try
         MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
 
     End Sub

@@ -221,6 +221,35 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
+    Public Sub 宽过十列的姓名_列出_录分_改名()
+        XinKuBanJi()
+        KaoShi("期中", 1, "高一（1）班,阿依古丽·买买提艾力江,0,0", "高一（1）班,张三,0,0")
+        Dakai()
+        f.list1banji.SelectedIndex = 0
+        Assert.Equal("共2人", f.Label5.Text)
+        Dian("txt1shou_DoubleClick")
+        Lufen("ayg", "88")
+        Assert.Equal("阿依古丽·买买提艾力江88", f.list1xuesheng.Text)
+        Assert.Equal(44.0, CType(f.datagridjunfen.DataSource, DataTable).Rows(0)(1))
+        Using d As New Duihua("阿依古丽·买买提·艾力江")
+            Dian("cmd1rename_Click")
+        End Using
+        Assert.Equal("阿依古丽·买买提·艾力江88", f.list1xuesheng.Text)
+    End Sub
+
+    <Fact>
+    Public Sub 还没有成绩的考试_选中后班级列表为空()
+        XinKuBanJi()
+        KaoShi("期中", 1)
+        KaoShi("期末", 2, "高一（1）班,张三,80,1")
+        Dakai()
+        Xuan(0)
+        Assert.Empty(f.list1banji.Items)
+        Xuan(1)
+        Assert.Equal({"高一（1）班"}, f.list1banji.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub 几次考试一起排名后_录分写入列表所示的考试()
         XinKuBanJi()
         KaoShi("月考", 1, "高一（1）班,张三,60,0", "高一（1）班,李四,50,0")
@@ -265,6 +294,42 @@ Public Class Form2Tests
         Dian("cmd2chaxun_Click")
         Assert.Equal({"张三:1", "李四:2"}, gaixie.Rows.Cast(Of DataRow).Select(Function(r) r("姓名") & ":" & r("查询排名")))
         Assert.Equal("ZS", gaixie.Rows(0)("大写"))
+        f.com3yunsuan.SelectedItem = "Between"
+        f.txt3saixuan.Text = "60"
+        Using d As New Duihua()
+            Dian("cmd2chaxun_Click")
+            Assert.Equal("请输入两个分数，中间用空格隔开！", d.Xiaoxi.Single)
+        End Using
+        f.txt3saixuan.Text = "60 80"
+        Dian("cmd2chaxun_Click")
+        Assert.Equal({"李四"}, gaixie.Rows.Cast(Of DataRow).Select(Function(r) r("姓名")))
+    End Sub
+
+    <Fact>
+    Public Sub 比较结果导出_三百人的名单和长姓名()
+        XinKuBanJi()
+        Dim ren = Enumerable.Range(1, 300)
+        KaoShi("月考", 1, ren.Select(Function(i) "高一（1）班,学生" & i & ",0," & (i + 1)).ToArray)
+        KaoShi("期中", 2, ren.Select(Function(i) "高一（1）班,学生" & i & ",0," & i).ToArray)
+        KaoShi("期末", 3, ren.Select(Function(i) "高一（1）班,学生" & i & ",0," & i).Append("高一（1）班,Muhammad Abdurahman,0,301").ToArray)
+        Dakai()
+        Dim wenjian = Path.Combine(Path.GetTempPath, "名次比较")
+        File.Delete(wenjian & ".xls")
+        File.Delete(wenjian & ".txt")
+        Xuan(0, 1)
+        Dian("cmd1bijiao_Click")
+        Using d As New Duihua(wenjian & ".xls")
+            Dian("cmd1daochu_Click")
+            Assert.Equal("成功导出！", d.Xiaoxi.Single)
+        End Using
+        Assert.Equal(306, File.ReadAllLines(wenjian & ".xls").Length)
+        Xuan(0, 1, 2)
+        Dian("cmd1bijiao_Click")
+        Using d As New Duihua(wenjian & ".txt")
+            Dian("cmd1daochu_Click")
+            Assert.Equal("导出成功！", d.Xiaoxi.Single)
+        End Using
+        Assert.Equal(307, File.ReadAllLines(wenjian & ".txt").Length)
     End Sub
 
     <Fact>
