@@ -226,7 +226,8 @@ Partial Public Class Form1
         txt1list.Text = Replace(Replace(txt1list.Text, vbCrLf, ""), vbLf, "")
         If list1list.SelectedIndex <> -1 And txt1list.Text <> "" Then
             For i = 0 To list1list.Items.Count - 1
-                If Trim(txt1list.Text) = list1list.Items(i) Then
+                ' The entry being changed may keep its own name, so that only its note changes.
+                If Trim(txt1list.Text) = list1list.Items(i) And i <> list1list.SelectedIndex Then
                     MsgBox("该名称已经存在，请重新输入！", vbInformation, "提醒")
                     txt1list.Text = ""
                     txt1list.Focus()

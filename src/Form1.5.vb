@@ -22,9 +22,10 @@ Partial Public Class Form1
         list1list.ClearSelected()
         Dim i As Integer
         For i = 0 To list1list.Items.Count - 1
-            ' Like treats ?, # and [ in the query as pattern characters, not literal text. An
-            ' empty query matches and selects every entry.
-            If list1list.Items.Item(i) Like "*" & txtquery.Text & "*" Then list1list.SetSelected(i, True)
+            ' Like treats ?, # and * in the query as pattern characters, not literal text; a [ is
+            ' written as [[] so that it matches itself. An empty query matches and selects every
+            ' entry.
+            If list1list.Items.Item(i) Like "*" & Replace(txtquery.Text, "[", "[[]") & "*" Then list1list.SetSelected(i, True)
         Next
         lblquery.Text = "查询结果：" & list1list.SelectedIndices.Count.ToString & "条记录"
     End Sub

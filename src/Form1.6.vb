@@ -279,11 +279,12 @@ Partial Public Class Form1
                     u(11) -= 1
 
                     ' The first entry has no comma before it, so its trailing comma is removed
-                    ' instead.
+                    ' instead. A comma is put after the list so that every entry ends in one and
+                    ' only the whole entry matches; the one left at the end is trimmed again.
                     If listweichuli.SelectedIndex = 0 Then
-                        nochulistring = Replace(nochulistring, a(listweichuli.SelectedIndex) & ",", "", 1, -1)
+                        nochulistring = Replace(nochulistring & ",", a(listweichuli.SelectedIndex) & ",", "", 1, 1).TrimEnd(","c)
                     Else
-                        nochulistring = Replace(nochulistring, "," & a(listweichuli.SelectedIndex), "", 1, -1)
+                        nochulistring = Replace(nochulistring & ",", "," & a(listweichuli.SelectedIndex) & ",", ",", 1, -1).TrimEnd(","c)
                     End If
                     listweichuli.Items.RemoveAt(listweichuli.SelectedIndex)
                     If listweichuli.Items.Count <> 0 Then
@@ -311,9 +312,9 @@ Partial Public Class Form1
                     u(9) -= 1
 
                     If listweichuli.SelectedIndex = 0 Then
-                        nochulistring = Replace(nochulistring, a1(listweichuli.SelectedIndex) & ",", "", 1, -1)
+                        nochulistring = Replace(nochulistring & ",", a1(listweichuli.SelectedIndex) & ",", "", 1, 1).TrimEnd(","c)
                     Else
-                        nochulistring = Replace(nochulistring, "," & a1(listweichuli.SelectedIndex), "", 1, -1)
+                        nochulistring = Replace(nochulistring & ",", "," & a1(listweichuli.SelectedIndex) & ",", ",", 1, -1).TrimEnd(","c)
                     End If
                     listweichuli.Items.RemoveAt(listweichuli.SelectedIndex)
                     If listweichuli.Items.Count <> 0 Then

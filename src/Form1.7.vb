@@ -58,11 +58,12 @@ Partial Public Class Form1
                         ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(10) -= 1
                         ' The first token is removed with its trailing comma and later tokens with
                         ' their leading comma, so lishistring stays comma-separated and in step
-                        ' with listlishi.
+                        ' with listlishi. A comma is put after the list so that only the whole token
+                        ' matches ("2," is not cut out of "12,"); the one left at the end is trimmed.
                         If listlishi.SelectedIndex = 0 Then
-                            lishistring = Replace(lishistring, templist(listlishi.SelectedIndex) + ",", "")
+                            lishistring = Replace(lishistring + ",", templist(listlishi.SelectedIndex) + ",", "", 1, 1).TrimEnd(","c)
                         Else
-                            lishistring = Replace(lishistring, "," + templist(listlishi.SelectedIndex), "")
+                            lishistring = Replace(lishistring + ",", "," + templist(listlishi.SelectedIndex) + ",", ",").TrimEnd(","c)
                         End If
                         listlishi.Items.RemoveAt(listlishi.SelectedIndex)
                         If listlishi.Items.Count <> 0 Then
@@ -93,9 +94,9 @@ Partial Public Class Form1
                         ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(3) = tempstring
                         ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(8) -= 1
                         If listlishi.SelectedIndex = 0 Then
-                            lishistring = Replace(lishistring, templist(listlishi.SelectedIndex) + ",", "")
+                            lishistring = Replace(lishistring + ",", templist(listlishi.SelectedIndex) + ",", "", 1, 1).TrimEnd(","c)
                         Else
-                            lishistring = Replace(lishistring, "," + templist(listlishi.SelectedIndex), "")
+                            lishistring = Replace(lishistring + ",", "," + templist(listlishi.SelectedIndex) + ",", ",").TrimEnd(","c)
                         End If
                         listlishi.Items.RemoveAt(listlishi.SelectedIndex)
                         If listlishi.Items.Count <> 0 Then

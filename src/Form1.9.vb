@@ -122,7 +122,7 @@ Partial Public Class Form1
             ' parameters.
             cmd.CommandText = "select 分数 from " & ds.Tables("kaoshiname").Rows(i).Item(0) & " where 班级=? and 姓名=?"
             fsvalue = cmd.ExecuteScalar
-            If fsvalue = Nothing Then
+            If fsvalue Is Nothing Then
                 fsvalue = "未查到"
                 list2kaoshifenshu.Items.Add(fsvalue)
             Else

@@ -477,7 +477,8 @@ Public Class Form1_2
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub banjiload()
-        Dim strtables() As String
+        ' Starts empty, so a subject without classes gives an empty class list.
+        Dim strtables() As String = {}
         cmd.CommandText = "select 表名 from list where 分科标志=" & bytefenke
         ' The class table names are read in database order here and then sorted below.
         Dim reader As OleDb.OleDbDataReader = cmd.ExecuteReader()

@@ -36,6 +36,30 @@ Public Class Form1Tests
         frmmain.Dispose()
     End Sub
 
+    ''' <summary>关掉 Form1，直接在库里写好数据，再像菜单那样重新打开 Form1。</summary>
+    Private Function Chongkai(ByVal f As Form1, ParamArray sql() As String) As Form1
+        f.Close()
+        For Each s In sql
+            Zhixing(s)
+        Next
+        f = New Form1
+        f.Show()
+        Return f
+    End Function
+
+    ''' <summary>21 次作业和 21 次测试；李四在第 1、2、11、21 次上都有问题（历史和至今都记“否”）。</summary>
+    Private Function Ershiyici() As Form1
+        Dim f = Dakai()
+        Dim sql As New List(Of String)
+        For k = 0 To 20
+            sql.Add("insert into zuoyelist values('作业" & k + 1 & "'," & k & ",''," & bytefenke & ")")
+            sql.Add("insert into kaoshilist values('测试" & k + 1 & "'," & k & ",'无'," & bytefenke & ",'')")
+        Next
+        Dim fou = String.Concat(Enumerable.Range(1, 50).Select(Function(k) If({1, 2, 11, 21}.Contains(k), "否", "是")))
+        sql.Add("update [初一（1）班] set 作业历史未完成='" & fou & "',作业至今未完成='" & fou & "',试卷历史有问题='" & fou & "',试卷至今未处理='" & fou & "',作业历史未完成次数=4,作业至今未完成次数=4,试卷历史有问题次数=4,试卷至今未处理次数=4 where 姓名='李四'")
+        Return Chongkai(f, sql.ToArray)
+    End Function
+
     ''' <summary>在“准备工作”页的某个列表里逐个添加名称（0 作业，1 测试，2 知识点）。</summary>
     Private Sub Tianjia(ByVal f As Form1, ByVal liebiao As Integer, ParamArray mingcheng() As String)
         f.TabControl1.SelectedIndex = 0
@@ -100,10 +124,19 @@ Public Class Form1Tests
         f.cmd1alter.PerformClick()
         f.txtzuoyebeizhu.Text = "第12页"
         f.cmdzuoyebeizhusave.PerformClick()
+        ' 名称不变、只改备注也可以用“修改”。
+        Xuan(f, 1)
+        f.txt1list.Text = "作业二"
+        f.txtzuoyebeizhu.Text = "第3页"
+        Using d As New Duihua()
+            f.cmd1alter.PerformClick()
+            Assert.Empty(d.Xiaoxi)
+        End Using
         Tianjia(f, 1, "测试一")
         Tianjia(f, 2, "修辞")
         Assert.Equal("作业甲,作业二", Cha("select group_concat(名称) from zuoyelist"))
         Assert.Equal("第12页", Cha("select 备注 from zuoyelist where 排序=0"))
+        Assert.Equal("第3页", Cha("select 备注 from zuoyelist where 排序=1"))
         Assert.Equal("测试一|0|无", Cha("select 名称 || '|' || 排序 || '|' || 知识点 from kaoshilist"))
         Assert.Equal("修辞|XC|0", Cha("select 知识点 || '|' || 大写 || '|' || 错误次数 from zhishilist"))
         Assert.Equal("修辞", Xiang(f.list1list))
@@ -133,6 +166,11 @@ Public Class Form1Tests
         End Using
         Assert.Equal("作业一" & vbCrLf & "作业二" & vbCrLf & Environment.NewLine, File.ReadAllText(txt))
         Assert.Equal("作业一" & vbLf & "作业二" & vbLf, File.ReadAllText(xls))
+        ' 方括号按字面查找。
+        Tianjia(f, 0, "默写[课外]")
+        f.txtquery.Text = "["
+        f.cmdquery.PerformClick()
+        Assert.Equal("查询结果：1条记录", f.lblquery.Text)
         Guan(f)
     End Sub
 
@@ -270,6 +308,39 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub 未处理和历史问题_逐个去掉时只去掉所选的一次()
+        Dim f = Ershiyici()
+        ' 作业交送和试卷错误：未处理问题和历史问题都依次去掉 第2次、第1次、第21次、第11次。
+        For Each gongneng In {1, 2}
+            f.comgongneng.SelectedIndex = gongneng
+            f.listxuesheng.SelectedIndex = 0
+            For Each k In {1, 0, 1, 0}
+                f.listweichuli.SelectedIndex = k
+                f.cmdjian2.PerformClick()
+                f.listlishi.SelectedIndex = k
+                Using d As New Duihua("!Yes")
+                    f.cmdjian.PerformClick()
+                End Using
+            Next
+            Assert.Equal(0, f.listweichuli.Items.Count + f.listlishi.Items.Count)
+        Next
+        Assert.Equal("0|0", Cha("select (作业历史未完成次数 + 作业至今未完成次数 + 试卷历史有问题次数 + 试卷至今未处理次数) || '|' || instr(作业历史未完成 || 作业至今未完成 || 试卷历史有问题 || 试卷至今未处理, '否') from [初一（1）班] where 姓名='李四'"))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 成绩表_零分也列出分数和名次()
+        Dim f = Chongkai(Dakai(), "insert into kaoshiname values('期中',0," & bytefenke & ",'',0,'','无','无','无')",
+                         "create table 期中 as select * from chengjimodel",
+                         "insert into 期中 values('初一（1）班','李四',0,'LS',3,0)")
+        f.listxuesheng.SelectedIndex = 1
+        Assert.Equal("未查到", f.list2kaoshifenshu.Items(0))
+        f.listxuesheng.SelectedIndex = 0
+        Assert.Equal("0      3", f.list2kaoshifenshu.Items(0))
+        Guan(f)
+    End Sub
+
+    <Fact>
     Public Sub 重新记录_清掉本次测试的记录()
         Dim f = Dakai()
         Ceshi(f)
@@ -346,6 +417,19 @@ Public Class Form1Tests
             f.cmd1zuoyedaochu.PerformClick()
             Assert.Equal({"请先选中需要参加统计的作业名称！"}, d.Xiaoxi)
         End Using
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 报表_换到没有班级的分科也能打开()
+        Dim f = Dakai()
+        Tianjia(f, 0, "作业一")
+        frmmain.listfenke.SelectedIndex = frmmain.listfenke.Items.IndexOf("未分科")
+        f.cmd1zuoyedaochu.PerformClick()
+        Dim r = Application.OpenForms.OfType(Of Form1_2).Last
+        Assert.Equal(0, r.listbanji.Items.Count)
+        Assert.False(r.cmdexport.Enabled)  ' 装入一直做到最后一步
+        r.Close()
         Guan(f)
     End Sub
 
