@@ -180,24 +180,24 @@ Partial Public Class frmcal
                 Select Case OutputString
                     Case ">"
                         ExtractToken()
-                        ' Value is read before GetT runs, because GetT overwrites it. CInt(True)
+                        ' Value is read before GetP runs, because GetP overwrites it. CInt(True)
                         ' is -1, so 3>2 gives -1, the same as the keyword true.
-                        Value = CInt(Value > GetT())
+                        Value = CInt(Value > GetP())
                     Case "<"
                         ExtractToken()
-                        Value = CInt(Value < GetT())
+                        Value = CInt(Value < GetP())
                     Case "=="
                         ExtractToken()
-                        Value = CInt(Value = GetT())
+                        Value = CInt(Value = GetP())
                     Case "!=", "<>"
                         ExtractToken()
-                        Value = CInt(Not Value = GetT())
+                        Value = CInt(Not Value = GetP())
                     Case ">="
                         ExtractToken()
-                        Value = CInt(Value >= GetT())
+                        Value = CInt(Value >= GetP())
                     Case "<="
                         ExtractToken()
-                        Value = CInt(Value <= GetT())
+                        Value = CInt(Value <= GetP())
                     Case Else
                         Exit Do
                 End Select
@@ -689,8 +689,16 @@ Partial Public Class frmcal
                         ExtractToken()  '移动到了一个括号
                         If OutputString <> "(" Then Throw New ArgumentException()
                         CommaEnabled = False
-                        ' The argument is parsed by GetF before the nested Calculate starts.
-                        Return Calculate(resuFunction, resuVariableName, GetF())
+                        ' The argument is parsed by GetF before the nested Calculate starts. The
+                        ' nested Calculate resets the parse state, so the outer one is put back
+                        ' afterwards and the terms after the call are still read.
+                        Dim ArgValue As Double = GetF()
+                        Dim SavedIndex As Integer = CurrentEntryIndex, SavedInput As String = InputStr, SavedEntry As String = PrevEntry
+                        Dim SavedToken As String = OutputString, SavedVar As String = CustomVar, SavedVarValue As Double = CustomVarValue
+                        Value = Calculate(resuFunction, resuVariableName, ArgValue)
+                        CurrentEntryIndex = SavedIndex : InputStr = SavedInput : PrevEntry = SavedEntry
+                        OutputString = SavedToken : CustomVar = SavedVar : CustomVarValue = SavedVarValue
+                        Return Value
 
                     Else
                         Dim varName As String = OutputString
@@ -706,8 +714,9 @@ Partial Public Class frmcal
                             Value = Variables(varName)
                             Return PostToken()
                         Else
-                            ' An unknown name fails the whole evaluation.
-                            Throw New NullReferenceException
+                            ' An unknown name fails the whole evaluation: the empty token, as after
+                            ' a tokenizer failure, stops every level and Calculate returns 0.
+                            OutputString = "" : Throw New NullReferenceException
                         End If
                     End If
             End Select
@@ -802,7 +811,8 @@ Partial Public Class frmcal
                         Loop
                     End If
                     If I = "." Then Throw New InvalidCastException
-                    IsNum = True : OutputString = "Number" : OutputValue = CDbl(ValueString)
+                    ' The decimal point is "." whatever the current culture.
+                    IsNum = True : OutputString = "Number" : OutputValue = Double.Parse(ValueString, Globalization.CultureInfo.InvariantCulture)
 
 
                 ' The first character keeps its case and the rest are lowercased. Only a lone
@@ -1313,7 +1323,10 @@ Partial Public Class frmcal
             ListBox1.SelectedIndex = 0
             ' A large result prints as "1E+20"; lowercasing the E lets the tokenizer read it back
             ' as an exponent.
-            txtcal.Text = Replace(Calculate(Trim(txtcal.Text)), "E", "e")
+            ' The result is kept under ans for the next expression, and written with "." as the
+            ' tokenizer reads it, whatever the current culture.
+            Variables("ans") = Calculate(Trim(txtcal.Text))
+            txtcal.Text = Replace(Variables("ans").ToString(Globalization.CultureInfo.InvariantCulture), "E", "e")
             txtcal.Focus()
             txtcal.SelectionStart = Len(txtcal.Text) : Exit Sub
         ElseIf O = "cmdclear" Then
