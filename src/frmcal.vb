@@ -19,6 +19,8 @@ Partial Public Class frmcal
     Public PrevEntry As String, AngMode As Integer = 0
     Public Variables As New Dictionary(Of String, Double), Functions As New Dictionary(Of String, String)
     Public Keywords As List(Of String)
+    ' One generator for the unseeded rnd, so two calls in one expression differ.
+    Private Generator As New Random()
 
     ''' <summary>
     ''' Calculate checks a function parameter name against this list. This must run before Calculate
@@ -412,7 +414,7 @@ Partial Public Class frmcal
                     If OutputString <> "(" Then
                         ' Without parentheses the current token is left for the caller, so
                         ' "rnd*10" works. With a seed, the same seed always gives the same number.
-                        Return New Random().NextDouble()
+                        Return Generator.NextDouble()
                     Else
                         CommaEnabled = False
                         Return New Random(CInt(GetF())).NextDouble()
@@ -1311,10 +1313,11 @@ Partial Public Class frmcal
     Private Sub cmdleftparent_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         '可以使用鼠标点击按钮进行输入,此函数主要用于按钮的点击
-        Dim I As Byte
+        Dim I As Integer
         Dim O As Object = sender.name
-        ' Clicks on the entry, help and history boxes must not insert their text.
-        If O = "TextBox1" OrElse O = "ListBox1" OrElse O = "txtcal" Then Exit Sub
+        ' Clicks on the entry, help and history boxes, the caption and the angle box must not
+        ' insert their text.
+        If O = "TextBox1" OrElse O = "ListBox1" OrElse O = "txtcal" OrElse O = "Label1" OrElse O = "GroupBox1" Then Exit Sub
 
         If O = "cmddengyu" Then '如果是等号就计算结果
             ' The expression is stored before it is replaced by the result, so double-clicking the
@@ -1335,7 +1338,7 @@ Partial Public Class frmcal
         End If
 
         '否则在光标处插入按钮上的文字
-        I = CByte(txtcal.SelectionStart)
+        I = txtcal.SelectionStart
         ' Deleting the selection first means the button text replaces it, inserted at the old
         ' selection start.
         txtcal.SelectedText = ""
