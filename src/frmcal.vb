@@ -19,6 +19,8 @@ Partial Public Class frmcal
     Public PrevEntry As String, AngMode As Integer = 0
     Public Variables As New Dictionary(Of String, Double), Functions As New Dictionary(Of String, String)
     Public Keywords As List(Of String)
+    ' One generator for the unseeded rnd, so two calls in one expression differ.
+    Private Generator As New Random()
 
     ''' <summary>
     ''' Calculate checks a function parameter name against this list. This must run before Calculate
@@ -180,24 +182,24 @@ Partial Public Class frmcal
                 Select Case OutputString
                     Case ">"
                         ExtractToken()
-                        ' Value is read before GetT runs, because GetT overwrites it. CInt(True)
+                        ' Value is read before GetP runs, because GetP overwrites it. CInt(True)
                         ' is -1, so 3>2 gives -1, the same as the keyword true.
-                        Value = CInt(Value > GetT())
+                        Value = CInt(Value > GetP())
                     Case "<"
                         ExtractToken()
-                        Value = CInt(Value < GetT())
+                        Value = CInt(Value < GetP())
                     Case "=="
                         ExtractToken()
-                        Value = CInt(Value = GetT())
+                        Value = CInt(Value = GetP())
                     Case "!=", "<>"
                         ExtractToken()
-                        Value = CInt(Not Value = GetT())
+                        Value = CInt(Not Value = GetP())
                     Case ">="
                         ExtractToken()
-                        Value = CInt(Value >= GetT())
+                        Value = CInt(Value >= GetP())
                     Case "<="
                         ExtractToken()
-                        Value = CInt(Value <= GetT())
+                        Value = CInt(Value <= GetP())
                     Case Else
                         Exit Do
                 End Select
@@ -412,7 +414,7 @@ Partial Public Class frmcal
                     If OutputString <> "(" Then
                         ' Without parentheses the current token is left for the caller, so
                         ' "rnd*10" works. With a seed, the same seed always gives the same number.
-                        Return New Random().NextDouble()
+                        Return Generator.NextDouble()
                     Else
                         CommaEnabled = False
                         Return New Random(CInt(GetF())).NextDouble()
@@ -689,8 +691,16 @@ Partial Public Class frmcal
                         ExtractToken()  '移动到了一个括号
                         If OutputString <> "(" Then Throw New ArgumentException()
                         CommaEnabled = False
-                        ' The argument is parsed by GetF before the nested Calculate starts.
-                        Return Calculate(resuFunction, resuVariableName, GetF())
+                        ' The argument is parsed by GetF before the nested Calculate starts. The
+                        ' nested Calculate resets the parse state, so the outer one is put back
+                        ' afterwards and the terms after the call are still read.
+                        Dim ArgValue As Double = GetF()
+                        Dim SavedIndex As Integer = CurrentEntryIndex, SavedInput As String = InputStr, SavedEntry As String = PrevEntry
+                        Dim SavedToken As String = OutputString, SavedVar As String = CustomVar, SavedVarValue As Double = CustomVarValue
+                        Value = Calculate(resuFunction, resuVariableName, ArgValue)
+                        CurrentEntryIndex = SavedIndex : InputStr = SavedInput : PrevEntry = SavedEntry
+                        OutputString = SavedToken : CustomVar = SavedVar : CustomVarValue = SavedVarValue
+                        Return Value
 
                     Else
                         Dim varName As String = OutputString
@@ -706,8 +716,9 @@ Partial Public Class frmcal
                             Value = Variables(varName)
                             Return PostToken()
                         Else
-                            ' An unknown name fails the whole evaluation.
-                            Throw New NullReferenceException
+                            ' An unknown name fails the whole evaluation: the empty token, as after
+                            ' a tokenizer failure, stops every level and Calculate returns 0.
+                            OutputString = "" : Throw New NullReferenceException
                         End If
                     End If
             End Select
@@ -802,7 +813,8 @@ Partial Public Class frmcal
                         Loop
                     End If
                     If I = "." Then Throw New InvalidCastException
-                    IsNum = True : OutputString = "Number" : OutputValue = CDbl(ValueString)
+                    ' The decimal point is "." whatever the current culture.
+                    IsNum = True : OutputString = "Number" : OutputValue = Double.Parse(ValueString, Globalization.CultureInfo.InvariantCulture)
 
 
                 ' The first character keeps its case and the rest are lowercased. Only a lone
@@ -1301,10 +1313,11 @@ Partial Public Class frmcal
     Private Sub cmdleftparent_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         '可以使用鼠标点击按钮进行输入,此函数主要用于按钮的点击
-        Dim I As Byte
+        Dim I As Integer
         Dim O As Object = sender.name
-        ' Clicks on the entry, help and history boxes must not insert their text.
-        If O = "TextBox1" OrElse O = "ListBox1" OrElse O = "txtcal" Then Exit Sub
+        ' Clicks on the entry, help and history boxes, the caption and the angle box must not
+        ' insert their text.
+        If O = "TextBox1" OrElse O = "ListBox1" OrElse O = "txtcal" OrElse O = "Label1" OrElse O = "GroupBox1" Then Exit Sub
 
         If O = "cmddengyu" Then '如果是等号就计算结果
             ' The expression is stored before it is replaced by the result, so double-clicking the
@@ -1313,7 +1326,10 @@ Partial Public Class frmcal
             ListBox1.SelectedIndex = 0
             ' A large result prints as "1E+20"; lowercasing the E lets the tokenizer read it back
             ' as an exponent.
-            txtcal.Text = Replace(Calculate(Trim(txtcal.Text)), "E", "e")
+            ' The result is kept under ans for the next expression, and written with "." as the
+            ' tokenizer reads it, whatever the current culture.
+            Variables("ans") = Calculate(Trim(txtcal.Text))
+            txtcal.Text = Replace(Variables("ans").ToString(Globalization.CultureInfo.InvariantCulture), "E", "e")
             txtcal.Focus()
             txtcal.SelectionStart = Len(txtcal.Text) : Exit Sub
         ElseIf O = "cmdclear" Then
@@ -1322,7 +1338,7 @@ Partial Public Class frmcal
         End If
 
         '否则在光标处插入按钮上的文字
-        I = CByte(txtcal.SelectionStart)
+        I = txtcal.SelectionStart
         ' Deleting the selection first means the button text replaces it, inserted at the old
         ' selection start.
         txtcal.SelectedText = ""
