@@ -39,7 +39,7 @@ Partial Public Class main
     ''' sent as &amp;HA0000.
     ''' </summary>
     Private Declare Auto Function SendMessage Lib "user32.dll" Alias "SendMessage" (ByVal hwnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As Int32, ByVal lParam As Int32) As Int32
-    Private Const WM_APPCOMMAND As Integer = &H31D
+    Private Const WM_APPCOMMAND As Integer = &H319
     Private Const APPCOMMAND_VOLUME_UP As Integer = &HA
     Private Const APPCOMMAND_VOLUME_DOWN As Integer = &H9
     Private Const APPCOMMAND_VOLUME_MUTE As Integer = &H8
@@ -59,7 +59,7 @@ Partial Public Class main
     Dim HotKeyID As Int16 = -1                      '记录热键的ID，以防与其它热键冲突。 
     Declare Auto Function RegisterHotKey Lib "user32.dll" Alias "RegisterHotKey" (ByVal hwnd As IntPtr, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Boolean
     Declare Auto Function UnRegisterHotKey Lib "user32.dll" Alias "UnregisterHotKey" (ByVal hwnd As IntPtr, ByVal id As Integer) As Boolean
-    Declare Auto Function GlobalAddAtom Lib "kernel32" Alias "GlobalAddAtomA" (ByVal lpString As String) As Int16
+    Declare Unicode Function GlobalAddAtom Lib "kernel32" Alias "GlobalAddAtomW" (ByVal lpString As String) As Int16
     Public Const WM_SYSCOMMAND As Integer = &H112   '/* A system command message. */
     ''' <summary>
     ''' SC_MONITORPOWER is sent as wParam of WM_SYSCOMMAND. Its lParam selects the state: 2 turns

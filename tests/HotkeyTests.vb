@@ -63,9 +63,9 @@ Public Class HotkeyTests
             Rejian(1)
             Rejian(2)
             frmmain.cmdmute.PerformClick()
-            ' SendMessage (窗口, 0x31d 即 WM_APPCOMMAND, wParam, lParam)：命令在 lParam 的高 16 位
+            ' SendMessage (窗口, 0x319 即 WM_APPCOMMAND, wParam, lParam)：命令在 lParam 的高 16 位
             Dim mingling = e.Neirong().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).
-                Where(Function(x) x.Contains(", 0x31d, ")).Select(Function(x) x.Substring(x.LastIndexOf(" ") + 1)).ToArray()
+                Where(Function(x) x.Contains(", 0x319, ")).Select(Function(x) x.Substring(x.LastIndexOf(" ") + 1)).ToArray()
             Assert.Equal({"0xa0000)", "0x90000)", "0x80000)", "0x80000)"}, mingling)
         End Using
     End Sub
