@@ -30,7 +30,7 @@ Partial Public Class main
             '计算单双周
 
             If xianshiriqi <> Format(jinshi.AddSeconds(Val(shijianyanchi)), "yyyy年MM月dd日 dddd") Then
-                lblriqi.Text = xianshiriqi
+                lblriqi.Text = Format(jinshi.AddSeconds(Val(shijianyanchi)), "yyyy年MM月dd日 dddd")
                 lbldijizhou.Text = DateDiff(DateInterval.WeekOfYear, DateTime.Parse(kaixueriqi), jinshi.AddSeconds(Val(shijianyanchi)), Microsoft.VisualBasic.FirstDayOfWeek.Monday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1) + 1
                 ' Even week numbers are 双周 and odd ones are 单周. Everything below reads the parity
                 ' back from this label's text, so these strings must match the ones compared later
