@@ -306,7 +306,7 @@ Partial Public Class main
                         If Trim(s) = "" Then Exit Sub
                         listnodo.Items.Add(s)
                     Case 2
-                        s = InputBox("请输入内容！", "添加", listnodo.Text)
+                        s = InputBox("请输入内容！", "添加", listhavedone.Text)
                         If Trim(s) = "" Then Exit Sub
                         listhavedone.Items.Add(s)
                 End Select

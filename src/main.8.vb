@@ -330,12 +330,14 @@ Partial Public Class main
 #Region "课堂助手"
 
     Private Sub listnodo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listnodo.DoubleClick
+        If listnodo.SelectedIndex = -1 Then Exit Sub
         ' The selected text is copied across before removal; the removed entry is the selected
         ' one.
         listhavedone.Items.Add(listnodo.Text)
         listnodo.Items.RemoveAt(listnodo.SelectedIndex)
     End Sub
     Private Sub listhavedone_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listhavedone.DoubleClick
+        If listhavedone.SelectedIndex = -1 Then Exit Sub
         listnodo.Items.Add(listhavedone.Text)
         listhavedone.Items.RemoveAt(listhavedone.SelectedIndex)
     End Sub

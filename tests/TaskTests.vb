@@ -85,8 +85,10 @@ Public Class TaskTests
             frmmain.cmdamend.PerformClick()
         End Using
         Baocun("备课", "批改作业", "开班会")
-        ' 双击标为完成，完成列表上的项也能修改、删除
+        ' 没选中时双击什么也不做；双击标为完成，完成列表上的项也能修改、删除
         frmmain.listnodo.ClearSelected()
+        Diaoyong(frmmain, "listnodo_DoubleClick", Nothing, EventArgs.Empty)
+        Assert.Equal(0, frmmain.listhavedone.Items.Count)
         frmmain.listnodo.SelectedIndex = frmmain.listnodo.Items.IndexOf("备课")
         Diaoyong(frmmain, "listnodo_DoubleClick", Nothing, EventArgs.Empty)
         Caidan(frmmain.listhavedone, "备课")
