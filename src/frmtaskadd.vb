@@ -146,13 +146,13 @@ Public Class frmtaskadd
                 txttext.Visible = True
                 chktasksound.Visible = True
                 cmdofile.Visible = True
-                chkrepeat.Visible = True
+                chkrepeat.Visible = (comactmode.SelectedIndex <> 4)
             Case 1, 2, 3
                 txtaddress.Visible = False
                 txttext.Visible = False
                 chktasksound.Visible = False
                 cmdofile.Visible = False
-                chkrepeat.Visible = True
+                chkrepeat.Visible = (comactmode.SelectedIndex <> 4)
             Case 4
                 txtaddress.Visible = False
                 txttext.Visible = False
@@ -179,6 +179,7 @@ Public Class frmtaskadd
                 txtaddress.Text = .FileName
             End If
         End With
+        ofn.Dispose()
     End Sub
 
     Private Sub cmdok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdok.Click
