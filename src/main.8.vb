@@ -138,7 +138,9 @@ Partial Public Class main
         ' One captured time keeps every comparison in this tick on the same second.
         Dim now1 As Date = Now
         Dim i As Integer
-        For i = 0 To dv.Count - 1
+        ' A one-shot task that fires leaves the view (开始=0), and the next row moves up to i, so
+        ' i steps on only past a row that stays.
+        Do While i < dv.Count
             If dv.Item(i).Item(2) = "倒计时" Then
                 ' Matching is string equality to the second, so a task fires only if a tick lands
                 ' within that second.
@@ -167,7 +169,7 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     Else
                         ' A repeating countdown is re-armed from the current time, so each run
                         ' starts a fresh full interval.
@@ -197,7 +199,7 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     End If
                 End If
             ElseIf dv.Item(i).Item(2) = "定时（星期）" Then
@@ -228,7 +230,7 @@ Partial Public Class main
                                 dv.Item(i).Item(5) = 0
                                 lsttask_SelectedIndexChanged(sender, e)
                                 showactstate()
-                                Exit Sub
+                                Continue Do
                             End If
                         End If
                         ' Only the first listed day equal to today is checked, so a repeated day
@@ -260,7 +262,7 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     End If
                 End If
 
@@ -287,12 +289,12 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     End If
                 End If
             End If
-
-        Next
+            i += 1
+        Loop
 
 
     End Sub

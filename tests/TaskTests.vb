@@ -50,17 +50,22 @@ Public Class TaskTests
     End Sub
 
     <Fact>
-    Public Sub 一次性星期任务只触发一次且计时器继续()
+    Public Sub 同一秒到时的一次性任务各触发一次且计时器继续()
         XinKu()
         Dim t = TixingTests.Zhengmiao(3)
         Zhixing("insert into dingshi values('周会','a','定时（星期）','" & CInt(t.DayOfWeek) & ";" & Format(t, "HH:mm:ss") & "','文字提醒;开周会',1,0,'无')")
         Zhixing("insert into dingshi values('午休','b','定时（时间）','" & Format(t.AddHours(1), "HH:mm:ss") & "','文字提醒;休息',1,1,'无')")
+        Zhixing("insert into dingshi values('班会','c','定时（年月日）','" & Format(t, "yyyy年MM月dd日 HH:mm:ss") & "','文字提醒;开班会',1,0,'无')")
         frmmain = New main
         frmmain.Show()
+        Dim neirong = Function() TixingTests.Tixing().Select(Function(f) f.lbltixing.Text).ToArray()
         TixingTests.DaoShiChufa(t, "timertask_Tick")
+        Assert.Equal({"开周会", "开班会"}, neirong())
+        ' 同一秒再扫一次，不会再触发
         Diaoyong(frmmain, "timertask_Tick", Nothing, EventArgs.Empty)
-        Assert.Equal("开周会", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
+        Assert.Equal({"开周会", "开班会"}, neirong())
         Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='周会'"))
+        Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='班会'"))
         Assert.True(frmmain.timertask.Enabled)
     End Sub
 
