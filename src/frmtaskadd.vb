@@ -9,9 +9,10 @@ Public Class frmtaskadd
         Else
             ' The record read here has the title at index 0. Fields are separated by commas, with
             ' a(2) holding the mode text, a(3) the time, a(4) the action and a(6) the repeat flag.
+            ' A comma inside a field comes as vbNullChar.
             Dim a() As String = Split(教师小助手.taskabout, ",")
-            txttitle.Text = a(0)
-            txtdescription.Text = a(1)
+            txttitle.Text = Replace(a(0), vbNullChar, ",")
+            txtdescription.Text = Replace(a(1), vbNullChar, ",")
             For m As Byte = 0 To comactmode.Items.Count - 1
                 If comactmode.Items(m) = a(2) Then
                     ' Selecting the mode fires comactmode_SelectedIndexChanged, which resets dtp1
@@ -58,10 +59,10 @@ Public Class frmtaskadd
                     dtp1.CustomFormat = "yyyy年MM月dd日 HH:mm:ss"
             End Select
             Text = "修改任务"
-            Dim sb() As String = Split(a(4), ";")
+            Dim sb() As String = Split(Replace(a(4), vbNullChar, ","), ";")
             ' The action field has one to three parts split by ";". One part is an action name
             ' such as shutdown. Two parts are the reminder text. Three parts add a sound file
-            ' path.
+            ' path. A ";" in the reminder text is stored as ChrW(1).
             Select Case sb.Length - 1
                 Case 0
                     For m As Byte = 0 To comact.Items.Count - 1
@@ -73,13 +74,13 @@ Public Class frmtaskadd
                     Next
                 Case 1
                     comact.SelectedIndex = 0
-                    txttext.Text = sb(1)
+                    txttext.Text = Replace(sb(1), ChrW(1), ";")
                 Case 2
                     ' Setting comact.SelectedIndex fires comact_SelectedIndexChanged, which
                     ' unchecks chktasksound. So the sound box must be checked after the index is
                     ' set.
                     comact.SelectedIndex = 0
-                    txttext.Text = sb(1)
+                    txttext.Text = Replace(sb(1), ChrW(1), ";")
                     chktasksound.Checked = True
                     ' A missing sound file is shown as message text. Both cmdofile_Click and
                     ' cmdok_Click treat any text that is not an existing file as no file.
@@ -199,10 +200,11 @@ Public Class frmtaskadd
             End If
         End If
         ' "-1" marks a new task. The record passed to listfresh starts with "-1," for an added
-        ' task and "0," for an edited one.
+        ' task and "0," for an edited one. A comma typed in a field goes into it as vbNullChar,
+        ' and a ";" in the reminder text as ChrW(1), so neither moves the fields after it.
         If 教师小助手.taskabout = "-1" Then '如果是新任务
             '第1部分：基本信息
-            教师小助手.taskabout = "-1," & Trim(txttitle.Text) & "," & Trim(txtdescription.Text) & "," & comactmode.Text & ","
+            教师小助手.taskabout = "-1," & Replace(Trim(txttitle.Text), ",", vbNullChar) & "," & Replace(Trim(txtdescription.Text), ",", vbNullChar) & "," & comactmode.Text & ","
             '第2部分：时间
             Select Case comactmode.SelectedIndex
                 Case 0, 1
@@ -227,9 +229,9 @@ Public Class frmtaskadd
                     ' Without a valid chosen file, the default reminder sound in the wav folder is
                     ' stored.
                     If chktasksound.Checked Then
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ";" & IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3") & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ";" & Replace(IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3"), ",", vbNullChar) & ","
                     Else
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ","
                     End If
                 Case Else
                     教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ","
@@ -259,7 +261,7 @@ Public Class frmtaskadd
             chkrepeat.Checked = False
             chktasksound.Checked = False
         Else '修改现有任务
-            教师小助手.taskabout = "0," & Trim(txttitle.Text) & "," & Trim(txtdescription.Text) & "," & comactmode.Text & ","
+            教师小助手.taskabout = "0," & Replace(Trim(txttitle.Text), ",", vbNullChar) & "," & Replace(Trim(txtdescription.Text), ",", vbNullChar) & "," & comactmode.Text & ","
             Select Case comactmode.SelectedIndex
                 Case 0, 1
                     教师小助手.taskabout = 教师小助手.taskabout & Format(dtp1.Value, "HH:mm:ss")
@@ -281,9 +283,9 @@ Public Class frmtaskadd
             Select Case comact.SelectedIndex
                 Case Is = 0
                     If chktasksound.Checked Then
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ";" & IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3") & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ";" & Replace(IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3"), ",", vbNullChar) & ","
                     Else
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ","
                     End If
                 Case Else
                     教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ","

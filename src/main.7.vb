@@ -146,12 +146,15 @@ Partial Public Class main
 
     ''' <summary>
     ''' s is a comma-separated record: field 0 is "-1" for a new task, fields 1–5 go to the first
-    ''' five columns, 6 and 7 are numeric, and 8 fills column 7. No field may contain a comma, or
-    ''' Split shifts every later position.
+    ''' five columns, 6 and 7 are numeric, and 8 fills column 7. A comma typed in a field travels as
+    ''' vbNullChar, so Split keeps every position, and is put back here.
     ''' </summary>
     Public Sub listfresh(ByVal s As String)
         Dim buff() As String
         buff = Split(s, ",")
+        For k As Integer = 0 To buff.Length - 1
+            buff(k) = Replace(buff(k), vbNullChar, ",")
+        Next
         If buff(0) = "-1" Then
             cmd.CommandText = "insert into dingshi values(?,?,?,?,?," & Val(buff(6)) & "," & Val(buff(7)) & ",?)"
             cmd.Parameters.Clear()
@@ -241,10 +244,11 @@ Partial Public Class main
             Case 1
                 If lsttask.SelectedIndex <> -1 Then
                     taskabout = ""
-                    ' Columns 0–6 of the selected task are joined with commas. Add passes "-1"
-                    ' instead, which listfresh treats as an insert.
+                    ' Columns 0–6 of the selected task are joined with commas, a comma inside a
+                    ' column written as vbNullChar. Add passes "-1" instead, which listfresh treats
+                    ' as an insert.
                     For i As Integer = 0 To 6
-                        taskabout = taskabout & ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(i) & ","
+                        taskabout = taskabout & Replace(ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(i), ",", vbNullChar) & ","
                     Next
                     taskabout = Strings.Left(taskabout, Len(taskabout) - 1)
                     Dim xt As New frmtaskadd

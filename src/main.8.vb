@@ -58,17 +58,17 @@ Partial Public Class main
 
                 End If
                 ' The action holds 1 to 3 parts split by ";"; with 4 or more parts lblact keeps
-                ' its previous text.
+                ' its previous text. A ";" in the reminder text is stored as ChrW(1).
                 Dim str() As String = Split(ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(4), ";")
                 Select Case str.Length - 1
                     Case 0
                         lblact.Text = str(0)
                     Case 1
-                        lblact.Text = str(0) & ":" & str(1)
+                        lblact.Text = str(0) & ":" & Replace(str(1), ChrW(1), ";")
                     Case 2
                         ' The third part is a sound file path; only its file name is shown, or a
                         ' notice when the file is missing.
-                        lblact.Text = str(0) & ":" & str(1) & vbCrLf & vbCrLf & "开启声音提醒:" & vbCrLf & _
+                        lblact.Text = str(0) & ":" & Replace(str(1), ChrW(1), ";") & vbCrLf & vbCrLf & "开启声音提醒:" & vbCrLf & _
                         IIf(File.Exists(str(2)) = True, Path.GetFileName(str(2)), "文件不存在")
                 End Select
 

@@ -49,6 +49,54 @@ Public Class TaskTests
         Assert.Equal(2, TixingTests.Tixing().Count)
     End Sub
 
+    ''' <summary>点 caidan（添加或修改）打开任务窗口，窗口出来后对它做 zuo（zuo 要关掉它）。</summary>
+    Private Shared Sub Renwuchuangkou(ByVal caidan As ToolStripMenuItem, ByVal zuo As Action(Of frmtaskadd))
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of frmtaskadd).FirstOrDefault()
+                                   If f Is Nothing Then Return
+                                   t.Stop()
+                                   zuo(f)
+                               End Sub
+            t.Start()
+            caidan.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub 任务中的逗号和提醒内容中的分号保存后原样读回()
+        XinKu()
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 1
+        Renwuchuangkou(frmmain.cmdadd, Sub(f)
+                                           f.txttitle.Text = "开会,三楼"
+                                           f.txtdescription.Text = "带,本子"
+                                           f.txttext.Text = "去,会议室;带笔"
+                                           f.cmdok.PerformClick()
+                                           f.cmdcancel.PerformClick()
+                                       End Sub)
+        Assert.Equal("倒计时", Cha("select 方式 from dingshi where 标题='开会,三楼' and 描述='带,本子'"))
+        ' 重新启动后，详情和修改窗口里都是原样；改了再存
+        frmmain.Dispose()
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 1
+        Assert.Equal("文字提醒:去,会议室;带笔", frmmain.lblact.Text)
+        Dim yuan As String = Nothing
+        Renwuchuangkou(frmmain.cmdamend, Sub(f)
+                                             yuan = f.txttitle.Text & "|" & f.txtdescription.Text & "|" & f.comactmode.Text & "|" & f.txttext.Text
+                                             f.txttext.Text &= ",早到"
+                                             f.cmdok.PerformClick()
+                                         End Sub)
+        Assert.Equal("开会,三楼|带,本子|倒计时|去,会议室;带笔", yuan)
+        frmmain.Dispose()
+        frmmain = New main
+        frmmain.Show()
+        Assert.Equal("开会,三楼", frmmain.lsttask.Text)
+        Assert.Equal("文字提醒:去,会议室;带笔,早到", frmmain.lblact.Text)
+    End Sub
+
     <Fact>
     Public Sub 同一秒到时的一次性任务各触发一次且计时器继续()
         XinKu()
