@@ -1,8 +1,10 @@
 Public Class frmtaskadd
     Dim a() As String
+    Dim xinrenwu As Boolean '打开时是添加还是修改（窗口开着时到时的任务会改写 taskabout）
 
     Private Sub frmtaskadd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If 教师小助手.taskabout = "-1" Then
+        xinrenwu = (教师小助手.taskabout = "-1")
+        If xinrenwu Then
             comactmode.SelectedIndex = 0
             comact.SelectedIndex = 0
             Text = "添加新任务"
@@ -199,10 +201,11 @@ Public Class frmtaskadd
                 Exit Sub
             End If
         End If
-        ' "-1" marks a new task. The record passed to listfresh starts with "-1," for an added
-        ' task and "0," for an edited one. A comma typed in a field goes into it as vbNullChar,
-        ' and a ";" in the reminder text as ChrW(1), so neither moves the fields after it.
-        If 教师小助手.taskabout = "-1" Then '如果是新任务
+        ' A dialog opened with "-1" adds tasks. The record passed to listfresh starts with "-1,"
+        ' for an added task and "0," for an edited one. A comma typed in a field goes into it as
+        ' vbNullChar, and a ";" in the reminder text as ChrW(1), so neither moves the fields
+        ' after it.
+        If xinrenwu Then '如果是新任务
             '第1部分：基本信息
             教师小助手.taskabout = "-1," & Replace(Trim(txttitle.Text), ",", vbNullChar) & "," & Replace(Trim(txtdescription.Text), ",", vbNullChar) & "," & comactmode.Text & ","
             '第2部分：时间
@@ -251,7 +254,7 @@ Public Class frmtaskadd
                     taskabout = taskabout & "0,0,无"
                 End If
             End If
-            ' The dialog stays open after adding and resets taskabout to "-1", so the next OK adds
+            ' The dialog stays open after adding and resets taskabout to "-1"; the next OK adds
             ' another new task. Mode, action and time are kept.
             frmmain.listfresh(taskabout)
             taskabout = "-1"

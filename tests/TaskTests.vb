@@ -98,6 +98,24 @@ Public Class TaskTests
     End Sub
 
     <Fact>
+    Public Sub 添加窗口开着时有任务到时仍是添加()
+        XinKu()
+        Dim t = TixingTests.Zhengmiao(2)
+        Zhixing("insert into dingshi values('上课','a','定时（时间）','" & Format(t, "HH:mm:ss") & "','文字提醒;带上教案',1,1,'无')")
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 1
+        Renwuchuangkou(frmmain.cmdadd, Sub(f)
+                                           TixingTests.DaoShiChufa(t, "timertask_Tick")
+                                           f.txttitle.Text = "开会"
+                                           f.cmdok.PerformClick()
+                                           f.cmdcancel.PerformClick()
+                                       End Sub)
+        Assert.Equal("带上教案", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
+        Assert.Equal(2L, Cha("select count(*) from dingshi where 标题 in ('上课','开会')"))
+    End Sub
+
+    <Fact>
     Public Sub 同一秒到时的一次性任务各触发一次且计时器继续()
         XinKu()
         Dim t = TixingTests.Zhengmiao(3)
