@@ -1,17 +1,20 @@
 Public Class frmtaskadd
     Dim a() As String
+    Dim xinrenwu As Boolean '打开时是添加还是修改（窗口开着时到时的任务会改写 taskabout）
 
     Private Sub frmtaskadd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If 教师小助手.taskabout = "-1" Then
+        xinrenwu = (教师小助手.taskabout = "-1")
+        If xinrenwu Then
             comactmode.SelectedIndex = 0
             comact.SelectedIndex = 0
             Text = "添加新任务"
         Else
             ' The record read here has the title at index 0. Fields are separated by commas, with
             ' a(2) holding the mode text, a(3) the time, a(4) the action and a(6) the repeat flag.
+            ' A comma inside a field comes as vbNullChar.
             Dim a() As String = Split(教师小助手.taskabout, ",")
-            txttitle.Text = a(0)
-            txtdescription.Text = a(1)
+            txttitle.Text = Replace(a(0), vbNullChar, ",")
+            txtdescription.Text = Replace(a(1), vbNullChar, ",")
             For m As Byte = 0 To comactmode.Items.Count - 1
                 If comactmode.Items(m) = a(2) Then
                     ' Selecting the mode fires comactmode_SelectedIndexChanged, which resets dtp1
@@ -58,10 +61,10 @@ Public Class frmtaskadd
                     dtp1.CustomFormat = "yyyy年MM月dd日 HH:mm:ss"
             End Select
             Text = "修改任务"
-            Dim sb() As String = Split(a(4), ";")
+            Dim sb() As String = Split(Replace(a(4), vbNullChar, ","), ";")
             ' The action field has one to three parts split by ";". One part is an action name
             ' such as shutdown. Two parts are the reminder text. Three parts add a sound file
-            ' path.
+            ' path. A ";" in the reminder text is stored as ChrW(1).
             Select Case sb.Length - 1
                 Case 0
                     For m As Byte = 0 To comact.Items.Count - 1
@@ -73,13 +76,13 @@ Public Class frmtaskadd
                     Next
                 Case 1
                     comact.SelectedIndex = 0
-                    txttext.Text = sb(1)
+                    txttext.Text = Replace(sb(1), ChrW(1), ";")
                 Case 2
                     ' Setting comact.SelectedIndex fires comact_SelectedIndexChanged, which
                     ' unchecks chktasksound. So the sound box must be checked after the index is
                     ' set.
                     comact.SelectedIndex = 0
-                    txttext.Text = sb(1)
+                    txttext.Text = Replace(sb(1), ChrW(1), ";")
                     chktasksound.Checked = True
                     ' A missing sound file is shown as message text. Both cmdofile_Click and
                     ' cmdok_Click treat any text that is not an existing file as no file.
@@ -146,13 +149,13 @@ Public Class frmtaskadd
                 txttext.Visible = True
                 chktasksound.Visible = True
                 cmdofile.Visible = True
-                chkrepeat.Visible = True
+                chkrepeat.Visible = (comactmode.SelectedIndex <> 4)
             Case 1, 2, 3
                 txtaddress.Visible = False
                 txttext.Visible = False
                 chktasksound.Visible = False
                 cmdofile.Visible = False
-                chkrepeat.Visible = True
+                chkrepeat.Visible = (comactmode.SelectedIndex <> 4)
             Case 4
                 txtaddress.Visible = False
                 txttext.Visible = False
@@ -179,6 +182,7 @@ Public Class frmtaskadd
                 txtaddress.Text = .FileName
             End If
         End With
+        ofn.Dispose()
     End Sub
 
     Private Sub cmdok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdok.Click
@@ -197,11 +201,13 @@ Public Class frmtaskadd
                 Exit Sub
             End If
         End If
-        ' "-1" marks a new task. The record passed to listfresh starts with "-1," for an added
-        ' task and "0," for an edited one.
-        If 教师小助手.taskabout = "-1" Then '如果是新任务
+        ' A dialog opened with "-1" adds tasks. The record passed to listfresh starts with "-1,"
+        ' for an added task and "0," for an edited one. A comma typed in a field goes into it as
+        ' vbNullChar, and a ";" in the reminder text as ChrW(1), so neither moves the fields
+        ' after it.
+        If xinrenwu Then '如果是新任务
             '第1部分：基本信息
-            教师小助手.taskabout = "-1," & Trim(txttitle.Text) & "," & Trim(txtdescription.Text) & "," & comactmode.Text & ","
+            教师小助手.taskabout = "-1," & Replace(Trim(txttitle.Text), ",", vbNullChar) & "," & Replace(Trim(txtdescription.Text), ",", vbNullChar) & "," & comactmode.Text & ","
             '第2部分：时间
             Select Case comactmode.SelectedIndex
                 Case 0, 1
@@ -226,9 +232,9 @@ Public Class frmtaskadd
                     ' Without a valid chosen file, the default reminder sound in the wav folder is
                     ' stored.
                     If chktasksound.Checked Then
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ";" & IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3") & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ";" & Replace(IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3"), ",", vbNullChar) & ","
                     Else
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ","
                     End If
                 Case Else
                     教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ","
@@ -248,7 +254,7 @@ Public Class frmtaskadd
                     taskabout = taskabout & "0,0,无"
                 End If
             End If
-            ' The dialog stays open after adding and resets taskabout to "-1", so the next OK adds
+            ' The dialog stays open after adding and resets taskabout to "-1"; the next OK adds
             ' another new task. Mode, action and time are kept.
             frmmain.listfresh(taskabout)
             taskabout = "-1"
@@ -258,7 +264,7 @@ Public Class frmtaskadd
             chkrepeat.Checked = False
             chktasksound.Checked = False
         Else '修改现有任务
-            教师小助手.taskabout = "0," & Trim(txttitle.Text) & "," & Trim(txtdescription.Text) & "," & comactmode.Text & ","
+            教师小助手.taskabout = "0," & Replace(Trim(txttitle.Text), ",", vbNullChar) & "," & Replace(Trim(txtdescription.Text), ",", vbNullChar) & "," & comactmode.Text & ","
             Select Case comactmode.SelectedIndex
                 Case 0, 1
                     教师小助手.taskabout = 教师小助手.taskabout & Format(dtp1.Value, "HH:mm:ss")
@@ -280,9 +286,9 @@ Public Class frmtaskadd
             Select Case comact.SelectedIndex
                 Case Is = 0
                     If chktasksound.Checked Then
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ";" & IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3") & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ";" & Replace(IIf(IO.File.Exists(Trim(txtaddress.Text)), Trim(txtaddress.Text), Application.StartupPath & "\wav\tixing.mp3"), ",", vbNullChar) & ","
                     Else
-                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & txttext.Text & ","
+                        教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ";" & Replace(Replace(txttext.Text, ";", ChrW(1)), ",", vbNullChar) & ","
                     End If
                 Case Else
                     教师小助手.taskabout = 教师小助手.taskabout & "," & comact.Text & ","

@@ -58,17 +58,17 @@ Partial Public Class main
 
                 End If
                 ' The action holds 1 to 3 parts split by ";"; with 4 or more parts lblact keeps
-                ' its previous text.
+                ' its previous text. A ";" in the reminder text is stored as ChrW(1).
                 Dim str() As String = Split(ds.Tables("dingshi").Rows(lsttask.SelectedIndex).Item(4), ";")
                 Select Case str.Length - 1
                     Case 0
                         lblact.Text = str(0)
                     Case 1
-                        lblact.Text = str(0) & ":" & str(1)
+                        lblact.Text = str(0) & ":" & Replace(str(1), ChrW(1), ";")
                     Case 2
                         ' The third part is a sound file path; only its file name is shown, or a
                         ' notice when the file is missing.
-                        lblact.Text = str(0) & ":" & str(1) & vbCrLf & vbCrLf & "开启声音提醒:" & vbCrLf & _
+                        lblact.Text = str(0) & ":" & Replace(str(1), ChrW(1), ";") & vbCrLf & vbCrLf & "开启声音提醒:" & vbCrLf & _
                         IIf(File.Exists(str(2)) = True, Path.GetFileName(str(2)), "文件不存在")
                 End Select
 
@@ -138,7 +138,9 @@ Partial Public Class main
         ' One captured time keeps every comparison in this tick on the same second.
         Dim now1 As Date = Now
         Dim i As Integer
-        For i = 0 To dv.Count - 1
+        ' A one-shot task that fires leaves the view (开始=0), and the next row moves up to i, so
+        ' i steps on only past a row that stays.
+        Do While i < dv.Count
             If dv.Item(i).Item(2) = "倒计时" Then
                 ' Matching is string equality to the second, so a task fires only if a tick lands
                 ' within that second.
@@ -167,7 +169,7 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     Else
                         ' A repeating countdown is re-armed from the current time, so each run
                         ' starts a fresh full interval.
@@ -197,7 +199,7 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     End If
                 End If
             ElseIf dv.Item(i).Item(2) = "定时（星期）" Then
@@ -228,7 +230,7 @@ Partial Public Class main
                                 dv.Item(i).Item(5) = 0
                                 lsttask_SelectedIndexChanged(sender, e)
                                 showactstate()
-                                Exit Sub
+                                Continue Do
                             End If
                         End If
                         ' Only the first listed day equal to today is checked, so a repeated day
@@ -260,7 +262,7 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     End If
                 End If
 
@@ -287,12 +289,12 @@ Partial Public Class main
                         dv.Item(i).Item(5) = 0
                         lsttask_SelectedIndexChanged(sender, e)
                         showactstate()
-                        Exit Sub
+                        Continue Do
                     End If
                 End If
             End If
-
-        Next
+            i += 1
+        Loop
 
 
     End Sub
@@ -330,12 +332,14 @@ Partial Public Class main
 #Region "课堂助手"
 
     Private Sub listnodo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listnodo.DoubleClick
+        If listnodo.SelectedIndex = -1 Then Exit Sub
         ' The selected text is copied across before removal; the removed entry is the selected
         ' one.
         listhavedone.Items.Add(listnodo.Text)
         listnodo.Items.RemoveAt(listnodo.SelectedIndex)
     End Sub
     Private Sub listhavedone_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listhavedone.DoubleClick
+        If listhavedone.SelectedIndex = -1 Then Exit Sub
         listnodo.Items.Add(listhavedone.Text)
         listhavedone.Items.RemoveAt(listhavedone.SelectedIndex)
     End Sub

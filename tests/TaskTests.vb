@@ -49,18 +49,89 @@ Public Class TaskTests
         Assert.Equal(2, TixingTests.Tixing().Count)
     End Sub
 
+    ''' <summary>点 caidan（添加或修改）打开任务窗口，窗口出来后对它做 zuo（zuo 要关掉它）。</summary>
+    Private Shared Sub Renwuchuangkou(ByVal caidan As ToolStripMenuItem, ByVal zuo As Action(Of frmtaskadd))
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of frmtaskadd).FirstOrDefault()
+                                   If f Is Nothing Then Return
+                                   t.Stop()
+                                   zuo(f)
+                               End Sub
+            t.Start()
+            caidan.PerformClick()
+        End Using
+    End Sub
+
     <Fact>
-    Public Sub 一次性星期任务只触发一次且计时器继续()
+    Public Sub 任务中的逗号和提醒内容中的分号保存后原样读回()
+        XinKu()
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 1
+        Renwuchuangkou(frmmain.cmdadd, Sub(f)
+                                           f.txttitle.Text = "开会,三楼"
+                                           f.txtdescription.Text = "带,本子"
+                                           f.txttext.Text = "去,会议室;带笔"
+                                           f.cmdok.PerformClick()
+                                           f.cmdcancel.PerformClick()
+                                       End Sub)
+        Assert.Equal("倒计时", Cha("select 方式 from dingshi where 标题='开会,三楼' and 描述='带,本子'"))
+        ' 重新启动后，详情和修改窗口里都是原样；改了再存
+        frmmain.Dispose()
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 1
+        Assert.Equal("文字提醒:去,会议室;带笔", frmmain.lblact.Text)
+        Dim yuan As String = Nothing
+        Renwuchuangkou(frmmain.cmdamend, Sub(f)
+                                             yuan = f.txttitle.Text & "|" & f.txtdescription.Text & "|" & f.comactmode.Text & "|" & f.txttext.Text
+                                             f.txttext.Text &= ",早到"
+                                             f.cmdok.PerformClick()
+                                         End Sub)
+        Assert.Equal("开会,三楼|带,本子|倒计时|去,会议室;带笔", yuan)
+        frmmain.Dispose()
+        frmmain = New main
+        frmmain.Show()
+        Assert.Equal("开会,三楼", frmmain.lsttask.Text)
+        Assert.Equal("文字提醒:去,会议室;带笔,早到", frmmain.lblact.Text)
+    End Sub
+
+    <Fact>
+    Public Sub 添加窗口开着时有任务到时仍是添加()
+        XinKu()
+        Dim t = TixingTests.Zhengmiao(2)
+        Zhixing("insert into dingshi values('上课','a','定时（时间）','" & Format(t, "HH:mm:ss") & "','文字提醒;带上教案',1,1,'无')")
+        frmmain = New main
+        frmmain.Show()
+        frmmain.TabControl1.SelectedIndex = 1
+        Renwuchuangkou(frmmain.cmdadd, Sub(f)
+                                           TixingTests.DaoShiChufa(t, "timertask_Tick")
+                                           f.txttitle.Text = "开会"
+                                           f.cmdok.PerformClick()
+                                           f.cmdcancel.PerformClick()
+                                       End Sub)
+        Assert.Equal("带上教案", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
+        Assert.Equal(2L, Cha("select count(*) from dingshi where 标题 in ('上课','开会')"))
+    End Sub
+
+    <Fact>
+    Public Sub 同一秒到时的一次性任务各触发一次且计时器继续()
         XinKu()
         Dim t = TixingTests.Zhengmiao(3)
         Zhixing("insert into dingshi values('周会','a','定时（星期）','" & CInt(t.DayOfWeek) & ";" & Format(t, "HH:mm:ss") & "','文字提醒;开周会',1,0,'无')")
         Zhixing("insert into dingshi values('午休','b','定时（时间）','" & Format(t.AddHours(1), "HH:mm:ss") & "','文字提醒;休息',1,1,'无')")
+        Zhixing("insert into dingshi values('班会','c','定时（年月日）','" & Format(t, "yyyy年MM月dd日 HH:mm:ss") & "','文字提醒;开班会',1,0,'无')")
         frmmain = New main
         frmmain.Show()
+        Dim neirong = Function() TixingTests.Tixing().Select(Function(f) f.lbltixing.Text).ToArray()
         TixingTests.DaoShiChufa(t, "timertask_Tick")
+        Assert.Equal({"开周会", "开班会"}, neirong())
+        ' 同一秒再扫一次，不会再触发
         Diaoyong(frmmain, "timertask_Tick", Nothing, EventArgs.Empty)
-        Assert.Equal("开周会", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
+        Assert.Equal({"开周会", "开班会"}, neirong())
         Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='周会'"))
+        Assert.Equal(0L, Cha("select 开始 from dingshi where 标题='班会'"))
         Assert.True(frmmain.timertask.Enabled)
     End Sub
 
@@ -85,8 +156,10 @@ Public Class TaskTests
             frmmain.cmdamend.PerformClick()
         End Using
         Baocun("备课", "批改作业", "开班会")
-        ' 双击标为完成，完成列表上的项也能修改、删除
+        ' 没选中时双击什么也不做；双击标为完成，完成列表上的项也能修改、删除
         frmmain.listnodo.ClearSelected()
+        Diaoyong(frmmain, "listnodo_DoubleClick", Nothing, EventArgs.Empty)
+        Assert.Equal(0, frmmain.listhavedone.Items.Count)
         frmmain.listnodo.SelectedIndex = frmmain.listnodo.Items.IndexOf("备课")
         Diaoyong(frmmain, "listnodo_DoubleClick", Nothing, EventArgs.Empty)
         Caidan(frmmain.listhavedone, "备课")
