@@ -170,7 +170,7 @@ Public Class frmerrorstat
             lblstudentsum.Text = "共" & listxuesheng.Items.Count & "人"
 
             ' Keeps the same student selected across exam changes. If the name is not in this
-            ' class, the For ends with i6 equal to Count and the first student is chosen.
+            ' class, the For ends with i6 equal to Count and the first student, if any, is chosen.
             If lastname <> "" Then
                 Dim i6 As Integer
                 For i6 = 0 To listxuesheng.Items.Count - 1
@@ -179,10 +179,10 @@ Public Class frmerrorstat
                         Exit For
                     End If
                 Next
-                If i6 = listxuesheng.Items.Count Then
+                If i6 = listxuesheng.Items.Count And i6 <> 0 Then
                     listxuesheng.SelectedIndex = 0
                 End If
-            Else
+            ElseIf listxuesheng.Items.Count <> 0 Then
                 listxuesheng.SelectedIndex = 0
             End If
 

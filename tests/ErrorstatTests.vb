@@ -128,6 +128,18 @@ Public Class ErrorstatTests
         Guan(f)
     End Sub
 
+    ' 所选班级在这次考试里没有学生时，名单为空；换回来仍选原来的学生。
+    <Fact>
+    Public Sub 换考试_所选班级没有学生时名单为空()
+        Dim f = Kai("5,2;3", ",;")
+        Zhixing("delete from 期末 where 班级='初三（1）班'")
+        f.listexam.SelectedIndex = 1
+        Assert.Equal("共0人", f.lblstudentsum.Text)
+        f.listexam.SelectedIndex = 0
+        Assert.Equal("李四", f.listxuesheng.Text)
+        Guan(f)
+    End Sub
+
     ' 分数比题量短（后来加了题）时，没分数的大题显示 0，不留上一个学生的分。
     <Fact>
     Public Sub 学生得分_分数少于题量时补0()
