@@ -290,7 +290,7 @@ Public Class frmmingdan
             dr1(16) = "是"
             dr1(17) = addwu(kaoshi2)
             ds.Tables(list1banji.Text).Rows.Add(dr1)
-            listxuesheng.Items.Add(txtshou.Text)
+            listxuesheng.Items.Add(Trim(txtshou.Text))
             listxuesheng.SelectedIndex = listxuesheng.Items.Count - 1
             Label2.Text = "共" & CStr(listxuesheng.Items.Count) & "人"
             txtshou.Text = ""
@@ -306,10 +306,16 @@ Public Class frmmingdan
         End If
 
         If txtshou.Text <> "" Then
+            If listxuesheng.Items.Contains(Trim(txtshou.Text)) Then
+                MsgBox("已存在同名学生，为了防止出错，请改名！", MsgBoxStyle.Information, "提醒")
+                txtshou.Text = ""
+                txtshou.Focus()
+                Exit Sub
+            End If
             oldname = listxuesheng.Text
             oldindex = listxuesheng.SelectedIndex
             ' Matches by the old name, so it changes every row carrying that name. The uniqueness
-            ' kept by cmdadd limits this to one row.
+            ' kept by cmdadd and by the check above limits this to one row.
             cmd.CommandText = "update " & QuoteName(list1banji.Text) & " set 姓名=?,大写=? where 姓名=?"
             cmd.Parameters.Clear()
             cmd.Parameters.AddWithValue("@name", Trim(txtshou.Text))

@@ -124,6 +124,26 @@ Public Class MingdanTests
         Assert.Equal("ZJ", Cha("select 大写 from [初三（2）班] where 姓名='朱镕基'"))
         Assert.Equal(0L, Cha("select count(*) from [初三（2）班] where 姓名='王琪'"))
         Assert.Equal("朱镕基", f.listxuesheng.Text)
+        f.txtshou.Text = "张三"
+        Using d As New Duihua()
+            f.cmdalter.PerformClick()
+            Assert.Equal({"已存在同名学生，为了防止出错，请改名！"}, d.Xiaoxi)
+        End Using
+        Assert.Equal(1L, Cha("select count(*) from [初三（2）班] where 姓名='张三'"))
+        Guan(f)
+    End Sub
+
+    <Fact>
+    Public Sub 添加学生_姓名前后的空格去掉_离校记到该生()
+        Dim f = Kai()
+        Daoru(f, "2", "张三")
+        f.txtshou.Text = " 王琪 "
+        Using d As New Duihua("!Yes")
+            f.cmdadd.PerformClick()
+        End Using
+        Assert.Equal("王琪", f.listxuesheng.Text)
+        f.cmddel.PerformClick()
+        Assert.Equal("否", Cha("select 在校 from [初三（2）班] where 姓名='王琪'"))
         Guan(f)
     End Sub
 
