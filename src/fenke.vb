@@ -58,10 +58,12 @@ Public Class fenke
             ' hold the same groups in the same order.
             Dim fenming As Byte = listfenke.SelectedIndex
             cmd.Parameters.Clear()
-            ' Classes are moved to 分科标志 0 before the group row is deleted, because the subquery
-            ' finds the group's 标志 by name and needs the row to still exist.
+            ' Classes and score sheets are moved to 分科标志 0 before the group row is deleted, because
+            ' the subquery finds the group's 标志 by name and needs the row to still exist.
             cmd.CommandText = "update list set 分科标志=0 where 分科标志=(select 标志 from fenke where 分科=?)"
             cmd.Parameters.AddWithValue("@fenke", listfenke.Text)
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "update kaoshiname set 分科标志=0 where 分科标志=(select 标志 from fenke where 分科=?)"
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
             cmd.CommandText = "delete from fenke where  分科=?"

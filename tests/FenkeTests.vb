@@ -60,12 +60,13 @@ Public Class FenkeTests
         Guan(f)
     End Sub
 
-    ' 删掉的分科的班级归到"未分科"（标志 0），在那里还能看到、能移回去。
+    ' 删掉的分科的班级和成绩表归到"未分科"（标志 0），在那里还能看到、能移回去。
     <Fact>
-    Public Sub 删除分科_班级归到未分科()
+    Public Sub 删除分科_班级和成绩表归到未分科()
         Dim f = Kai(Of fenke)()
         Xinzeng(f, "数学")
         Zhixing("insert into list values('初三（1）班',2)")
+        Zhixing("insert into kaoshiname values('期中',0,2,'',1,'','无','无','无')")
         f.listfenke.SelectedItem = "数学"
         Assert.Equal({"初三（1）班"}, Liebiao(f.listbanji))
         f.删除分科ToolStripMenuItem.PerformClick()
@@ -74,6 +75,8 @@ Public Class FenkeTests
         Assert.Equal({"未分科", "语文"}, Liebiao(frmmain.listfenke))
         f.listfenke.SelectedItem = "未分科"
         Assert.Equal({"初三（1）班"}, Liebiao(f.listbanji))
+        f.rdbkaoshiname.Checked = True
+        Assert.Equal({"期中"}, Liebiao(f.listbanji))
         Guan(f)
     End Sub
 
