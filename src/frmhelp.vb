@@ -39,6 +39,8 @@ Public Class frmhelp
         Else
             yh = InputBox("请输入新的用户名", "输入新用户名")
             mm = InputBox("请输入新的密码", "输入新密码")
+            ' A cancelled or empty InputBox changes nothing.
+            If yh = "" Or mm = "" Then Exit Sub
             MsgBox("密码修改成功！", MsgBoxStyle.Information, "提醒")
             cmd.CommandText = "update userinfo set 用户名=?,密码=?"
             cmd.Parameters.Clear()

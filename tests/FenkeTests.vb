@@ -113,6 +113,11 @@ Public Class FenkeTests
             Assert.Equal({"输入错误，请确认！"}, d.Xiaoxi)
         End Using
         Assert.Equal("123456", Cha("select 密码 from userinfo"))
+        Using d As New Duihua("admin", "123456", "teacher", "")
+            f.Button1.PerformClick()
+            Assert.Empty(d.Xiaoxi)
+        End Using
+        Assert.Equal("admin", Cha("select 用户名 from userinfo"))
         Using d As New Duihua("admin", "123456", "teacher", "654321")
             f.Button1.PerformClick()
         End Using
