@@ -68,7 +68,7 @@ Public Class wannianli
         End If
         If Now.Year = 1900 Then
             cmdyearup.Enabled = True
-        ElseIf Now.Month = 2050 Then
+        ElseIf Now.Year = 2050 Then
             cmdyeardown.Enabled = False
         Else
             cmdyeardown.Enabled = True
@@ -530,7 +530,7 @@ Public Class wannianli
         ' them straight after the call they belong to, before another GetiTermDay call overwrites
         ' them.
         hour_minutes = D + 8765
-        myHour = Int(hour_minutes Mod 1440 / 60)
+        myHour = Int((hour_minutes Mod 1440) / 60)
         myMinute = (hour_minutes Mod 1440) Mod 60
         Return sDay
     End Function
@@ -870,7 +870,7 @@ Public Class wannianli
             If tmp = 1900 And str_myMonth = 1 Then
                 cmdmonthup.Enabled = False
             ElseIf tmp = 2050 And str_myMonth = 12 Then
-                cmdmonthdown.Enabled = True
+                cmdmonthdown.Enabled = False
             Else
                 cmdmonthdown.Enabled = True
                 cmdmonthup.Enabled = True
@@ -1030,6 +1030,7 @@ Public Class wannianli
 
 
         g.Dispose()
+        i_newStr.Dispose()
         screenBitmap.Dispose()
     End Sub
     Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles cmdsetwallpaper.Click

@@ -41,6 +41,12 @@ Public Class WannianliTests
     End Sub
 
     <Fact>
+    Public Sub 节气和它的时刻()
+        Assert.Equal("大雪", Nongli(2024, 12, 6))
+        Assert.StartsWith("大雪(21时44分)", CType(Ziduan(f, "feastdata"), String())(6))
+    End Sub
+
+    <Fact>
     Public Sub 节日显示在当天()
         Assert.Equal("元旦", Nongli(2024, 1, 1))
         Assert.Equal("国庆节", Nongli(2024, 10, 1))
