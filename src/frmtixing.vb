@@ -13,12 +13,12 @@ Public Class frmtixing
                     wmp1.Ctlcontrols.play()
                 End If
             Case 2
-                ' 动作为"文字提醒;内容[;声音文件]"，或"关    机"、"重新启动"、"注    销"
+                ' 动作为"文字提醒;内容[;声音文件]"，或"关    机"、"重新启动"、"注    销"；内容中的";"存为 ChrW(1)
                 Dim str() As String = Split(taskabout, ";")
                 lbltixing.Text = str(0)
                 Select Case str(0)
                     Case "文字提醒"
-                        lbltixing.Text = str(1)
+                        lbltixing.Text = Replace(str(1), ChrW(1), ";")
                         If str.Length > 2 Then
                             wmp1.URL = str(2)
                             wmp1.Ctlcontrols.play()

@@ -87,6 +87,7 @@ Public Class TaskTests
         Renwuchuangkou(frmmain.cmdamend, Sub(f)
                                              yuan = f.txttitle.Text & "|" & f.txtdescription.Text & "|" & f.comactmode.Text & "|" & f.txttext.Text
                                              f.txttext.Text &= ",早到"
+                                             f.dtp1.Value = Today.AddSeconds(1)
                                              f.cmdok.PerformClick()
                                          End Sub)
         Assert.Equal("开会,三楼|带,本子|倒计时|去,会议室;带笔", yuan)
@@ -95,6 +96,10 @@ Public Class TaskTests
         frmmain.Show()
         Assert.Equal("开会,三楼", frmmain.lsttask.Text)
         Assert.Equal("文字提醒:去,会议室;带笔,早到", frmmain.lblact.Text)
+        ' 执行后到时，提醒窗口里也是原样
+        frmmain.cmdtransact.PerformClick()
+        JishiqiZou(1)
+        Assert.Equal("去,会议室;带笔,早到", Assert.Single(TixingTests.Tixing()).lbltixing.Text)
     End Sub
 
     <Fact>
