@@ -717,8 +717,10 @@ Partial Public Class frmcal
                             Return PostToken()
                         Else
                             ' An unknown name fails the whole evaluation: the empty token, as after
-                            ' a tokenizer failure, stops every level and Calculate returns 0.
-                            OutputString = "" : Throw New NullReferenceException
+                            ' a tokenizer failure, stops every level and Calculate returns 0. The
+                            ' end of the input after an operator, as in "2+", still reads as 0.
+                            If varName <> "EOS" Then OutputString = ""
+                            Throw New NullReferenceException
                         End If
                     End If
             End Select
