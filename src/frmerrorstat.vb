@@ -1228,7 +1228,8 @@ Public Class frmerrorstat
         dr = cmd.ExecuteReader
         ' This k is local and hides the field k that holds the exam's position.
         Dim k As Integer
-        Dim arr() As String
+        ' Starts empty, so a subject without classes gives an empty class list.
+        Dim arr() As String = {}
         Dim i As Integer
         Do While dr.Read
             ReDim Preserve arr(k)

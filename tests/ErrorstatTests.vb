@@ -140,6 +140,18 @@ Public Class ErrorstatTests
         Guan(f)
     End Sub
 
+    ' 分科里有成绩表而没有班级时，照样打开，班级列表只有"所有班级"。
+    <Fact>
+    Public Sub 没有班级的分科_打开时列出考试()
+        XinKu()
+        Zhixing("create table 期中 as select * from chengjimodel; insert into kaoshiname values('期中',1,1,'',1,'','无','无','无')")
+        frmmain = New main : frmmain.Show()
+        Dim f As New frmerrorstat : f.Show()
+        Assert.Equal({"期中"}, f.listexam.Items.Cast(Of String).ToArray())
+        Assert.Equal({"所有班级"}, f.listbanji2.Items.Cast(Of String).ToArray())
+        Guan(f)
+    End Sub
+
     ' 分数比题量短（后来加了题）时，没分数的大题显示 0，不留上一个学生的分。
     <Fact>
     Public Sub 学生得分_分数少于题量时补0()
