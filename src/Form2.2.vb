@@ -214,12 +214,12 @@ Partial Public Class Form2
                 dr_kao(6) = "无"
                 dr_kao(7) = "无"
                 dr_kao(8) = "无"
-                ds.Tables("kaoshiname").Rows.Add(dr_kao)
                 cmd.CommandText = "insert into kaoshiname values(?," & pm & "," & bytefenke & ",?," & wz & ",'','无','无','无')"
                 cmd.Parameters.AddWithValue("@name", Trim(txt1daoru.Text))
                 cmd.Parameters.AddWithValue("@beizhu", txtbeizhu.Text)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
+                ds.Tables("kaoshiname").Rows.Add(dr_kao)
                 '将导入数据中的学生信息及成绩导入到表中
                 Dim myexcel As New Excel.Application()
                 myexcel.Visible = False
