@@ -111,24 +111,27 @@ Partial Public Class Form1
             If mydialog.ShowDialog() = DialogResult.OK Then
                 ' This needs Excel installed on the machine. Quit is called before the references
                 ' are dropped, and GC.Collect then releases the COM objects so no hidden Excel
-                ' process keeps running.
+                ' process keeps running, also when writing or saving fails.
                 Dim xlsApp As New Excel.Application
                 xlsApp.Visible = False
                 Dim xlsBook As Excel.Workbook = xlsApp.Workbooks.Add
                 Dim xlsSheet As Excel.Worksheet = xlsBook.Worksheets.Item(1)
-                ' Excel cells are numbered from 1, so the first name goes in row 1.
-                i = 1
-                For Each item1 In list1list.SelectedItems
-                    '将lis#1中的内容逐个赋给Excel中的单元格
-                    xlsSheet.Cells(i, 1) = item1.ToString
-                    i += 1
-                Next
-                xlsBook.SaveAs(mydialog.FileName)
-                xlsApp.Application.Quit()
-                xlsSheet = Nothing
-                xlsBook = Nothing
-                xlsApp = Nothing
-                GC.Collect()
+                Try
+                    ' Excel cells are numbered from 1, so the first name goes in row 1.
+                    i = 1
+                    For Each item1 In list1list.SelectedItems
+                        '将lis#1中的内容逐个赋给Excel中的单元格
+                        xlsSheet.Cells(i, 1) = item1.ToString
+                        i += 1
+                    Next
+                    xlsBook.SaveAs(mydialog.FileName)
+                Finally
+                    xlsApp.Application.Quit()
+                    xlsSheet = Nothing
+                    xlsBook = Nothing
+                    xlsApp = Nothing
+                    GC.Collect()
+                End Try
                 MsgBox("成功导出！", MsgBoxStyle.Information, "提醒")
             End If
         End If

@@ -31,32 +31,36 @@ Public Class Form1_1
             Dim obook As Excel.Workbook
             Dim osheet As Excel.Worksheet
             oexcel.Visible = False
-            obook = oexcel.Workbooks.Add
-            osheet = DirectCast(obook.Worksheets(1), Excel.Worksheet)
-            osheet.Name = "知识点错误总计"
-            Dim i As Integer '行
-            Dim j As Integer '列
-            ' The export stops at ColumnCount-4, which skips the last three columns. This matches
-            ' the hidden columns only when columns 2–4 are the last three.
-            For j = 0 To datagridview1.ColumnCount - 4 '列标题
-                osheet.Cells(1, j + 1) = datagridview1.Columns(j).Name
-            Next
-            For i = 0 To datagridview1.RowCount - 1 '行
-                For j = 0 To datagridview1.ColumnCount - 4
-                    osheet.Cells(2 + i, j + 1) = datagridview1.Rows(i).Cells(j).Value
+            Try
+                obook = oexcel.Workbooks.Add
+                osheet = DirectCast(obook.Worksheets(1), Excel.Worksheet)
+                osheet.Name = "知识点错误总计"
+                Dim i As Integer '行
+                Dim j As Integer '列
+                ' The export stops at ColumnCount-4, which skips the last three columns. This matches
+                ' the hidden columns only when columns 2–4 are the last three.
+                For j = 0 To datagridview1.ColumnCount - 4 '列标题
+                    osheet.Cells(1, j + 1) = datagridview1.Columns(j).Name
                 Next
-            Next
-            ' After the loops, j is ColumnCount-3 and i is RowCount. For example, with 5 columns
-            ' and 10 rows the range is A1 to B11.
-            osheet.Range(osheet.Cells(1, 1), osheet.Cells(1, j)).Columns.AutoFit()
-            osheet.Range(osheet.Cells(1, 1), osheet.Cells(1 + i, j)).WrapText = True
-            obook.SaveAs(save.FileName)
-            ' Quit, clearing the references and GC.Collect let the Excel process exit.
-            oexcel.Application.Quit()
-            oexcel = Nothing
-            obook = Nothing
-            osheet = Nothing
-            GC.Collect()
+                For i = 0 To datagridview1.RowCount - 1 '行
+                    For j = 0 To datagridview1.ColumnCount - 4
+                        osheet.Cells(2 + i, j + 1) = datagridview1.Rows(i).Cells(j).Value
+                    Next
+                Next
+                ' After the loops, j is ColumnCount-3 and i is RowCount. For example, with 5 columns
+                ' and 10 rows the range is A1 to B11.
+                osheet.Range(osheet.Cells(1, 1), osheet.Cells(1, j)).Columns.AutoFit()
+                osheet.Range(osheet.Cells(1, 1), osheet.Cells(1 + i, j)).WrapText = True
+                obook.SaveAs(save.FileName)
+            Finally
+                ' Quit, clearing the references and GC.Collect let the Excel process exit, also when
+                ' writing or saving fails.
+                oexcel.Application.Quit()
+                oexcel = Nothing
+                obook = Nothing
+                osheet = Nothing
+                GC.Collect()
+            End Try
             MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
         End If
     End Sub

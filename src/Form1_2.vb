@@ -318,50 +318,12 @@ Public Class Form1_2
                     Dim excelWS As Excel.Worksheet '创建工作表
                     If rdbcurrent.Checked Then
                         '写入当前班级
-                        excelWS = excelWB.Worksheets(1)
-                        excelWS.Name = listbanji.Text
-                        For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
-                            ' Excel cells are 1-based. Row 1 gets the grid column names and data
-                            ' starts at row 2.
-                            excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
-                        Next
-                        For rowIndex = 0 To Me.DataGridView1.RowCount - 1
+                        Try
+                            excelWS = excelWB.Worksheets(1)
+                            excelWS.Name = listbanji.Text
                             For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
-                                excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
-                            Next
-                        Next
-                        ' After the loops, columnIndex equals ColumnCount and rowIndex equals
-                        ' RowCount. So the range covers the header plus every data row: 6 columns
-                        ' and 40 rows give A1:F41.
-                        excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
-                        excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
-                        excelWB.SaveAs(outFileDialog.FileName)
-                        excelApp.Application.Quit()
-                        excelApp = Nothing
-                        excelWB = Nothing
-                        excelWS = Nothing
-                        GC.Collect()
-                        MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
-                    Else
-                        '所有班级建立新工作簿
-                        Dim pageint As Byte
-                        ' The current class is saved because the loop below changes the selection,
-                        ' and it is put back after the loop.
-                        pageint = Me.listbanji.SelectedIndex
-                        For i = 0 To Me.listbanji.Items.Count - 1
-                            ' Classes 0 to 2 write into the sheets the new workbook already has.
-                            ' From the fourth class on, a sheet is added after sheet i so that
-                            ' sheet i+1 exists.
-                            If i > 2 Then
-                                excelWB.Worksheets.Add(, excelWB.Worksheets(i))   '添加工作表
-                            End If
-                            excelWS = excelWB.Worksheets(i + 1)     '工作表编号
-                            ' Changing the selection raises listbanji_SelectedIndexChanged, which
-                            ' rebuilds the grid for this class. The sheet is then copied from the
-                            ' grid.
-                            Me.listbanji.SelectedIndex = i
-                            excelWS.Name = Me.listbanji.Items(i)
-                            For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
+                                ' Excel cells are 1-based. Row 1 gets the grid column names and data
+                                ' starts at row 2.
                                 excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
                             Next
                             For rowIndex = 0 To Me.DataGridView1.RowCount - 1
@@ -369,16 +331,60 @@ Public Class Form1_2
                                     excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
                                 Next
                             Next
+                            ' After the loops, columnIndex equals ColumnCount and rowIndex equals
+                            ' RowCount. So the range covers the header plus every data row: 6 columns
+                            ' and 40 rows give A1:F41.
                             excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
                             excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
-                        Next
-                        Me.listbanji.SelectedIndex = pageint
-                        excelWB.SaveAs(outFileDialog.FileName)
-                        excelApp.Application.Quit()
-                        excelApp = Nothing
-                        excelWB = Nothing
-                        excelWS = Nothing
-                        GC.Collect()
+                            excelWB.SaveAs(outFileDialog.FileName)
+                        Finally
+                            excelApp.Application.Quit()
+                            excelApp = Nothing
+                            excelWB = Nothing
+                            excelWS = Nothing
+                            GC.Collect()
+                        End Try
+                        MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
+                    Else
+                        '所有班级建立新工作簿
+                        Dim pageint As Byte
+                        ' The current class is saved because the loop below changes the selection,
+                        ' and it is put back after the loop.
+                        pageint = Me.listbanji.SelectedIndex
+                        Try
+                            For i = 0 To Me.listbanji.Items.Count - 1
+                                ' Classes 0 to 2 write into the sheets the new workbook already has.
+                                ' From the fourth class on, a sheet is added after sheet i so that
+                                ' sheet i+1 exists.
+                                If i > 2 Then
+                                    excelWB.Worksheets.Add(, excelWB.Worksheets(i))   '添加工作表
+                                End If
+                                excelWS = excelWB.Worksheets(i + 1)     '工作表编号
+                                ' Changing the selection raises listbanji_SelectedIndexChanged, which
+                                ' rebuilds the grid for this class. The sheet is then copied from the
+                                ' grid.
+                                Me.listbanji.SelectedIndex = i
+                                excelWS.Name = Me.listbanji.Items(i)
+                                For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
+                                    excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
+                                Next
+                                For rowIndex = 0 To Me.DataGridView1.RowCount - 1
+                                    For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
+                                        excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
+                                    Next
+                                Next
+                                excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
+                                excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
+                            Next
+                            Me.listbanji.SelectedIndex = pageint
+                            excelWB.SaveAs(outFileDialog.FileName)
+                        Finally
+                            excelApp.Application.Quit()
+                            excelApp = Nothing
+                            excelWB = Nothing
+                            excelWS = Nothing
+                            GC.Collect()
+                        End Try
                         MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
                     End If
                 End If
@@ -396,25 +402,28 @@ Public Class Form1_2
                         excelApp.Visible = False '不显示Excel
                         Dim excelWB As Excel.Workbook = excelApp.Workbooks.Add '创建一个新的工作簿
                         Dim excelWS As Excel.Worksheet = excelWB.Worksheets(1) '创建工作表
-                        excelWS.Name = Me.listbanji.Text
-                        '将数据表中的欄位标題写入EXCEL表
-                        For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
-                            excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
-                        Next
-                        '循环写入数据
-                        For rowIndex = 0 To Me.DataGridView1.RowCount - 1
+                        Try
+                            excelWS.Name = Me.listbanji.Text
+                            '将数据表中的欄位标題写入EXCEL表
                             For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
-                                excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
+                                excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
                             Next
-                        Next
-                        excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
-                        excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
-                        excelWB.SaveAs(outFileDialog.FileName)
-                        excelApp.Application.Quit()
-                        excelApp = Nothing
-                        excelWB = Nothing
-                        excelWS = Nothing
-                        GC.Collect()
+                            '循环写入数据
+                            For rowIndex = 0 To Me.DataGridView1.RowCount - 1
+                                For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
+                                    excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
+                                Next
+                            Next
+                            excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
+                            excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
+                            excelWB.SaveAs(outFileDialog.FileName)
+                        Finally
+                            excelApp.Application.Quit()
+                            excelApp = Nothing
+                            excelWB = Nothing
+                            excelWS = Nothing
+                            GC.Collect()
+                        End Try
                         MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
                     End If
                 Else
@@ -429,44 +438,47 @@ Public Class Form1_2
                         pageIint = Me.listbanji.SelectedIndex
                         pageIIint = Me.listexamname.SelectedIndex
                         '每次考试建立一个工作簿
-                        For j = 0 To Me.listexamname.Items.Count - 1
-                            ' Selecting a test rebuilds bzhishi. In mode 1 it also rebuilds the
-                            ' knowledge point columns, so each workbook gets that test's headers.
-                            ' Each test is saved as its own workbook in the chosen folder, named
-                            ' after the test.
-                            Me.listexamname.SelectedIndex = j
-                            Dim excelWB As Excel.Workbook = excelApp.Workbooks.Add '创建一个新的工作簿
-                            Dim excelWS As Excel.Worksheet '创建工作表
-                            '所有班级在同一工作簿中
-                            For i = 0 To Me.listbanji.Items.Count - 1
-                                If i > 2 Then
-                                    excelWB.Worksheets.Add(, excelWB.Worksheets(i))   '添加工作表
-                                End If
-                                excelWS = excelWB.Worksheets(i + 1)     '工作表编号
-                                Me.listbanji.SelectedIndex = i
-                                excelWS.Name = Me.listbanji.Items(i)
-                                '将数据表中的欄位標題写入EXCEL表
-                                For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
-                                    excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
-                                Next
-                                '循环写入数据
-                                For rowIndex = 0 To Me.DataGridView1.RowCount - 1
+                        Try
+                            For j = 0 To Me.listexamname.Items.Count - 1
+                                ' Selecting a test rebuilds bzhishi. In mode 1 it also rebuilds the
+                                ' knowledge point columns, so each workbook gets that test's headers.
+                                ' Each test is saved as its own workbook in the chosen folder, named
+                                ' after the test.
+                                Me.listexamname.SelectedIndex = j
+                                Dim excelWB As Excel.Workbook = excelApp.Workbooks.Add '创建一个新的工作簿
+                                Dim excelWS As Excel.Worksheet '创建工作表
+                                '所有班级在同一工作簿中
+                                For i = 0 To Me.listbanji.Items.Count - 1
+                                    If i > 2 Then
+                                        excelWB.Worksheets.Add(, excelWB.Worksheets(i))   '添加工作表
+                                    End If
+                                    excelWS = excelWB.Worksheets(i + 1)     '工作表编号
+                                    Me.listbanji.SelectedIndex = i
+                                    excelWS.Name = Me.listbanji.Items(i)
+                                    '将数据表中的欄位標題写入EXCEL表
                                     For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
-                                        excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
+                                        excelWS.Cells(1, columnIndex + 1) = Me.DataGridView1.Columns(columnIndex).Name
                                     Next
+                                    '循环写入数据
+                                    For rowIndex = 0 To Me.DataGridView1.RowCount - 1
+                                        For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
+                                            excelWS.Cells(2 + rowIndex, columnIndex + 1) = Me.DataGridView1.Rows(rowIndex).Cells(columnIndex).Value
+                                        Next
+                                    Next
+                                    excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
+                                    excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
                                 Next
-                                excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1, columnIndex)).Columns.AutoFit()
-                                excelWS.Range(excelWS.Cells(1, 1), excelWS.Cells(1 + rowIndex, columnIndex)).WrapText = True
+                                ' The file name comes from the test name, so two tests with the same
+                                ' name write to the same path.
+                                excelWB.SaveAs(folderBrowserDlg.SelectedPath + "\" & Me.listexamname.Items(j) & ".xls")
                             Next
-                            ' The file name comes from the test name, so two tests with the same
-                            ' name write to the same path.
-                            excelWB.SaveAs(folderBrowserDlg.SelectedPath + "\" & Me.listexamname.Items(j) & ".xls")
-                        Next
-                        Me.listbanji.SelectedIndex = pageIint
-                        Me.listexamname.SelectedIndex = pageIIint
-                        excelApp.Application.Quit()
-                        excelApp = Nothing
-                        GC.Collect()
+                            Me.listbanji.SelectedIndex = pageIint
+                            Me.listexamname.SelectedIndex = pageIIint
+                        Finally
+                            excelApp.Application.Quit()
+                            excelApp = Nothing
+                            GC.Collect()
+                        End Try
                         MsgBox("成功导出！", MsgBoxStyle.Information, "提示")
                     End If
                 End If

@@ -34,17 +34,17 @@ Partial Public Class Form2
             ' start at row 1 and no header row is added.
             cmd.CommandText = "select 班级,姓名,分数 from " & listkaoshiname.Text
             a = cmd.ExecuteReader
-            Do Until Not a.Read
-                exlSheet1.Cells(i, 1).value = a(0)
-                exlSheet1.Cells(i, 2).value = a(1)
-                exlSheet1.Cells(i, 3).value = a(2)
-                i = i + 1
-            Loop
             Try
+                Do Until Not a.Read
+                    exlSheet1.Cells(i, 1).value = a(0)
+                    exlSheet1.Cells(i, 2).value = a(1)
+                    exlSheet1.Cells(i, 3).value = a(2)
+                    i = i + 1
+                Loop
                 exlbook1.SaveAs(Filename:=mysaveFileDialog.FileName)
             Finally
                 ' Quitting Excel and dropping every reference before GC.Collect lets the hidden Excel
-                ' process exit instead of staying in memory, also when saving fails.
+                ' process exit instead of staying in memory, also when writing or saving fails.
                 exlapp1.Application.Quit()
                 exlapp1 = Nothing
                 exlbook1 = Nothing

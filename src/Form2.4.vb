@@ -114,47 +114,47 @@ Partial Public Class Form2
                 apl.Visible = False
                 Dim wb As Excel.Workbook
                 Dim ws As Excel.Worksheet
-                wb = apl.Workbooks.Add
-                ws = CType(wb.Worksheets(1), Excel.Worksheet)
-                ws.Name = bijiaobanji(bijiaobanji.Length - 1)
-                With ws
-                    .Cells(1, 1).value = "比较项目"
-                    ' After this loop, i holds bijiaobanji.Length - 1, so the list headers land at
-                    ' row i + 4, leaving two blank rows. With three elements, the items fill rows
-                    ' 2 and 3 and the headers sit on row 6.
-                    For i = 0 To bijiaobanji.Length - 2
-                        .Cells(i + 2, 1).value = bijiaobanji(i)
-                    Next
-
-                    .Cells(i + 4, 1).value = "进步名单共" & jinname.Length & "人"
-                    ' The rising and falling lists are written from the last element back to the
-                    ' first. Names go in one column and ranks in the next.
-                    For j = jinname.Length - 1 To 0 Step -1
-                        .Cells(i + 4 + k + 1, 1).value = jinname(j)
-                        .Cells(i + 4 + k + 1, 2).value = jinmingci(j)
-                        k = k + 1
-                    Next
-                    .Cells(i + 4, 4).value = "退步名单共" & tuiname.Length & "人"
-                    k = 0
-                    For j = tuiname.Length - 1 To 0 Step -1
-                        .Cells(i + 4 + k + 1, 4).value = tuiname(j)
-                        .Cells(i + 4 + k + 1, 5).value = tuimingci(j)
-                        k = k + 1
-                    Next
-                    .Cells(i + 4, 7).value = "保持名单共" & baochiname.Length & "人"
-                    ' The steady and not-found lists keep their stored order and use j for the row
-                    ' offset, so they do not need k.
-                    For j = 0 To baochiname.Length - 1
-                        .Cells(i + 4 + j + 1, 7).value = baochiname(j)
-                    Next
-                    .Cells(i + 4, 9).value = "未查到名单共" & weichadaoname.Length & "人"
-                    For j = 0 To weichadaoname.Length - 1
-                        .Cells(i + 4 + j + 1, 9).value = weichadaoname(j)
-                    Next
-                End With
                 ' Quitting Excel, dropping every reference and forcing a collection lets the
-                ' hidden Excel process end once the file is saved, or when saving fails.
+                ' hidden Excel process end once the file is saved, or when writing or saving fails.
                 Try
+                    wb = apl.Workbooks.Add
+                    ws = CType(wb.Worksheets(1), Excel.Worksheet)
+                    ws.Name = bijiaobanji(bijiaobanji.Length - 1)
+                    With ws
+                        .Cells(1, 1).value = "比较项目"
+                        ' After this loop, i holds bijiaobanji.Length - 1, so the list headers land at
+                        ' row i + 4, leaving two blank rows. With three elements, the items fill rows
+                        ' 2 and 3 and the headers sit on row 6.
+                        For i = 0 To bijiaobanji.Length - 2
+                            .Cells(i + 2, 1).value = bijiaobanji(i)
+                        Next
+
+                        .Cells(i + 4, 1).value = "进步名单共" & jinname.Length & "人"
+                        ' The rising and falling lists are written from the last element back to the
+                        ' first. Names go in one column and ranks in the next.
+                        For j = jinname.Length - 1 To 0 Step -1
+                            .Cells(i + 4 + k + 1, 1).value = jinname(j)
+                            .Cells(i + 4 + k + 1, 2).value = jinmingci(j)
+                            k = k + 1
+                        Next
+                        .Cells(i + 4, 4).value = "退步名单共" & tuiname.Length & "人"
+                        k = 0
+                        For j = tuiname.Length - 1 To 0 Step -1
+                            .Cells(i + 4 + k + 1, 4).value = tuiname(j)
+                            .Cells(i + 4 + k + 1, 5).value = tuimingci(j)
+                            k = k + 1
+                        Next
+                        .Cells(i + 4, 7).value = "保持名单共" & baochiname.Length & "人"
+                        ' The steady and not-found lists keep their stored order and use j for the row
+                        ' offset, so they do not need k.
+                        For j = 0 To baochiname.Length - 1
+                            .Cells(i + 4 + j + 1, 7).value = baochiname(j)
+                        Next
+                        .Cells(i + 4, 9).value = "未查到名单共" & weichadaoname.Length & "人"
+                        For j = 0 To weichadaoname.Length - 1
+                            .Cells(i + 4 + j + 1, 9).value = weichadaoname(j)
+                        Next
+                    End With
                     wb.SaveAs(saveexcel.FileName)
                 Finally
                     apl.Application.Quit()

@@ -197,20 +197,20 @@ Partial Public Class Form2
         Dim excelbook As Excel.Workbook = excelapp.Workbooks.Add
         Dim worksheet1 As Excel.Worksheet = CType(excelbook.Worksheets(1), Excel.Worksheet)
 
-        worksheet1.Name = "查询结果"
-        For i = 0 To tbl.Columns.Count - 1
-            ' Excel cells are 1-based. Headers go in row 1 and data starts at row 2.
-            worksheet1.Cells(1, i + 1) = tbl.Columns(i).ColumnName
-        Next i
-        For i = 0 To tbl.Rows.Count - 1
-            For j = 0 To tbl.Columns.Count - 1
-                worksheet1.Cells(i + 2, j + 1) = tbl.Rows(i).Item(j)
-            Next j
-        Next i
-
         ' Quitting, dropping the references and collecting lets the COM objects be released so the
-        ' Excel process can end, also when saving fails.
+        ' Excel process can end, also when writing or saving fails.
         Try
+            worksheet1.Name = "查询结果"
+            For i = 0 To tbl.Columns.Count - 1
+                ' Excel cells are 1-based. Headers go in row 1 and data starts at row 2.
+                worksheet1.Cells(1, i + 1) = tbl.Columns(i).ColumnName
+            Next i
+            For i = 0 To tbl.Rows.Count - 1
+                For j = 0 To tbl.Columns.Count - 1
+                    worksheet1.Cells(i + 2, j + 1) = tbl.Rows(i).Item(j)
+                Next j
+            Next i
+
             excelbook.SaveAs(savename)
         Finally
             excelapp.Application.Quit()

@@ -88,29 +88,34 @@ Public Class frmdaochuoption
         m_XlMyBook = m_XlApp.Workbooks.Add
         Dim m_XlWs As Excel.Worksheet
         m_XlWs = CType(m_XlMyBook.Worksheets(1), Excel.Worksheet)
-        With m_XlWs
-            ' Excel rejects sheet names longer than 31 characters or containing certain
-            ' characters, so a long class name makes this throw.
-            .Name = name
-            For i = 0 To tbl.Columns.Count - 1
-                ' The headers are the column names from the SELECT, so they follow whichever
-                ' option was chosen.
-                .Cells(1, i + 1) = tbl.Columns(i).ColumnName
-            Next
-            For i = 0 To tbl.Rows.Count - 1
-                For j As Integer = 0 To tbl.Columns.Count - 1
-                    ' Row 1 holds the headers and Excel indexes from 1, so data row i lands on
-                    ' sheet row i + 2; the first student (i = 0) goes to row 2.
-                    .Cells(i + 2, j + 1) = tbl.Rows(i)(j)
+        ' Excel is quit and its references dropped in Finally, so its process ends also when
+        ' writing or saving fails.
+        Try
+            With m_XlWs
+                ' Excel rejects sheet names longer than 31 characters or containing certain
+                ' characters, so a long class name makes this throw.
+                .Name = name
+                For i = 0 To tbl.Columns.Count - 1
+                    ' The headers are the column names from the SELECT, so they follow whichever
+                    ' option was chosen.
+                    .Cells(1, i + 1) = tbl.Columns(i).ColumnName
                 Next
-            Next
-        End With
-        m_XlMyBook.SaveAs(savename)
-        m_XlApp.Application.Quit()
-        m_XlApp = Nothing
-        m_XlMyBook = Nothing
-        m_XlWs = Nothing
-        GC.Collect()
+                For i = 0 To tbl.Rows.Count - 1
+                    For j As Integer = 0 To tbl.Columns.Count - 1
+                        ' Row 1 holds the headers and Excel indexes from 1, so data row i lands on
+                        ' sheet row i + 2; the first student (i = 0) goes to row 2.
+                        .Cells(i + 2, j + 1) = tbl.Rows(i)(j)
+                    Next
+                Next
+            End With
+            m_XlMyBook.SaveAs(savename)
+        Finally
+            m_XlApp.Application.Quit()
+            m_XlApp = Nothing
+            m_XlMyBook = Nothing
+            m_XlWs = Nothing
+            GC.Collect()
+        End Try
         MsgBox("成功导出！", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "提示")
     End Sub
 #End Region
