@@ -76,7 +76,7 @@ Public Class NotesTests
         frmmain.分组1.PerformClick()
         frmmain.cmdright.PerformClick()
 
-        '退出时按 main.2.vb 的写法把这两个字段存入 shezhi
+        '退出时按 main.StartupAndMenus.vb 的写法把这两个字段存入 shezhi
         Zhixing("update shezhi set 值='" & Ziduan(frmmain, "zhumingindex").ToString & "' where 项目='最后组名'")
         Zhixing("update shezhi set 值='" & Ziduan(frmmain, "biaoqianindex").ToString & "' where 项目='最后标签'")
         frmmain.Dispose()

@@ -28,16 +28,16 @@ CREATE TABLE userinfo (
     密码 TEXT
 );
 
--- 注册码，只有一行。main.3.vb:25 select * from zhuce 取第一行第一列；空表会抛异常。
+-- 注册码，只有一行。main.ListLimitCheck.vb:25 select * from zhuce 取第一行第一列；空表会抛异常。
 CREATE TABLE zhuce (
     注册码 TEXT
 );
 
 -- ============================== 便签 ==============================
 
--- 便签分组，排序 0..7 各一行。main.8.vb:396-401 select * ... order by 排序 用 dr(0) 作组名；
--- 颜色为 "R,G,B"（main.2.vb:99-103，main.8.vb:408-411）；锁定 是/否（main.2.vb:118）；
--- 密码为锁定该组时设的密码（main.9.vb cmdlock/cmdopen）。
+-- 便签分组，排序 0..7 各一行。main.TasksAndRollCall.vb:396-401 select * ... order by 排序 用 dr(0) 作组名；
+-- 颜色为 "R,G,B"（main.StartupAndMenus.vb:99-103，main.TasksAndRollCall.vb:408-411）；锁定 是/否（main.StartupAndMenus.vb:118）；
+-- 密码为锁定该组时设的密码（main.Notes.vb cmdlock/cmdopen）。
 CREATE TABLE bianqianzhuming (
     便签组名 TEXT,
     颜色 TEXT,
@@ -46,7 +46,7 @@ CREATE TABLE bianqianzhuming (
     密码 TEXT
 );
 
--- 便签。main.2.vb:108-109 视图按 分组 过滤、按 序号 排序；main.2.vb:132 读第 2 列为便签内容。
+-- 便签。main.StartupAndMenus.vb:108-109 视图按 分组 过滤、按 序号 排序；main.StartupAndMenus.vb:132 读第 2 列为便签内容。
 CREATE TABLE bianqian (
     分组 INT,
     序号 INT,
@@ -55,7 +55,7 @@ CREATE TABLE bianqian (
 
 -- ============================== 课表、定时、每日 ==============================
 
--- 课表，select * ... order by 排序（main.2.vb:156）。按位置读（main.4.vb、main.6.vb）：
+-- 课表，select * ... order by 排序（main.StartupAndMenus.vb:156）。按位置读（main.Timetable.vb、main.ClockTick.vb）：
 -- 0 开始时间、1 结束时间（文本时间，如 08:00，DateTime.Parse 当作今天的时刻），2 节次名称，
 -- 3-9 星期一至星期日的课（单周或不分单双周），10-16 双周的星期一至星期日；"――――" 表示没课。
 CREATE TABLE kebiao (
@@ -79,9 +79,9 @@ CREATE TABLE kebiao (
     排序 INT
 );
 
--- 定时任务。main.7.vb:153  insert into dingshi values(?,?,?,?,?,开始,重复,?)；
--- main.2.vb:219-237、main.8.vb 按位置读 0-7。第 7 列是触发时间 "HH:mm:ss" 或 "无"
--- （main.8.vb:81 显示为"触发时间"）。开始、重复为数 0/1（视图过滤 "开始=1"）。
+-- 定时任务。main.SettingsAndLists.vb:153  insert into dingshi values(?,?,?,?,?,开始,重复,?)；
+-- main.StartupAndMenus.vb:219-237、main.TasksAndRollCall.vb 按位置读 0-7。第 7 列是触发时间 "HH:mm:ss" 或 "无"
+-- （main.TasksAndRollCall.vb:81 显示为"触发时间"）。开始、重复为数 0/1（视图过滤 "开始=1"）。
 CREATE TABLE dingshi (
     标题 TEXT,
     描述 TEXT,
@@ -103,8 +103,8 @@ CREATE TABLE list (
 
 -- 班级表的模板：frmmingdan.vb:106  select * into [班级] from model。
 -- 18 列的顺序按 frmmingdan.vb:123、256 的 values(...) 和 270-290 的 dr1(0..17)；
--- 次数列的位置另见 Form1.7.vb:86（Item(8)）、:159（Item(9)）、Form1.4.vb:53（Item(10)）、:68（Item(11)）；
--- 第 15 列知识点见 Form1.10.vb:42、Form1_2.vb:570；第 17 列错误率见 main.3.vb:56、80。
+-- 次数列的位置另见 Form1.HistoryAndNotes.vb:86（Item(8)）、:159（Item(9)）、Form1.FileExamPoints.vb:53（Item(10)）、:68（Item(11)）；
+-- 第 15 列知识点见 Form1.KnowledgePoints.vb:42、Form1_2.vb:570；第 17 列错误率见 main.ListLimitCheck.vb:56、80。
 -- 模板本身不放行（select into 会连行一起复制）。
 CREATE TABLE model (
     姓名 TEXT,
@@ -127,7 +127,7 @@ CREATE TABLE model (
     错误率 TEXT
 );
 
--- 作业名称。Form1.3.vb:154  insert into zuoyelist values(?,排序,'',分科标志)；
+-- 作业名称。Form1.PrepLists.vb:154  insert into zuoyelist values(?,排序,'',分科标志)；
 -- Form1_2.vb:173 读第 2 列为备注。
 CREATE TABLE zuoyelist (
     名称 TEXT,
@@ -136,8 +136,8 @@ CREATE TABLE zuoyelist (
     分科标志 INT
 );
 
--- 测试名称。Form1.3.vb:172  insert into kaoshilist values(?,排序,'无',分科标志,?)；
--- 第 2 列知识点（Form1.8.vb:94、Form1_2.vb:99），第 4 列备注。
+-- 测试名称。Form1.PrepLists.vb:172  insert into kaoshilist values(?,排序,'无',分科标志,?)；
+-- 第 2 列知识点（Form1.RedoAndSearch.vb:94、Form1_2.vb:99），第 4 列备注。
 CREATE TABLE kaoshilist (
     名称 TEXT,
     排序 INT,
@@ -146,8 +146,8 @@ CREATE TABLE kaoshilist (
     备注 TEXT
 );
 
--- 知识点。Form1.3.vb:190  insert into zhishilist values(?,0,?,排序,分科标志)；
--- Form1.10.vb:24-31 按位置读 0 知识点、1 错误次数、2 大写、3 排序。
+-- 知识点。Form1.PrepLists.vb:190  insert into zhishilist values(?,0,?,排序,分科标志)；
+-- Form1.KnowledgePoints.vb:24-31 按位置读 0 知识点、1 错误次数、2 大写、3 排序。
 CREATE TABLE zhishilist (
     知识点 TEXT,
     错误次数 INT,
@@ -158,9 +158,9 @@ CREATE TABLE zhishilist (
 
 -- ============================== 考试成绩 ==============================
 
--- 考试名称。Form2.2.vb:110、206  insert into kaoshiname values(?,排序,分科标志,?,位置,'','无','无','无')；
+-- 考试名称。Form2.ExamSheets.vb:110、206  insert into kaoshiname values(?,排序,分科标志,?,位置,'','无','无','无')；
 -- frmerrorstat.vb:76-171 按位置读 4 位置、5 得分统计里的备注、6 分值、7 错误率、8 各题备注；
--- Form2.3.vb:68 读第 3 列备注。
+-- Form2.ScoreEntry.vb:68 读第 3 列备注。
 CREATE TABLE kaoshiname (
     考试名称 TEXT,
     排序 INT,
@@ -173,9 +173,9 @@ CREATE TABLE kaoshiname (
     各题备注 TEXT
 );
 
--- 成绩表的模板：Form2.2.vb:127、212  select * into 考试名称 from chengjimodel，
+-- 成绩表的模板：Form2.ExamSheets.vb:127、212  select * into 考试名称 from chengjimodel，
 -- 然后 values(?,?,0,?,0,0)（:134）或 values(?,?,?,?,0,0)（:221）。
--- Form2.3.vb 读 dv(..)(1) 姓名、dv(..)(3) 大写；Form2.5.vb:171-177 写 Item(5) 查询排名。
+-- Form2.ScoreEntry.vb 读 dv(..)(1) 姓名、dv(..)(3) 大写；Form2.RankingAndExport.vb:171-177 写 Item(5) 查询排名。
 -- 分数用 REAL：可有小数，也让导入的文本分数和 "分数 >= ?" 的文本参数按数比较。
 CREATE TABLE chengjimodel (
     班级 TEXT,
@@ -186,7 +186,7 @@ CREATE TABLE chengjimodel (
     查询排名 INT
 );
 
--- 各班平均分，只在内存里重建（Form2.5.vb:85-119），第 0 列班级序号、第 1 列平均分。
+-- 各班平均分，只在内存里重建（Form2.RankingAndExport.vb:85-119），第 0 列班级序号、第 1 列平均分。
 CREATE TABLE junfen (
     班级 TEXT,
     平均分 REAL
