@@ -183,7 +183,7 @@ Partial Public Class Form2
         With New OpenFileDialog
             .Filter = "EXCEL文件|*.xls"
             .FilterIndex = 0
-            If MsgBoxResult.Ok = .ShowDialog() Then
+            If DialogResult.OK = .ShowDialog() Then
                 MsgBox("操作会持续一定时间，请耐心等候，不要进行任何操作，直至提示操作成功！", MsgBoxStyle.Information, "提示！")
                 '创建考试
                 Dim pm As Integer

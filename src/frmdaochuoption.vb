@@ -29,7 +29,7 @@ Public Class frmdaochuoption
         f.Filter = "EXCEL文件|*.xls"
         f.FilterIndex = 0
         f.FileName = "学生名单导出"
-        If f.ShowDialog() = MsgBoxResult.Ok Then
+        If f.ShowDialog() = DialogResult.OK Then
             'OK
             If optzaixiao.Checked = True Then
                 If optmingdan.Checked = True Then

@@ -85,12 +85,10 @@ Public Class frmmingdan
 
         ofd.FilterIndex = 0
 
-        Dim ret As MsgBoxResult
-        ' ShowDialog returns a DialogResult, and OK shares the value 1 with MsgBoxResult.Ok, so
-        ' the comparison holds.
+        Dim ret As DialogResult
         ret = ofd.ShowDialog
 
-        If ret = MsgBoxResult.Ok Then
+        If ret = DialogResult.OK Then
             MsgBox("操作会持续一定时间，请耐心等候，不要进行任何操作，直至提示操作成功！", MsgBoxStyle.Information, "提示！")
             Dim dr1 As DataRow
             dr1 = ds.Tables("list").NewRow
@@ -488,12 +486,12 @@ Public Class frmmingdan
 
     Private Sub cmd4beifen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd4beifen.Click
         Dim opdf As New SaveFileDialog
-        Dim put As MsgBoxResult
+        Dim put As DialogResult
         opdf.DefaultExt = "mdb"
         opdf.Filter = "数据库文件|*.mdb"
         opdf.FileName = "students"
         put = opdf.ShowDialog
-        If put = MsgBoxResult.Ok Then
+        If put = DialogResult.OK Then
             FileCopy(Application.StartupPath & "\students.mdb", opdf.FileName)
             MsgBox("备份成功！", MsgBoxStyle.Information, "提示")
         Else
@@ -505,12 +503,12 @@ Public Class frmmingdan
 
     Private Sub cmd4huifu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd4huifu.Click
         Dim opdf As New OpenFileDialog
-        Dim ret As MsgBoxResult
+        Dim ret As DialogResult
         opdf.DefaultExt = "mdb"
         opdf.Filter = "数据库文件|*.mdb"
         opdf.FileName = "students"
         ret = opdf.ShowDialog
-        If ret = MsgBoxResult.Ok Then
+        If ret = DialogResult.OK Then
             con.Close()
             ' The connection is closed before the file is overwritten. End then stops the program
             ' at once, without FormClosing or other close events, while ds and the open forms

@@ -7,32 +7,30 @@ Partial Public Class main
         Dim hproc As IntPtr = GetCurrentProcess()
         Dim htok As IntPtr = IntPtr.Zero
         Dim tp As TokPriv1Luid
-        ' 40 is TOKEN_ADJUST_PRIVILEGES (0x20) plus TOKEN_QUERY (0x8), the rights needed to enable
-        ' a privilege on this process token.
-        Dim ok As Boolean = OpenProcessToken(hproc, 40, htok)
+        ' The rights needed to enable a privilege on this process token.
+        Dim ok As Boolean = OpenProcessToken(hproc, TOKEN_ADJUST_PRIVILEGES Or TOKEN_QUERY, htok)
         tp.Count = 1
         tp.Luid = 0
-        ' 2 is SE_PRIVILEGE_ENABLED. Windows refuses ExitWindowsEx to a process without the
-        ' shutdown privilege enabled, so this step must come before the call.
-        tp.Attr = 2
+        ' Windows refuses ExitWindowsEx to a process without the shutdown privilege enabled, so
+        ' this step must come before the call.
+        tp.Attr = SE_PRIVILEGE_ENABLED
         ok = LookupPrivilegeValue(Nothing, SE_SHUTDOWN_NAME, tp.Luid)
         ok = AdjustTokenPrivileges(htok, False, tp, 0, IntPtr.Zero, IntPtr.Zero)
         ok = ExitWindowsEx(flg, 0)
     End Sub
 
     Public Shared Sub Reboot()
-        ' 6 is EWX_REBOOT (2) plus EWX_FORCE (4), so open programs are closed without prompting.
-        DoExitWin(6)
+        ' EWX_FORCE closes open programs without prompting.
+        DoExitWin(EWX_REBOOT Or EWX_FORCE)
     End Sub
 
     Public Shared Sub PowerOff()
-        ' 12 is EWX_POWEROFF (8) plus EWX_FORCE (4).
-        DoExitWin(12)
+        DoExitWin(EWX_POWEROFF Or EWX_FORCE)
     End Sub
 
     Public Shared Sub LogoOff()
-        ' 4 is EWX_FORCE with EWX_LOGOFF (0), a forced log off.
-        DoExitWin(4)
+        ' A forced log off.
+        DoExitWin(EWX_LOGOFF Or EWX_FORCE)
     End Sub
 
     Private Sub main_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -244,12 +242,12 @@ Partial Public Class main
         If lsttask.Items.Count <> 0 Then lsttask.SelectedIndex = 0
         showactstate()
         timertask.Enabled = True
-        ' Modifier 1 is Alt and 2 is Ctrl, giving Alt+Up, Alt+Down, Alt+Right and Ctrl+L. Ids 0 to
-        ' 3 tell the combinations apart when a hotkey message reaches this window.
-        RegisterHotKey(Me.Handle, 0, 1, Keys.[Up])
-        RegisterHotKey(Me.Handle, 1, 1, Keys.[Down])
-        RegisterHotKey(Me.Handle, 2, 1, Keys.[Right])
-        RegisterHotKey(Me.Handle, 3, 2, Keys.L)
+        ' Alt+Up, Alt+Down, Alt+Right and Ctrl+L. Ids 0 to 3 tell the combinations apart when a
+        ' hotkey message reaches this window.
+        RegisterHotKey(Me.Handle, 0, MOD_ALT, Keys.[Up])
+        RegisterHotKey(Me.Handle, 1, MOD_ALT, Keys.[Down])
+        RegisterHotKey(Me.Handle, 2, MOD_ALT, Keys.[Right])
+        RegisterHotKey(Me.Handle, 3, MOD_CONTROL, Keys.L)
         '********************************************************
         cmd.CommandText = "select 值 from shezhi where 项目='每日必做'"
         ' The daily tasks are stored as one comma-separated value, and each entry becomes a list

@@ -416,7 +416,7 @@ Partial Public Class main
             ContextMenuStrip2.Items(CInt(index)).BackColor = System.Drawing.Color.FromArgb(rstr(0), rstr(1), rstr(2))
         Next
         '弹出右键菜单
-        ContextMenuStrip2.Show(cmdclass, 17, APPCOMMAND_VOLUME_UP)
+        ContextMenuStrip2.Show(cmdclass, 17, 10)
     End Sub
 
 #End Region

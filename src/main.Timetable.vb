@@ -28,9 +28,9 @@ Partial Public Class main
                 ' The day comes from the clock shifted by shijianyanchi seconds. Val yields 0 for
                 ' text that does not start with a number, so such a setting leaves the clock
                 ' unshifted. A shift that crosses midnight changes the day, and so changes the
-                ' column that is read. DayOfWeek numbers Sunday as 0 and Monday as 1.
+                ' column that is read.
                 Select Case Now.AddSeconds(Val(shijianyanchi)).DayOfWeek
-                    Case 1
+                    Case DayOfWeek.Monday
                         ' Rows are read from index to the end. Rows before index are never listed,
                         ' and an index at or past the row count lists nothing. Because index is a
                         ' Byte, the starting row can only be 0 to 255.
@@ -68,7 +68,7 @@ Partial Public Class main
                             End If
                         Next
 
-                    Case 2
+                    Case DayOfWeek.Tuesday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(4) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -84,7 +84,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 3
+                    Case DayOfWeek.Wednesday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(5) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -100,7 +100,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 4
+                    Case DayOfWeek.Thursday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(6) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -116,7 +116,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 5
+                    Case DayOfWeek.Friday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(7) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -132,7 +132,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 6
+                    Case DayOfWeek.Saturday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(8) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -150,7 +150,7 @@ Partial Public Class main
                         Next
                     ' Sunday is DayOfWeek 0, but its column is the last one in the block, 9, after
                     ' Saturday's 8.
-                    Case 0
+                    Case DayOfWeek.Sunday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(9) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -171,7 +171,7 @@ Partial Public Class main
                 ' Same layout as the "单周" block, shifted by seven columns: Monday reads 10 and
                 ' Sunday reads 16.
                 Select Case Now.AddSeconds(Val(shijianyanchi)).DayOfWeek
-                    Case 1
+                    Case DayOfWeek.Monday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(10) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -188,7 +188,7 @@ Partial Public Class main
                             End If
                         Next
 
-                    Case 2
+                    Case DayOfWeek.Tuesday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(11) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -204,7 +204,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 3
+                    Case DayOfWeek.Wednesday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(12) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -220,7 +220,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 4
+                    Case DayOfWeek.Thursday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(13) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -236,7 +236,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 5
+                    Case DayOfWeek.Friday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(14) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -252,7 +252,7 @@ Partial Public Class main
                                 Me.listkebiao.Items.Add(s)
                             End If
                         Next
-                    Case 6
+                    Case DayOfWeek.Saturday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(15) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -269,7 +269,7 @@ Partial Public Class main
                             End If
                         Next
                     ' Sunday again maps to the last column of its block, 16.
-                    Case 0
+                    Case DayOfWeek.Sunday
                         For i = index To ds.Tables("kebiao").Rows.Count - 1
                             If ds.Tables("kebiao").Rows(i).Item(16) <> "――――" Then
                                 s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -291,7 +291,7 @@ Partial Public Class main
             ' Without alternating weeks, the same columns 3 to 9 as the "单周" block are the only
             ' timetable. Any change to that day-to-column mapping must be made here as well.
             Select Case Now.AddSeconds(Val(shijianyanchi)).DayOfWeek
-                Case 1
+                Case DayOfWeek.Monday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(3) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -308,7 +308,7 @@ Partial Public Class main
                         End If
                     Next
 
-                Case 2
+                Case DayOfWeek.Tuesday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(4) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -324,7 +324,7 @@ Partial Public Class main
                             Me.listkebiao.Items.Add(s)
                         End If
                     Next
-                Case 3
+                Case DayOfWeek.Wednesday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(5) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -340,7 +340,7 @@ Partial Public Class main
                             Me.listkebiao.Items.Add(s)
                         End If
                     Next
-                Case 4
+                Case DayOfWeek.Thursday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(6) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -356,7 +356,7 @@ Partial Public Class main
                             Me.listkebiao.Items.Add(s)
                         End If
                     Next
-                Case 5
+                Case DayOfWeek.Friday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(7) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -372,7 +372,7 @@ Partial Public Class main
                             Me.listkebiao.Items.Add(s)
                         End If
                     Next
-                Case 6
+                Case DayOfWeek.Saturday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(8) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
@@ -388,7 +388,7 @@ Partial Public Class main
                             Me.listkebiao.Items.Add(s)
                         End If
                     Next
-                Case 0
+                Case DayOfWeek.Sunday
                     For i = index To ds.Tables("kebiao").Rows.Count - 1
                         If ds.Tables("kebiao").Rows(i).Item(9) <> "――――" Then
                             s = ds.Tables("kebiao").Rows(i).Item(0) & "―" & ds.Tables("kebiao").Rows(i).Item(1) & "  " & ds.Tables("kebiao").Rows(i).Item(2)
