@@ -125,32 +125,32 @@ Partial Public Class Form1
     Private Sub banjiload()
 
         cmd.CommandText = "select 表名 from list where 分科标志=" & bytefenke
-        Dim jj As OleDbDataReader = cmd.ExecuteReader
-        Dim iii As Integer = 0
-        Dim aa() As String
-        Do While jj.Read
-            ReDim Preserve aa(iii)
-            aa(iii) = jj(0)
-            iii += 1
+        Dim reader As OleDbDataReader = cmd.ExecuteReader
+        Dim n As Integer = 0
+        Dim strtables() As String
+        Do While reader.Read
+            ReDim Preserve strtables(n)
+            strtables(n) = reader(0)
+            n += 1
         Loop
-        jj.Close()
-        ' With no rows, aa stays Nothing and the class list is not filled.
-        If aa Is Nothing Then Exit Sub
+        reader.Close()
+        ' With no rows, strtables stays Nothing and the class list is not filled.
+        If strtables Is Nothing Then Exit Sub
 
         ' Bubble sort by the number left after removing the first three and last two characters.
         ' For example, a 7-character name is sorted by characters 4–5. Only a strictly greater
         ' value causes a swap, so equal values keep their order.
-        For j = 1 To aa.Length - 1
-            For i = 0 To aa.Length - 1 - j
-                If Val(Mid(aa(i), 4, Len(aa(i)) - 5)) > Val(Mid(aa(i + 1), 4, Len(aa(i + 1)) - 5)) Then
-                    Dim ab As String = aa(i)
-                    aa(i) = aa(i + 1)
-                    aa(i + 1) = ab
+        For j = 1 To strtables.Length - 1
+            For i = 0 To strtables.Length - 1 - j
+                If Val(Mid(strtables(i), 4, Len(strtables(i)) - 5)) > Val(Mid(strtables(i + 1), 4, Len(strtables(i + 1)) - 5)) Then
+                    Dim temp As String = strtables(i)
+                    strtables(i) = strtables(i + 1)
+                    strtables(i + 1) = temp
                 End If
             Next
         Next
-        For i = 0 To aa.Length - 1
-            listbanji.Items.Add(aa(i))
+        For i = 0 To strtables.Length - 1
+            listbanji.Items.Add(strtables(i))
         Next
         If listbanji.Items.Count <> 0 Then listbanji.SelectedIndex = 0
     End Sub

@@ -52,26 +52,26 @@ Partial Public Class Form1
             list2kaoshichengji.Items.Add(ds.Tables("kaoshiname").Rows(j).Item(0))
         Next
         '----将全部人员名单装入对应列表
-        Dim dtuserinfo As New DataTable
-        dtuserinfo = ds.Tables("list")
+        Dim dtlist As New DataTable
+        dtlist = ds.Tables("list")
         Select Case isviewall
             Case 0
-                For i = 0 To dtuserinfo.Rows.Count - 1
+                For i = 0 To dtlist.Rows.Count - 1
                     ' Each row of the list table names a roster table. isviewall 0 loads students
                     ' in school, 1 those who are not, and 2 everyone. Each roster goes into a
                     ' DataTable of the same name.
-                    cmd.CommandText = "select * from " & dtuserinfo.Rows(i).Item(0) & " where 在校='是' ORDER BY 大写"
-                    da.Fill(ds, dtuserinfo.Rows(i).Item(0))
+                    cmd.CommandText = "select * from " & dtlist.Rows(i).Item(0) & " where 在校='是' ORDER BY 大写"
+                    da.Fill(ds, dtlist.Rows(i).Item(0))
                 Next
             Case 1
-                For i = 0 To dtuserinfo.Rows.Count - 1
-                    cmd.CommandText = "select * from " & dtuserinfo.Rows(i).Item(0) & " where 在校='否' ORDER BY 大写"
-                    da.Fill(ds, dtuserinfo.Rows(i).Item(0))
+                For i = 0 To dtlist.Rows.Count - 1
+                    cmd.CommandText = "select * from " & dtlist.Rows(i).Item(0) & " where 在校='否' ORDER BY 大写"
+                    da.Fill(ds, dtlist.Rows(i).Item(0))
                 Next
             Case 2
-                For i = 0 To dtuserinfo.Rows.Count - 1
-                    cmd.CommandText = "select * from " & dtuserinfo.Rows(i).Item(0) & " ORDER BY 大写"
-                    da.Fill(ds, dtuserinfo.Rows(i).Item(0))
+                For i = 0 To dtlist.Rows.Count - 1
+                    cmd.CommandText = "select * from " & dtlist.Rows(i).Item(0) & " ORDER BY 大写"
+                    da.Fill(ds, dtlist.Rows(i).Item(0))
                 Next
         End Select
         banjiload()

@@ -14,7 +14,6 @@ Partial Public Class Form1
 
     Private Sub cmdjia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdjia.Click
         Dim i As Int32
-        Dim rows As System.Data.DataRow
 
         ' The selection is saved so it can be put back at the end. Paths that leave through Exit
         ' Sub skip that restore and also leave cmdjia enabled.
@@ -52,8 +51,7 @@ Partial Public Class Form1
                         cmd.CommandText = "update " & listbanji.Text & " set 试卷至今未处理=?,试卷至今未处理次数=? where 姓名=?"
                         ExecuteRecordUpdate(strtemp, ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(11) + 1, listxuesheng.Text)
                         ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(6) = strtemp
-                        rows = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex)
-                        rows(11) += 1
+                        ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(11) += 1
 
                         ' The history column is changed only inside this branch, that is, only
                         ' when the current flag was just set.
@@ -63,8 +61,7 @@ Partial Public Class Form1
                             cmd.CommandText = "update " & listbanji.Text & " set 试卷历史有问题=?,试卷历史有问题次数=? where 姓名=?"
                             ExecuteRecordUpdate(strtemp, ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(10) + 1, listxuesheng.Text)
                             ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(5) = strtemp
-                            rows = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex)
-                            rows(10) += 1
+                            ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(10) += 1
                         End If
 
                         listfresh()
@@ -114,8 +111,7 @@ Partial Public Class Form1
                                         cmd.CommandText = "update " & listbanji.Text & " set 作业历史未完成=?,作业历史未完成次数=? where 姓名=?"
                                         ExecuteRecordUpdate(strtemp, ds.Tables(listbanji.Text).Rows(i).Item(8) - 1, listxuesheng.Items(i))
                                         ds.Tables(listbanji.Text).Rows(i).Item(3) = strtemp
-                                        rows = ds.Tables(listbanji.Text).Rows(i)
-                                        rows(8) -= 1
+                                        ds.Tables(listbanji.Text).Rows(i).Item(8) -= 1
                                     End If
 
                                     '2.删除上次记录中没有交的姓名：
@@ -125,8 +121,7 @@ Partial Public Class Form1
                                         cmd.CommandText = "update " & listbanji.Text & " set 作业至今未完成=?,作业至今未完成次数=? where 姓名=?"
                                         ExecuteRecordUpdate(strtemp, ds.Tables(listbanji.Text).Rows(i).Item(9) - 1, listxuesheng.Items(i))
                                         ds.Tables(listbanji.Text).Rows(i).Item(4) = strtemp
-                                        rows = ds.Tables(listbanji.Text).Rows(i)
-                                        rows(9) -= 1
+                                        ds.Tables(listbanji.Text).Rows(i).Item(9) -= 1
                                     End If
                                 Next
                                 ' With kg = 1 the next click goes to the collecting branch. This
@@ -179,8 +174,7 @@ Partial Public Class Form1
                             cmd.CommandText = "update " & listbanji.Text & " set 作业历史未完成=?,作业历史未完成次数=? where 姓名=?"
                             ExecuteRecordUpdate(strtemp, ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(8) + 1, listxuesheng.Text)
                             ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(3) = strtemp
-                            rows = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex)
-                            rows(8) += 1
+                            ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(8) += 1
                         End If
 
                         strtemp = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(4)
@@ -189,8 +183,7 @@ Partial Public Class Form1
                             cmd.CommandText = "update " & listbanji.Text & " set 作业至今未完成=?,作业至今未完成次数=? where 姓名=?"
                             ExecuteRecordUpdate(strtemp, ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(9) + 1, listxuesheng.Text)
                             ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(4) = strtemp
-                            rows = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex)
-                            rows(9) += 1
+                            ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(9) += 1
                         End If
 
                         listfresh()
@@ -252,7 +245,6 @@ Partial Public Class Form1
         Dim i As Int32
         Dim c As String
         Dim a(), a1() As String
-        Dim u As System.Data.DataRow
 
         ' The match is on the display text, so "试卷错误" must equal the item text exactly. Every
         ' other function is treated as homework.
@@ -275,8 +267,7 @@ Partial Public Class Form1
                     cmd.CommandText = "update " & listbanji.Text & " set 试卷至今未处理=?,试卷至今未处理次数=? where 姓名=?"
                     ExecuteRecordUpdate(c, ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(11) - 1, listxuesheng.Text)
                     ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(6) = c
-                    u = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex)
-                    u(11) -= 1
+                    ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(11) -= 1
 
                     ' The first entry has no comma before it, so its trailing comma is removed
                     ' instead. A comma is put after the list so that every entry ends in one and
@@ -308,8 +299,7 @@ Partial Public Class Form1
                     cmd.CommandText = "update " & listbanji.Text & " set 作业至今未完成=?,作业至今未完成次数=? where 姓名=?"
                     ExecuteRecordUpdate(c, ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(9) - 1, listxuesheng.Text)
                     ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(4) = c
-                    u = ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex)
-                    u(9) -= 1
+                    ds.Tables(listbanji.Text).Rows(listxuesheng.SelectedIndex).Item(9) -= 1
 
                     If listweichuli.SelectedIndex = 0 Then
                         nochulistring = Replace(nochulistring & ",", a1(listweichuli.SelectedIndex) & ",", "", 1, 1).TrimEnd(","c)

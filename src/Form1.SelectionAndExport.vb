@@ -406,7 +406,7 @@ Partial Public Class Form1
             Dim zhishiname As Integer
             ' The item is located through SelectedIndex rather than e.Index, so this relies on the
             ' toggled item also being the selected one. The space-key path in
-            ' txt2zhishishou_KeyDown keeps to that rule. The code comes from position n of the
+            ' txt2zhishishou_KeyUp keeps to that rule. The code comes from position n of the
             ' comma list zhishilist, and Val turns a non-numeric entry into 0.
             zhishiname = Val(zhishilist1(chk2listdangqian.SelectedIndex))
             If chk2listdangqian.GetItemChecked(chk2listdangqian.SelectedIndex) = False Then
@@ -503,7 +503,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub txt2zhishishou_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt2zhishishou.KeyUp
+    Private Sub txt2zhishishou_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt2zhishishou.KeyUp
         If chk2listdangqian.SelectedIndex <> -1 Then
             If e.KeyCode = Keys.Down Then
                 If chk2listdangqian.SelectedIndex <> chk2listdangqian.Items.Count - 1 Then

@@ -66,7 +66,7 @@ Partial Public Class Form2
     End Sub
 #Region "成绩处理之成绩综合表一览表部分"
     '第一个TAB的 “退出”按钮
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdqiehuan.Click
+    Private Sub cmdqiehuan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdqiehuan.Click
         Me.Close()
     End Sub
     '关闭窗体恢复部分主菜单

@@ -92,7 +92,7 @@ Partial Public Class Form2
     ''' Up and Down move through the student list while the typing box keeps focus. Space hands off
     ''' to the score box.
     ''' </summary>
-    Private Sub txt1shou_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt1shou.KeyDown
+    Private Sub txt1shou_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt1shou.KeyDown
         If list1xuesheng.SelectedIndex = -1 Then Exit Sub
         If e.KeyCode = Keys.Down Then
             If list1xuesheng.SelectedIndex <> (list1xuesheng.Items.Count - 1) Then list1xuesheng.SelectedIndex += 1

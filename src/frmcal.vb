@@ -1356,7 +1356,7 @@ Partial Public Class frmcal
         End If
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
+    Private Sub ListBox1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
         If ListBox1.SelectedIndex = -1 Then Exit Sub '没有选中项就退出
         txtcal.Text = ListBox1.Text
         txtcal.Focus()

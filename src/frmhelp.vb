@@ -64,7 +64,7 @@ Public Class frmhelp
         Module2.frmmain.相关设置ToolStripMenuItem.Enabled = True
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkziqi.CheckedChanged
+    Private Sub chkziqi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkziqi.CheckedChanged
         If count = 1 Then
             If chkziqi.Checked = True Then
                 On Error Resume Next

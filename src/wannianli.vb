@@ -1033,7 +1033,7 @@ Public Class wannianli
         i_newStr.Dispose()
         screenBitmap.Dispose()
     End Sub
-    Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles cmdsetwallpaper.Click
+    Private Sub cmdsetwallpaper_Click(sender As Object, e As System.EventArgs) Handles cmdsetwallpaper.Click
         SetWallpaper()
     End Sub
     '取消

@@ -55,7 +55,7 @@ Public Class Form2Tests
     ''' <summary>在录分框输入拼音首字母，按空格选中学生，再输入分数按空格保存。</summary>
     Private Sub Lufen(ByVal shou As String, ByVal fen As String)
         f.txt1shou.Text = shou
-        Dian("txt1shou_KeyUp", New KeyEventArgs(Keys.Space))
+        Dian("txt1shou_KeyDown", New KeyEventArgs(Keys.Space))
         f.txt1fenshu.Text = fen
         Dian("txt1fenshu_KeyDown", New KeyEventArgs(Keys.Space))
     End Sub
