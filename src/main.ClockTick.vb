@@ -1061,13 +1061,11 @@ Partial Public Class main
                 ' within that exact second fires.
                 If chktixing.Checked = True Then
                     Dim tixingtime As String
-                    Dim time As DateTime
                     Dim strtmp As String
                     ' Only rows from index onward are checked, so reminders consider the current
                     ' period and the ones after it.
                     For i As Integer = index To ds.Tables("kebiao").Rows.Count - 1
-                        time = DateTime.Parse(ds.Tables("kebiao").Rows(i).Item(0))
-                        tixingtime = time.ToString
+                        tixingtime = DateTime.Parse(ds.Tables("kebiao").Rows(i).Item(0)).ToString
                         ' Example: with tixingtiqian = 5 and no offset, a period starting at 08:00
                         ' matches on the tick at 07:55:00. The parsed start always carries today's
                         ' date, so a lead reaching past midnight never matches.
@@ -1315,18 +1313,16 @@ Partial Public Class main
                     Next
                 End If
 
-                Dim tttt As String
-                Dim time1 As DateTime
+                Dim xiaketime As String
                 Dim strtmp1 As String
 
                 ' The closing bell compares the last row's end with the shifted time as default
                 ' DateTime text, down to the second. Both carry today's date. This check runs on
                 ' every tick that has schedule rows, whichever branch ran above.
-                time1 = DateTime.Parse(ds.Tables("kebiao").Rows(ds.Tables("kebiao").Rows.Count - 1).Item(1))
-                tttt = time1.ToString
+                xiaketime = DateTime.Parse(ds.Tables("kebiao").Rows(ds.Tables("kebiao").Rows.Count - 1).Item(1)).ToString
                 strtmp1 = jinshi.AddSeconds(Val(shijianyanchi)).ToString
 
-                If tttt = strtmp1 Then
+                If xiaketime = strtmp1 Then
                     ' chktishi gates both the period-start bell and this closing bell. chktixing
                     ' gates only the pop-up reminders.
                     If chktishi.Checked = True Then

@@ -166,30 +166,30 @@ Partial Public Class main
             cmd.Parameters.AddWithValue("?", buff(8))
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
-            Dim rowsss As DataRow
-            rowsss = ds.Tables("dingshi").NewRow
-            rowsss(0) = buff(1)
-            rowsss(1) = buff(2)
-            rowsss(2) = buff(3)
-            rowsss(3) = buff(4)
-            rowsss(4) = buff(5)
-            rowsss(5) = Val(buff(6))
-            rowsss(6) = Val(buff(7))
+            Dim newrow As DataRow
+            newrow = ds.Tables("dingshi").NewRow
+            newrow(0) = buff(1)
+            newrow(1) = buff(2)
+            newrow(2) = buff(3)
+            newrow(3) = buff(4)
+            newrow(4) = buff(5)
+            newrow(5) = Val(buff(6))
+            newrow(6) = Val(buff(7))
             ' For a started countdown, column 7 holds the due time, now plus the h:m:s duration in
             ' column 3. Starting at 14:00:00 with "0:30:15" gives "14:30:15". The date is dropped,
             ' so 23:50:00 plus "0:20:00" gives "00:10:00". Column 3 needs three colon-separated
             ' parts, or bufftime(2) is out of range.
-            If rowsss(2) = "倒计时" And buff(6) = "1" Then
+            If newrow(2) = "倒计时" And buff(6) = "1" Then
                 Dim bufftime() As String
-                bufftime = Split(CStr(rowsss(3)), ":")
-                rowsss(7) = Strings.Format(Now.AddHours(Val(bufftime(0))).AddMinutes(Val(bufftime(1))).AddSeconds(Val(bufftime(2))), "HH:mm:ss")
+                bufftime = Split(CStr(newrow(3)), ":")
+                newrow(7) = Strings.Format(Now.AddHours(Val(bufftime(0))).AddMinutes(Val(bufftime(1))).AddSeconds(Val(bufftime(2))), "HH:mm:ss")
             Else
-                rowsss(7) = buff(8)
+                newrow(7) = buff(8)
             End If
             ' Rows of the dingshi table and lsttask items are kept parallel by index. Every lookup
             ' by lsttask.SelectedIndex depends on this, so add, edit and delete must change both
             ' together.
-            ds.Tables("dingshi").Rows.Add(rowsss)
+            ds.Tables("dingshi").Rows.Add(newrow)
             lsttask.Items.Add(buff(1))
         Else
             ' s1 is a Byte, so this assumes the selected index is below 256. The same applies to s

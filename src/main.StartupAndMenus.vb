@@ -357,14 +357,14 @@ Partial Public Class main
     End Sub
 
     Private Sub 数据管理ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 数据管理ToolStripMenuItem.Click
-        Dim form5 As New frmmingdan
-        form5.Show()
+        Dim mingdan As New frmmingdan
+        mingdan.Show()
         数据管理ToolStripMenuItem.Enabled = False
     End Sub
 
     Private Sub 相关设置ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 相关设置ToolStripMenuItem.Click
-        Dim form7 As New frmhelp
-        form7.Show()
+        Dim help As New frmhelp
+        help.Show()
         相关设置ToolStripMenuItem.Enabled = False
     End Sub
 
@@ -412,7 +412,6 @@ Partial Public Class main
 
     Private Sub 网络校时ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 网络校时ToolStripMenuItem.Click
         Try
-            Dim wangluo As New Daytime
             Dim newTime As DateTime = Daytime.GetTime()
             If MsgBox("本机时间：" & Daytime.LastSysTime.ToLocalTime().ToLongTimeString() & vbCrLf & "网络时间：" & newTime.ToLocalTime().ToLongTimeString() & vbCrLf & "相差秒数：" & Daytime.SecondsDifference(newTime, Daytime.LastSysTime) & vbCrLf & vbCrLf & "校准吗？", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes Then
                 ' The system clock is changed only after the user confirms the difference shown.
