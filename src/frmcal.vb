@@ -741,7 +741,7 @@ Partial Public Class frmcal
             ' multiplication by a literal.
             OutputString = "" : OutputValue = 0.0 : ValueString = "" : IsNum = False
             If CurrentEntryIndex >= InputStr.Length Then OutputString = "EOS" : Exit Sub
-            Dim I As String = InputStr.Substring(CurrentEntryIndex, 1), Start As String
+            Dim I As String = InputStr.Substring(CurrentEntryIndex, 1)
             Select Case I.ToLower
                 ' +, *, or /, ^, (, or )
                 Case "+", "*", "/", "%", "^", "(", ")", ",", "[", "]"
@@ -827,8 +827,7 @@ Partial Public Class frmcal
                         ValueString &= I : CurrentEntryIndex += 1
                         I = If(CurrentEntryIndex < InputStr.Length, InputStr.Substring(CurrentEntryIndex, 1).ToLower, "")
                     Loop
-                    Start = ValueString
-                    Select Case Start
+                    Select Case ValueString
                         Case "pi"
                             OutputString = "Number" : OutputValue = PI '定义了PI的输出值
                         Case "e"

@@ -1259,12 +1259,12 @@ Public Class frmerrorstat
     End Sub
 
     ''' <summary>
-    ''' k selects the target: 1 is the marks tab for the current student, 2 the results tab, and 3
-    ''' shows 未设置 on both.
+    ''' target selects what is shown: 1 is the marks tab for the current student, 2 the results
+    ''' tab, and 3 shows 未设置 on both.
     ''' </summary>
-    Private Sub showmessage(ByVal k As Byte)
+    Private Sub showmessage(ByVal target As Byte)
         Dim i2 As Integer
-        Select Case k
+        Select Case target
             Case 1
 
                 Dim i5 As Byte
@@ -1279,10 +1279,8 @@ Public Class frmerrorstat
                     If TreeView2.Nodes(i2).ForeColor <> Color.Black Then
                         TreeView2.Nodes(i2).ForeColor = Color.Black
                     End If
-                    Dim i3 As Single
-                    i3 = Val(Mid(TreeView2.Nodes(i2).Text, InStrRev(TreeView2.Nodes(i2).Text, " ") + 1)) / Val(Mid(TreeView1.Nodes(i2).Text, InStrRev(TreeView1.Nodes(i2).Text, " ") + 1))
                     Dim i4 As Single
-                    i4 = i3
+                    i4 = Val(Mid(TreeView2.Nodes(i2).Text, InStrRev(TreeView2.Nodes(i2).Text, " ") + 1)) / Val(Mid(TreeView1.Nodes(i2).Text, InStrRev(TreeView1.Nodes(i2).Text, " ") + 1))
                     If i4 = 1 Then
                         i5 = i5 + 1
                         st1 = st1 & i2 + 1.ToString & "、"
@@ -1319,12 +1317,10 @@ Public Class frmerrorstat
                     If TreeView3.Nodes(i2).ForeColor <> Color.Black Then
                         TreeView3.Nodes(i2).ForeColor = Color.Black
                     End If
-                    Dim i3 As Single
+                    Dim i4 As Single
                     ' Rates are read back from the percentage text, so 83.00% gives 0.83, and only
                     ' 100.00% reaches the 100% band.
-                    i3 = Val(Replace(Mid(TreeView3.Nodes(i2).Text, InStrRev(TreeView3.Nodes(i2).Text, " ") + 1), "%", "")) / 100
-                    Dim i4 As Single
-                    i4 = i3
+                    i4 = Val(Replace(Mid(TreeView3.Nodes(i2).Text, InStrRev(TreeView3.Nodes(i2).Text, " ") + 1), "%", "")) / 100
                     If i4 = 1 Then
                         i5 = i5 + 1
                         st1 = st1 & i2 + 1.ToString & "、"

@@ -216,9 +216,9 @@ Public Class wannianli
         Dim ZI As Integer, chou As Integer, what As String
         Dim MC As Integer
         Dim everySolarYear As String,
-            everySolarFestival As String, everySolarTerm As String
+            everySolarFestival As String, monthGanZhi As String
         Dim ziDay As Long, thisDay As Date, i As Byte
-        Dim rq() As String, str_MaxDay As Integer, firstday As Byte, maxday As Integer
+        Dim rq() As String, lunarMaxDay As Integer, firstday As Byte, maxday As Integer
 
         '***清空原有新历、农历数据
         For i = 0 To 41
@@ -266,9 +266,9 @@ Public Class wannianli
             Num_solarDays = Num_solarDays
             '*** 获得农历日的多少(29或30)
             If leapMonth_Bool Then
-                str_MaxDay = leapDays(Num_solarYear)
+                lunarMaxDay = leapDays(Num_solarYear)
             Else
-                str_MaxDay = solarMonthDays(Num_solarYear, Num_solarMonth)
+                lunarMaxDay = solarMonthDays(Num_solarYear, Num_solarMonth)
             End If
             For i = 1 To maxday
                 ii = CByte(i + firstday - 1)
@@ -299,7 +299,7 @@ Public Class wannianli
                     everySolarFestival = Mid(everySolarFestival, 1, 3) & ".."
                 End If
                 '*** 计算下一天的农历日期
-                If Num_solarDays <= str_MaxDay Then
+                If Num_solarDays <= lunarMaxDay Then
                     '***对农历小于最大日时的处理
                     If everySolarFestival <> "" Then
                         str_solarDays = switch_solarDays(CByte(Num_solarMonth), CByte(Num_solarDays))
@@ -313,7 +313,7 @@ Public Class wannianli
                 Else
                     '***对农历大于最大日时的处理
                     Num_solarDays = 1
-                    ' The lunar month has run past str_MaxDay, so the day restarts at 1. If the
+                    ' The lunar month has run past lunarMaxDay, so the day restarts at 1. If the
                     ' month just ended is the year's leap month number and the leap copy has not
                     ' been shown yet, the same number repeats as the leap month. Otherwise the
                     ' month advances and wraps to 1 in the next lunar year.
@@ -343,9 +343,9 @@ Public Class wannianli
                 ' Recomputed after every day so that the next day's wrap test uses the length of
                 ' the month now current, whether leap or normal.
                 If leapMonth_Bool Then
-                    str_MaxDay = leapDays(Num_solarYear)
+                    lunarMaxDay = leapDays(Num_solarYear)
                 Else
-                    str_MaxDay = solarMonthDays(Num_solarYear, Num_solarMonth)
+                    lunarMaxDay = solarMonthDays(Num_solarYear, Num_solarMonth)
                 End If
 
                 '*** 年月日
@@ -409,14 +409,14 @@ Public Class wannianli
                 If i < GetiTermDay(y, 2 * m - 1) Then
                     Yg = (MC + 1) Mod 10
                     Yz = (MC - 1) Mod 12
-                    everySolarTerm = cate1(Yg) & cate2(Yz) & "月 "
+                    monthGanZhi = cate1(Yg) & cate2(Yz) & "月 "
                 Else
                     Yg = (MC + 2) Mod 10
                     Yz = MC Mod 12
-                    everySolarTerm = cate1(Yg) & cate2(Yz) & "月 "
+                    monthGanZhi = cate1(Yg) & cate2(Yz) & "月 "
                 End If
 
-                everySolarYear = everySolarYear & everySolarTerm
+                everySolarYear = everySolarYear & monthGanZhi
                 '***日干支的计算如下：
                 '***换算为天数
                 ziDay = getDay_allDay(y, m, i)
@@ -424,8 +424,7 @@ Public Class wannianli
                 ' both cycles by one.
                 Yg = (ziDay + 10) Mod 10
                 Yz = (ziDay + 10) Mod 12
-                everySolarFestival = cate1(Yg) & cate2(Yz) & "日 "
-                everySolarYear = everySolarYear & everySolarFestival
+                everySolarYear = everySolarYear & cate1(Yg) & cate2(Yz) & "日 "
                 everydaydata(i) = everySolarYear
                 ' Advanced after the day is drawn. The wrap check at the top of the next pass then
                 ' decides whether a new lunar month starts.
@@ -476,7 +475,7 @@ Public Class wannianli
 
 #Region "调用函数"
     '*******************************************
-    '*** 自己构建一个System.Func.DateDiff
+    '*** 自己构建一个DateDiff
     '*** 为了能把1899-12-31到计算的日期全部换算
     '*** 为天数
     '*******************************************
@@ -617,7 +616,6 @@ Public Class wannianli
         Dim CountDays As Long
         Dim tmp As Object
         Dim i3 As Integer, j3 As Integer
-        Dim countLeap As Long
         ' Day offset counted so that 1900-01-31 gives 1 (30 days after 1900-01-01, minus 29).
         ' Example: 1900-02-01 gives 31 - 29 = 2, so it becomes lunar day 2 of the first month of
         ' 1900. This value is 1-based, which is why the month loops below compare with > and not
@@ -627,8 +625,7 @@ Public Class wannianli
             CountDays = 0
         Else
             For i3 = 1900 To y - 1
-                countLeap = lYearDays(i3)
-                CountDays = CountDays + countLeap
+                CountDays = CountDays + lYearDays(i3)
             Next
         End If
         ' CountDays is the total lunar days of years 1900..y-1. If the offset does not pass it,
@@ -703,7 +700,7 @@ Public Class wannianli
     Private Function solarMonthDays(ByVal Y As Object, _
                                     ByVal m As Object) As Integer
         Dim Lunarinfo As Long
-        Dim Junk As Long
+        Dim monthBit As Long
 
         Dim file1 As String = Application.StartupPath & "\" & "lunarInfo_txt.txt"
         Dim sr As StreamReader = New StreamReader(file1)
@@ -730,8 +727,8 @@ Public Class wannianli
         Loop
         ' Picks the flag for lunar month m: m=1 tests 32768 and m=12 tests 16. A set flag means 30
         ' days.
-        Junk = 65536 / 2 ^ m
-        If Lunarinfo And Junk Then
+        monthBit = 65536 / 2 ^ m
+        If Lunarinfo And monthBit Then
             Return 30
         Else
             Return 29
@@ -746,7 +743,7 @@ Public Class wannianli
     Private Function lYearDays(ByVal y As Integer) As Integer
         Dim retnum As Long
         Dim sum As Long = 348
-        Dim fff As Long = 32768
+        Dim monthBit As Long = 32768
         Dim Lunarinfo As Long
         Dim file1 As String = Application.StartupPath & "\" & "lunarInfo_txt.txt"
         Dim sr As StreamReader = New StreamReader(file1)
@@ -762,17 +759,17 @@ Public Class wannianli
             End If
         Loop
 
-        ' Tests the twelve flags 32768 down to 16 (the loop stops once fff reaches 8). 348 is 12 x
-        ' 29, and each set flag adds one day. Example: 7 flags set gives 355, plus the leap-month
-        ' days.
-        Do While fff > 8
-            If (Lunarinfo And fff) Then
+        ' Tests the twelve flags 32768 down to 16 (the loop stops once monthBit reaches 8). 348 is
+        ' 12 x 29, and each set flag adds one day. Example: 7 flags set gives 355, plus the
+        ' leap-month days.
+        Do While monthBit > 8
+            If (Lunarinfo And monthBit) Then
                 retnum = 1
             Else
                 retnum = 0
             End If
             sum = sum + retnum
-            fff = fff / 2
+            monthBit = monthBit / 2
         Loop
 
         Return sum + leapDays(y)
@@ -846,36 +843,36 @@ Public Class wannianli
 
 #Region "组合框内容改变事件"
     Private Sub comyear_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles comyear.SelectedIndexChanged
-        Dim tmp As Integer
+        Dim myYear As Integer
         If Not kg = 0 Then
-            tmp = Val(comyear.Text)
-            If tmp = 1900 Then
+            myYear = Val(comyear.Text)
+            If myYear = 1900 Then
                 cmdyearup.Enabled = False
                 cmdyeardown.Enabled = True
-            ElseIf tmp = 2050 Then
+            ElseIf myYear = 2050 Then
                 cmdyearup.Enabled = True
                 cmdyeardown.Enabled = False
             Else
                 cmdyearup.Enabled = True
                 cmdyeardown.Enabled = True
             End If
-            Show_solarDays(tmp, Val(commonth.Text))
+            Show_solarDays(myYear, Val(commonth.Text))
         End If
     End Sub
     Private Sub commonth_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles commonth.SelectedIndexChanged
-        Dim str_myMonth As Byte, tmp As Integer
+        Dim myMonth As Byte, myYear As Integer
         If Not kg = 0 Then
-            str_myMonth = Val(commonth.Text)
-            tmp = Val(comyear.Text)
-            If tmp = 1900 And str_myMonth = 1 Then
+            myMonth = Val(commonth.Text)
+            myYear = Val(comyear.Text)
+            If myYear = 1900 And myMonth = 1 Then
                 cmdmonthup.Enabled = False
-            ElseIf tmp = 2050 And str_myMonth = 12 Then
+            ElseIf myYear = 2050 And myMonth = 12 Then
                 cmdmonthdown.Enabled = False
             Else
                 cmdmonthdown.Enabled = True
                 cmdmonthup.Enabled = True
             End If
-            Show_solarDays(tmp, str_myMonth)
+            Show_solarDays(myYear, myMonth)
         End If
     End Sub
 #End Region
@@ -1038,8 +1035,7 @@ Public Class wannianli
     End Sub
     '取消
     Private Sub cmdcancel_Click(sender As Object, e As System.EventArgs) Handles cmdcancel.Click
-        Dim str As String = ""
-        SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, str, SPIF_SENDWININICHANGE Or SPIF_UPDATEINIFILE)
+        SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, "", SPIF_SENDWININICHANGE Or SPIF_UPDATEINIFILE)
     End Sub
 #End Region
 End Class
