@@ -403,15 +403,15 @@ Partial Public Class Form1
             zhishilist1 = Split(zhishilist, ",", , CompareMethod.Binary)
             Dim i As Integer
             Dim i1 As Integer
-            Dim zhishiname As Integer
+            Dim zhishicode As Integer
             ' The item is located through SelectedIndex rather than e.Index, so this relies on the
             ' toggled item also being the selected one. The space-key path in
             ' txt2zhishishou_KeyUp keeps to that rule. The code comes from position n of the
             ' comma list zhishilist, and Val turns a non-numeric entry into 0.
-            zhishiname = Val(zhishilist1(chk2listdangqian.SelectedIndex))
+            zhishicode = Val(zhishilist1(chk2listdangqian.SelectedIndex))
             If chk2listdangqian.GetItemChecked(chk2listdangqian.SelectedIndex) = False Then
                 For i = 0 To ds.Tables("zhishilist").Rows.Count - 1
-                    If ds.Tables("zhishilist").Rows(i).Item(3) = zhishiname Then
+                    If ds.Tables("zhishilist").Rows(i).Item(3) = zhishicode Then
                         ' The new count is built from the DataSet value, not read from the
                         ' database, so the stored count becomes the in-memory count plus one. For
                         ' example, 3 is written as 4. The DataSet is then raised to match, and
@@ -427,7 +427,7 @@ Partial Public Class Form1
                 Next
             Else
                 For i1 = 0 To ds.Tables("zhishilist").Rows.Count - 1
-                    If ds.Tables("zhishilist").Rows(i1).Item(3) = zhishiname Then
+                    If ds.Tables("zhishilist").Rows(i1).Item(3) = zhishicode Then
                         cmd.CommandText = "update zhishilist set 错误次数=" & ds.Tables("zhishilist").Rows(i1).Item(1) - 1 & " where 知识点=?"
                         cmd.Parameters.Clear()
                         cmd.Parameters.AddWithValue("?", ds.Tables("zhishilist").Rows(i1).Item(0))

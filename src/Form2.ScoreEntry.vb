@@ -10,7 +10,7 @@ Partial Public Class Form2
         ' Export needs exactly one exam, because the exam's name is used as the table name, the
         ' sheet name and the default file name.
         If listkaoshiname.SelectedIndices.Count <> 1 Then Exit Sub
-        Dim a As OleDbDataReader
+        Dim reader As OleDbDataReader
         Dim result1 As DialogResult
         Dim i As Integer
         Dim exlapp1 As excel.Application
@@ -33,12 +33,12 @@ Partial Public Class Form2
             ' Columns are written in this order: class to column A, name to B, score to C. Rows
             ' start at row 1 and no header row is added.
             cmd.CommandText = "select 班级,姓名,分数 from " & listkaoshiname.Text
-            a = cmd.ExecuteReader
+            reader = cmd.ExecuteReader
             Try
-                Do Until Not a.Read
-                    exlSheet1.Cells(i, 1).value = a(0)
-                    exlSheet1.Cells(i, 2).value = a(1)
-                    exlSheet1.Cells(i, 3).value = a(2)
+                Do Until Not reader.Read
+                    exlSheet1.Cells(i, 1).value = reader(0)
+                    exlSheet1.Cells(i, 2).value = reader(1)
+                    exlSheet1.Cells(i, 3).value = reader(2)
                     i = i + 1
                 Loop
                 exlbook1.SaveAs(Filename:=mysaveFileDialog.FileName)
@@ -50,7 +50,7 @@ Partial Public Class Form2
                 exlbook1 = Nothing
                 exlSheet1 = Nothing
                 ' The reader has to be closed before the shared command runs another query.
-                a.Close()
+                reader.Close()
                 GC.Collect()
             End Try
             MsgBox("成功导出！", MsgBoxStyle.Information, "提示")

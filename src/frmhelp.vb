@@ -4,7 +4,7 @@ Public Class frmhelp
     Dim cmd As New OleDbCommand
     Dim da As New OleDbDataAdapter
     Dim ds As New DataSet
-    Dim count As Integer = 0
+    Dim loadflag As Integer = 0
 
 
     Private Sub frmhelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -13,7 +13,7 @@ Public Class frmhelp
         cmd.CommandText = "select * from userinfo"
         da.SelectCommand = cmd
         da.Fill(ds, "userinfo")
-        count = 0
+        loadflag = 0
         cmd.CommandText = "select 值 from shezhi where 项目='开机启动'"
         If cmd.ExecuteScalar = "是" Then
             chkziqi.Checked = True
@@ -27,7 +27,7 @@ Public Class frmhelp
         Else
             chkautologin.Checked = False
         End If
-        count = 1
+        loadflag = 1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -65,21 +65,21 @@ Public Class frmhelp
     End Sub
 
     Private Sub chkziqi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkziqi.CheckedChanged
-        If count = 1 Then
+        If loadflag = 1 Then
             If chkziqi.Checked = True Then
                 On Error Resume Next
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Run", "教师小助手", Application.ExecutablePath)
                 cmd.CommandText = "update shezhi set 值='是' where 项目='开机启动'"
                 cmd.ExecuteNonQuery()
             Else
-                Dim x As Microsoft.Win32.RegistryKey
-                Dim y As Microsoft.Win32.RegistryKey
-                x = Microsoft.Win32.Registry.CurrentUser
-                y = x.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+                Dim hkcu As Microsoft.Win32.RegistryKey
+                Dim runkey As Microsoft.Win32.RegistryKey
+                hkcu = Microsoft.Win32.Registry.CurrentUser
+                runkey = hkcu.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
                 On Error Resume Next
-                y.DeleteValue("教师小助手")
-                x.Close()
-                y.Close()
+                runkey.DeleteValue("教师小助手")
+                hkcu.Close()
+                runkey.Close()
                 cmd.CommandText = "update shezhi set 值='否' where 项目='开机启动'"
                 cmd.ExecuteNonQuery()
             End If
@@ -88,7 +88,7 @@ Public Class frmhelp
 
 
     Private Sub chkautologin_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkautologin.CheckedChanged
-        If count = 1 Then
+        If loadflag = 1 Then
             If chkautologin.Checked = True Then
                 cmd.CommandText = "update shezhi set 值='是' where 项目='自动登录'"
                 cmd.ExecuteNonQuery()
