@@ -576,7 +576,6 @@ Public Class Form1_2
         ' does not follow column changes of a bound table.
         Me.DataGridView1.DataSource = Nothing : Me.DataGridView1.DataSource = Me.tabelnew
         Dim mystr() As String
-        Dim mystr1 As String
         Dim mystr2() As String
         Dim newrow As DataRow
         For i = 0 To ds.Tables(listbanji.Text).Rows.Count - 1
@@ -588,8 +587,7 @@ Public Class Form1_2
             If mystr(Val(Me.examlist(listexamname.SelectedIndex))) <> "无" Then
                 newrow = tabelnew.NewRow
                 newrow(0) = Me.ds.Tables(Me.listbanji.Text).Rows(i)(0)
-                mystr1 = mystr(Val(Me.examlist(listexamname.SelectedIndex)))
-                mystr2 = Split(mystr1, ";")
+                mystr2 = Split(mystr(Val(Me.examlist(listexamname.SelectedIndex))), ";")
                 newrow(1) = mystr2.Length
                 Dim m, n As Integer
                 For m = 0 To bzhishi.Length - 1
