@@ -4,7 +4,7 @@ Imports System.Management
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub cmdjian_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdjian.Click
+    Private Sub cmdjian_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdjian.Click
         If listlishi.SelectedIndex = -1 Then
             Exit Sub
         End If

@@ -93,7 +93,6 @@ Partial Public Class main
         cmd.CommandText = "select 值 from shezhi where 项目='最后标签'"
         biaoqianindex = cmd.ExecuteScalar
 
-        ' Val turns a non-numeric stored group into 0.
         cmd.CommandText = "select 颜色 from bianqianzhuming where 排序=" & Val(zhumingindex)
         darray = Split(cmd.ExecuteScalar, ",")
         ' Colours are stored as "R,G,B" text, for example "255,240,200". Fewer than three parts,
@@ -368,7 +367,7 @@ Partial Public Class main
         相关设置ToolStripMenuItem.Enabled = False
     End Sub
 
-    Private Sub 帮助ToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 帮助ToolStripMenuItem.Click
+    Private Sub 帮助ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 帮助ToolStripMenuItem.Click
         Shell("hh.exe 帮助文件.chm")
     End Sub
 
